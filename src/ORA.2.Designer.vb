@@ -1,0 +1,57 @@
+Partial Class ORA
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents StatusDisplay As System.Windows.Forms.Label
+    Friend WithEvents StatusInd As NineRays.Win.Widgets.ShapeLed
+    Friend WithEvents ShapeLed3 As NineRays.Win.Widgets.ShapeLed
+    Friend WithEvents ShapeLed2 As NineRays.Win.Widgets.ShapeLed
+    Friend WithEvents ShapeLed1 As NineRays.Win.Widgets.ShapeLed
+    Friend WithEvents ShapeLed6 As NineRays.Win.Widgets.ShapeLed
+    Friend WithEvents DisplaySelect As System.Windows.Forms.ComboBox
+    Friend WithEvents MainGroup As System.Windows.Forms.GroupBox
+    Friend WithEvents PresetBtn As System.Windows.Forms.Button
+    Friend WithEvents StartBtn As System.Windows.Forms.Button
+    Friend WithEvents TrigLed As NineRays.Win.Widgets.ShapeLed
+    Friend WithEvents StopBtn As System.Windows.Forms.Button
+    Friend WithEvents OVLabel As System.Windows.Forms.Label
+    Friend WithEvents AcqGroup As System.Windows.Forms.GroupBox
+    Friend WithEvents StreamBtn As System.Windows.Forms.RadioButton
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents SegmentBox As System.Windows.Forms.TextBox
+    Friend WithEvents DeepCapture As System.Windows.Forms.RadioButton
+    Friend WithEvents ContDisplay As System.Windows.Forms.RadioButton
+    Friend WithEvents SingDisplay As System.Windows.Forms.RadioButton
+    Friend WithEvents YAxisGroup As System.Windows.Forms.GroupBox
+    Friend WithEvents oBWSingAcq As System.ComponentModel.BackgroundWorker
+    Friend WithEvents oBWADCRun As System.ComponentModel.BackgroundWorker
+    Friend WithEvents SourceLabel As System.Windows.Forms.Label
+    Friend WithEvents oBWContSweep As System.ComponentModel.BackgroundWorker
+    Friend WithEvents TimeWindow2 As System.Windows.Forms.Label
+    Friend WithEvents TimeSetTerm As System.Windows.Forms.ComboBox
+    Friend WithEvents UpTBtn As System.Windows.Forms.Button
+    Friend WithEvents DnTBtn As System.Windows.Forms.Button
+    Friend WithEvents TimeGroup As System.Windows.Forms.GroupBox
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label85 As System.Windows.Forms.Label
+    Friend WithEvents SampFreqBox As System.Windows.Forms.LinkLabel
+    Friend WithEvents sPoints As System.Windows.Forms.LinkLabel
+    Friend WithEvents UnitsBox As System.Windows.Forms.ComboBox
+    Friend WithEvents SettingsBtn As System.Windows.Forms.Button
+    Friend WithEvents FreqTimeBox As System.Windows.Forms.GroupBox
+    Friend WithEvents CH2FreqPhaseBtn As System.Windows.Forms.CheckBox
+    Friend WithEvents CH1FreqPhaseBtn As System.Windows.Forms.CheckBox
+    Friend WithEvents PAvFreqResult As System.Windows.Forms.Label
+    Friend WithEvents Label54 As System.Windows.Forms.Label
+    Friend WithEvents Label49 As System.Windows.Forms.Label
+    Friend WithEvents PulseSetForFreq As System.Windows.Forms.NumericUpDown
+    Friend WithEvents PointAverages As System.Windows.Forms.NumericUpDown
+    Friend WithEvents PAvFreqLbl As System.Windows.Forms.Label
+    Friend WithEvents FTavgDisplay As System.Windows.Forms.Label
+    Friend WithEvents AvgLabel As System.Windows.Forms.Label
+    Friend WithEvents FTAveragesBox As System.Windows.Forms.ComboBox
+    Friend WithEvents FBiasControl As System.Windows.Forms.NumericUpDown
+    Friend WithEvents FreqSetManLbl As System.Windows.Forms.Label
+    Friend WithEvents RemoveFreqBox As System.Windows.Forms.CheckBox
+    Friend WithEvents FTDet2ChanBox As System.Windows.Forms.TextBox
+    Friend WithEvents FTDET1ChanBox As System.Windows.Forms.TextBox
+End Class

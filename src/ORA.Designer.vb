@@ -1,0 +1,50 @@
+Partial Class ORA
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+    Friend WithEvents FileToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RecallToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents StateToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RecordingToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PresetToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PresetTC890ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents SaveToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents StateToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SaveSignalToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AsBinaryToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AsSDFToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AsSDFToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SignalRF2ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AsBinaryToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AsSDFToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AsCSVToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SignalRF3ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AsBinaryToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AsSDFToolStripMenuItem3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AsCSVToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SignalRF4ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AsBinaryToolStripMenuItem3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AsSDFToolStripMenuItem4 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AsCSVToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents FrequencyDataToClipboardToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents FormattedResultsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents VoltsVsTimeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RF1ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RF2ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DT1ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DT2ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PowerVsTimeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RF1ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RF2ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FrequencyVsTimeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RF1ToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RF2ToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RF1AveragToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RF2AverageToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PhaseVsTimeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RF1ToolStripMenuItem3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RF2ToolStripMenuItem3 As System.Windows.Forms.ToolStripMenuItem
+End Class

@@ -1,0 +1,54 @@
+Partial Class ORASegmentAnalyzer
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents FreqEndRefSet As System.Windows.Forms.NumericUpDown
+    Friend WithEvents AmpEndRefSet As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents AmpStartRefSet As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents MultiplePulseParametersToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CalEnableCheckBox As System.Windows.Forms.CheckBox
+    Public WithEvents FolderBrowserDialogProcess As System.Windows.Forms.FolderBrowserDialog
+    Friend WithEvents Res1Box As System.Windows.Forms.RichTextBox
+    Friend WithEvents Res2Box As System.Windows.Forms.RichTextBox
+    Friend WithEvents Res3Box As System.Windows.Forms.RichTextBox
+    Friend WithEvents Res4Box As System.Windows.Forms.RichTextBox
+    Friend WithEvents Res5Box As System.Windows.Forms.RichTextBox
+    Friend WithEvents MeasSelectBox1 As System.Windows.Forms.ComboBox
+    Friend WithEvents MeasSelectBox2 As System.Windows.Forms.ComboBox
+    Friend WithEvents MeasSelectBox3 As System.Windows.Forms.ComboBox
+    Friend WithEvents MeasSelectBox4 As System.Windows.Forms.ComboBox
+    Friend WithEvents MeasSelectBox5 As System.Windows.Forms.ComboBox
+    Friend WithEvents ResBox0 As System.Windows.Forms.RichTextBox
+    Friend WithEvents FirstPulseControl As System.Windows.Forms.NumericUpDown
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents FreqSelectBtn As System.Windows.Forms.RadioButton
+    Friend WithEvents TimingSelectBtn As System.Windows.Forms.RadioButton
+    Friend WithEvents AmplitudeSelectBtn As System.Windows.Forms.RadioButton
+    Friend WithEvents RiseFallTimeSet As System.Windows.Forms.ComboBox
+    Friend WithEvents RiseTimeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FallTimeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TraceToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PWVsTimeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PRIVsTimeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RiseTimeVsTimeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FallTimeVsTimeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PRFVsTimeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FrequencyAverageVsTimeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FrequencyDeviationVsTimeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FrequencyExcursionVsTimeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AmplitudePeakVsTimeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AmplitudeDroopVsTimeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SearchResultsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ResCntLbl As System.Windows.Forms.Label
+    Friend WithEvents ResLbl As System.Windows.Forms.Label
+    Friend WithEvents ClearAllPlotWindowsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ConfirmToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PulsePlotBtn As System.Windows.Forms.Button
+    Friend WithEvents IndividualPulsesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+End Class

@@ -1,0 +1,4 @@
+Partial Class OSACWAnalyzer
+    Inherits System.Windows.Forms.Form
+
+End Class
