@@ -1435,7 +1435,7 @@ Partial Public Class MainModel
 
     'This method obtains content from the Global Structures and localizes the data 
     'in this namespace. 
-    Public Sub UpdateState() Implements IMainModel.UpdateState
+    Public Sub UpdateState()
 
         ' The three calls run in this order with no error handling here. If one throws, the later
         ' ones are skipped, and the model keeps fresh channel values alongside stale horizontal or

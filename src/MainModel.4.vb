@@ -10,12 +10,6 @@ Partial Public Class MainModel
 
 #Region " Public Members "
 #Region " Properties "
-    Public Property bDifferentialMode() As Boolean Implements IMainModel.bDifferentialMode
-
-    Public Property eMeasurementType() As Measurements Implements IMainModel.eMeasurementType
-
-    Public Property eOperatingMode() As OperatingModes Implements IMainModel.eOperatingMode
-
 #End Region
 
 #End Region

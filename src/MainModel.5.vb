@@ -27,7 +27,7 @@ Partial Public Class MainModel
 
 #Region "New Main Model Routines"
 
-    Public Sub InitializeORA()
+    Public Sub InitializeORA() Implements IMainModel.InitializeORA
 
         LoadConfigurationFile()
 
@@ -191,7 +191,7 @@ Partial Public Class MainModel
 
     End Sub
 
-    Public Sub ClearTraceDataValues()
+    Public Sub ClearTraceDataValues() Implements IMainModel.ClearTraceDataValues
         Globals.dataValid = False
         ReDim Globals.CH1Data(0)
         ReDim Globals.CH1DataX(0)
@@ -381,7 +381,7 @@ Partial Public Class MainModel
 
     End Sub
 
-    Public Sub StartAcquisition()
+    Public Sub StartAcquisition() Implements IMainModel.StartAcquisition
         Globals.Status = StatusValues.Running
         ClearTraceDataValues()
         RaiseEvent ClearDisplays()
@@ -400,7 +400,7 @@ Partial Public Class MainModel
 
     End Sub
 
-    Public Sub StopAcquisition()
+    Public Sub StopAcquisition() Implements IMainModel.StopAcquisition
         Try
             Globals.bMainAcq = False
             Globals.bStopAveraging = True

@@ -535,7 +535,7 @@ Partial Public Class MainModel
 
 
     End Sub
-    Private Sub AutoRangeScope() Implements IMainModel.AutoRangeScope
+    Private Sub AutoRangeScope()
         StopAcquisition()
         ClearIO()
         ' Autoscale takes longer than a normal I/O call, so the timeout is raised to 5000 ms here

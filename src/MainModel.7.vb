@@ -206,7 +206,7 @@ Partial Public Class MainModel
 
     End Sub
 
-    Public Sub ResetAverages()
+    Public Sub ResetAverages() Implements IMainModel.ResetAverages
 
         Call ResetAverageModel()
 

@@ -39,7 +39,6 @@ Imports System.Drawing.Printing
 Imports Agilent.TMFramework.InterchangeableUIFramework.Sequencing
 Imports System.Data.SqlClient
 Imports System.Xml.Serialization
-Imports System.Xml.Serialization.IXmlSerializable
 Imports System.Xml.XPath
 Imports System.Security.Permissions
 

@@ -4,7 +4,7 @@ Imports Agilent.DigitalTestApps.RemotableAppDemo.Remote
 Imports CenterSpace.NMath.Core
 Imports CenterSpace.NMath.Matrix
 Imports CenterSpace.NMath.Analysis
-Imports OSC = Interop.AgtSdf5xLib
+Imports OSC = AgtSdf5xLib
 Imports Arction.LightningChartUltimate.SeriesXY
 Imports CenterSpace.NMath.Stats
 

@@ -3,15 +3,13 @@ Partial Class ORA
 
     Private components As System.ComponentModel.IContainer
 
-    Public myAcquire As New Namespace_ACQUIRE.AcquireNormal
-    Public myAcquireCont As New Namespace_ACQUIRE.AcquireNormal
-    Public myAcqSegmented As New Namespace_ACQUIRE.AcquireSegmented
+    Public myAcquire As New AcquireNormal
+    Public myAcquireCont As New AcquireNormal
+    Public myAcqSegmented As New AcquireSegmented
 
     Private del As New dPlotData(AddressOf PlotData)
     Private delCW As New dPlotDataCW(AddressOf PlotDataCW)
     Private delMod As New dUpdateModelData(AddressOf GetCurrentStatus)
-
-    Public Overridable Property myTimeSet As New Namespace_ACQUIRE.TimeSetup
 
     Public Sub New()
         InitializeComponent()

@@ -5,11 +5,8 @@ Partial Public Class OSACWAnalyzer
     Inherits System.Windows.Forms.Form
 
 
-    Private Const SRCCOPY As Integer = &HCC0020
-
     Private WithEvents m_PrintDocument As Printing.PrintDocument
 
-    Private Declare Auto Function BitBlt Lib "gdi32.dll" (ByVal hdcDest As IntPtr, ByVal nXDest As Integer, ByVal nYDest As Integer, ByVal nWidth As Integer, ByVal nHeight As Integer, ByVal hdcSrc As IntPtr, ByVal nXSrc As Integer, ByVal nYSrc As Integer, ByVal dwRop As Integer) As Boolean
 
     ''' <summary>
     ''' Text form of measurement index 0-14; these indices must match the items in the MeasSelectBox
