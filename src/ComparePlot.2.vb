@@ -238,6 +238,19 @@ Partial Public Class ComparePlot
 
 #Region "Public Class ComparePlot_Load "
 
+    ''' <summary>
+    ''' A click or the end of a mouse capture on the chart follows the chart's own zoom and pan, so
+    ''' the per-division labels are read again, as in PostProcessPlot. ComparePlot_Load leaves
+    ''' threshold adding off, so no threshold line is placed.
+    ''' </summary>
+    Private Sub Add_ThresholdLine(ByVal sender As Object, ByVal e As System.EventArgs)
+        ReadDisplayScalePerDivision()
+    End Sub
+
+    Private Sub Sub_Add_ThresholdLine(ByVal sender As Object, ByVal e As System.EventArgs)
+        ReadDisplayScalePerDivision()
+    End Sub
+
     Private Sub ComparePlot_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' Both threshold handlers are attached at run time rather than through Handles, and a

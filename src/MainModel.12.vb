@@ -317,7 +317,7 @@ Partial Public Class MainModel
         Dim yAxis As New DoubleVector(initialValues)
 
         Select Case oData
-            Case CType(FormattedResults.VoltVTime, FormattedResults)
+            Case CType(FormattedResults.VoltsVsTime, FormattedResults)
                 If (Channel = 1) Then
                     xAxis = wfmVoltXAxis
                     yAxis = wfmVolt1
@@ -354,7 +354,7 @@ Partial Public Class MainModel
                     YData = yAxis.ToArray()
                 End If
 
-            Case CType(FormattedResults.PowerVTime, FormattedResults)
+            Case CType(FormattedResults.PowerVsTime, FormattedResults)
                 If (Channel = 1) Then
                     xAxis = wfmPwrXAxis
                     yAxis = wfmPwr1
@@ -373,7 +373,7 @@ Partial Public Class MainModel
                     YData = yAxis.ToArray()
                 End If
 
-            Case CType(FormattedResults.RFCWPwr, FormattedResults)
+            Case CType(FormattedResults.PowerVsTimeAveraged, FormattedResults)
                 If (Channel = 1) Then
                     xAxis = wfmPwrXAxis
                     yAxis = wfmPWR1AvgFinal
@@ -392,7 +392,7 @@ Partial Public Class MainModel
                     YData = yAxis.ToArray()
                 End If
 
-            Case CType(FormattedResults.RFSpectrum, FormattedResults)
+            Case CType(FormattedResults.FrequencyVsTime, FormattedResults)
                 If (Channel = 1) Then
                     xAxis = wfmFTXAxis
                     yAxis = wfmFT1
@@ -411,7 +411,7 @@ Partial Public Class MainModel
                     YData = yAxis.ToArray()
                 End If
 
-            Case CType(FormattedResults.RFAvgSpectrum, FormattedResults)
+            Case CType(FormattedResults.FrequencyVsTimeAveraged, FormattedResults)
                 If (Channel = 1) Then
                     xAxis = wfmFTXAxis
                     yAxis = wfmFTAvgFinal
@@ -430,7 +430,7 @@ Partial Public Class MainModel
                     YData = yAxis.ToArray()
                 End If
 
-            Case CType(FormattedResults.RFVTime, FormattedResults)
+            Case CType(FormattedResults.PhaseVsTime, FormattedResults)
                 If (Channel = 1) Then
                     xAxis = wfmPTXAxis
                     yAxis = wfmPT1
@@ -449,7 +449,7 @@ Partial Public Class MainModel
                     YData = yAxis.ToArray()
                 End If
 
-            Case CType(FormattedResults.RFAvgVTime, FormattedResults)
+            Case CType(FormattedResults.PhaseVsTimeAveraged, FormattedResults)
                 If (Channel = 1) Then
                     xAxis = wfmPTXAxis
                     yAxis = wfmPTAvgFinal
@@ -468,7 +468,7 @@ Partial Public Class MainModel
                     YData = yAxis.ToArray()
                 End If
 
-            Case CType(FormattedResults.DetRFSpectrum, FormattedResults)
+            Case CType(FormattedResults.DifferentialFrequency, FormattedResults)
                 xAxis = wfmFTDiffXAxis
                 yAxis = wfmFTDiff
                 ReDim XData(xAxis.Length - 1)
@@ -476,7 +476,7 @@ Partial Public Class MainModel
                 XData = xAxis.ToArray()
                 YData = yAxis.ToArray()
 
-            Case CType(FormattedResults.DetRFAvgSpectrum, FormattedResults)
+            Case CType(FormattedResults.DifferentialFrequencyAveraged, FormattedResults)
                 xAxis = wfmFTDiffXAxis
                 yAxis = wfmFTDiffAvgFinal
                 ReDim XData(xAxis.Length - 1)
@@ -484,7 +484,7 @@ Partial Public Class MainModel
                 XData = xAxis.ToArray()
                 YData = yAxis.ToArray()
 
-            Case CType(FormattedResults.DetRFVTime, FormattedResults)
+            Case CType(FormattedResults.DifferentialPhase, FormattedResults)
                 xAxis = wfmPTDiffXaxis
                 yAxis = wfmPTDiff
                 ReDim XData(xAxis.Length - 1)
@@ -492,7 +492,7 @@ Partial Public Class MainModel
                 XData = xAxis.ToArray()
                 YData = yAxis.ToArray()
 
-            Case CType(FormattedResults.DetRFAvgVTime, FormattedResults)
+            Case CType(FormattedResults.DifferentialPhaseAveraged, FormattedResults)
                 xAxis = wfmPTDiffXaxis
                 yAxis = wfmPTDiffAvgFinal
                 ReDim XData(xAxis.Length - 1)

@@ -455,22 +455,22 @@ Partial Public Class MainModel
         ClearTraceDataValues()
 
         Select Case Globals.OperatingMode
-            Case OperatingModes.single
+            Case OperatingModes.SingleSweep
                 Globals.bOVFire = False
                 RaiseEvent OVUpdated()
                 If oBWSingleRun.IsBusy = False Then Call SingleAcquisition()
 
-            Case OperatingModes.continuous
+            Case OperatingModes.ContinuousSweep
                 Globals.bOVFire = False
                 RaiseEvent OVUpdated()
                 Call ContinuousAcquisition()
 
-            Case OperatingModes.capture
+            Case OperatingModes.CaptureDisplay
                 Globals.bOVFire = False
                 RaiseEvent OVUpdated()
                 Call CaptureAcquisition()
 
-            Case OperatingModes.cw
+            Case OperatingModes.CWCapture
                 Globals.bOVFire = False
                 RaiseEvent OVUpdated()
                 If oBWCWRun.IsBusy = False Then Call CWAcquisition()

@@ -243,7 +243,7 @@ Partial Public Class MainModel
 
         'ApplyChange the change
         Select Case Changes
-            Case ChangeValues.CP
+            Case ChangeValues.Channel
                 ' Each case writes the settings and then reads them back, so the model holds
                 ' what the scope reports rather than what was requested. A channel change also
                 ' re-reads the horizontal settings.
@@ -253,19 +253,19 @@ Partial Public Class MainModel
                 RaiseEvent ModelUpdated()
 
 
-            Case ChangeValues.HR
+            Case ChangeValues.Timing
                 Call SetHorizontalParams()
                 Call GetHorizontalParams()
                 RaiseEvent ModelUpdated()
-            Case ChangeValues.TR
+            Case ChangeValues.Trigger
                 Call SetTriggerParams()
                 Call GetTriggerParams()
                 RaiseEvent ModelUpdated()
-            Case ChangeValues.SM
+            Case ChangeValues.Mode
                 Call SetModeParams()
                 Call GetSystemParams()
                 RaiseEvent ModelUpdated()
-            Case ChangeValues.MR
+            Case ChangeValues.Measurement
                 Call SetMeasParams()
                 Call GetMeasParams()
                 RaiseEvent ModelUpdated()
@@ -443,21 +443,21 @@ Partial Public Class MainModel
 
         Select Case Measurement
 
-            Case Measurements.VOLTS_VS_TIME ' apply measurements 
+            Case Measurements.VoltsVersusTime ' apply measurements 
                 Call ProcessVoltsVsTime()
 
-            Case Measurements.POWER_VS_TIME
+            Case Measurements.PowerVersusTime
                 Call ProcessPwrVsTime()
 
             ' AM and FM share one processing path, and so do their differential variants.
-            Case Measurements.FM_MOD
+            Case Measurements.FrequencyVersusTime
                 Call ProcessFreqVsTime()
-            Case Measurements.AM_MOD
+            Case Measurements.PhaseVersusTime
                 Call ProcessFreqVsTime()
 
-            Case Measurements.FM_MOD_DIFF
+            Case Measurements.DifferentialFrequency
                 Call ProcessFreqVsTimeDiff()
-            Case Measurements.AM_MOD_DIFF
+            Case Measurements.DifferentialPhase
                 Call ProcessFreqVsTimeDiff()
 
 

@@ -139,7 +139,7 @@ Partial Public Class ORA
                 ' axis unit is dBm.
                 sBaseUnitsYMkr = "dB"
 
-            Case Measurements.FreqVersusTime
+            Case Measurements.FrequencyVersusTime
                 If DataInput = DataInputSource.Recording Then
                     NewDataVolt = True
                     dataValid = True
@@ -162,7 +162,7 @@ Partial Public Class ORA
                 CH1FreqPhaseBtn.Enabled = True
                 CH2FreqPhaseBtn.Enabled = True
                 If CH2FreqPhaseBtn.Checked = True Then CH2FreqPhaseBtn.Checked = False
-            Case Measurements.PhasevsTime
+            Case Measurements.PhaseVersusTime
                 If DataInput = DataInputSource.Recording Then
                     NewDataVolt = True
                     dataValid = True
@@ -185,7 +185,7 @@ Partial Public Class ORA
                 CH1FreqPhaseBtn.Enabled = True
                 CH2FreqPhaseBtn.Enabled = True
                 If CH2FreqPhaseBtn.Checked = True Then CH2FreqPhaseBtn.Checked = False
-            Case Measurements.DiffFreqVersusTime
+            Case Measurements.DifferentialFrequency
                 NewDataVolt = True
                 dataValid = True
                 UpdateChartTitle("Differential Frequency vs Time")
@@ -236,7 +236,7 @@ Partial Public Class ORA
                 CH1FreqPhaseBtn.Enabled = False
                 CH2FreqPhaseBtn.Enabled = False
                 bHoldExecute = False
-            Case Measurements.DiffPhaseVersusTime
+            Case Measurements.DifferentialPhase
                 NewDataVolt = True
                 dataValid = True
                 UpdateChartTitle("Differential Phase vs Time")
@@ -363,7 +363,7 @@ Partial Public Class ORA
                 DecAvgLED.Visible = True
                 ScaleZoomPwrT()
 
-            Case Measurements.FreqVersusTime
+            Case Measurements.FrequencyVersusTime
                 FreqTimeBox.Visible = True
                 RemoveFreqBox.Visible = False
                 FBiasControl.Visible = False
@@ -403,7 +403,7 @@ Partial Public Class ORA
                 PointAverages.Visible = True
                 PulseSetForFreq.Visible = True
                 ScaleZoomFT()
-            Case Measurements.PhasevsTime
+            Case Measurements.PhaseVersusTime
                 FreqTimeBox.Visible = True
                 RemoveFreqBox.Visible = True
                 FBiasControl.Visible = True
@@ -444,7 +444,7 @@ Partial Public Class ORA
                 PulseSetForFreq.Visible = True
                 FreqSetManLbl.Visible = True
                 ScaleZoomPT()
-            Case Measurements.DiffFreqVersusTime
+            Case Measurements.DifferentialFrequency
                 FreqTimeBox.Visible = True
                 RemoveFreqBox.Visible = False
                 FBiasControl.Visible = False
@@ -482,7 +482,7 @@ Partial Public Class ORA
                 PointAverages.Visible = True
                 PulseSetForFreq.Visible = True
                 ScaleZoomFT()
-            Case Measurements.DiffPhaseVersusTime
+            Case Measurements.DifferentialPhase
                 FreqTimeBox.Visible = True
                 RemoveFreqBox.Visible = True
                 FBiasControl.Visible = True

@@ -477,13 +477,13 @@ Partial Public Class ORA
     TheMeasure = ""
 
     Select Case Measurement
-      Case Measurements.AmplitudeVersusTime
+      Case Measurements.VoltsVersusTime
         TheMeasure = "Manual Volts Scale Set (in V)"
       Case Measurements.FrequencyVersusTime
         TheMeasure = "Manual Frequency Scale Set (in MHz)"
       Case Measurements.PhaseVersusTime
         TheMeasure = "Manual Phase Scale Set (in deg)"
-      Case Measurements.POIVersusTime
+      Case Measurements.PowerVersusTime
         TheMeasure = "Manual Power Scale Set (in dB)"
 
     End Select
@@ -860,7 +860,7 @@ Partial Public Class ORA
     ' With recorded input, the recording is reloaded so the change applies to the recorded data.
     If DataInput = DataInputSource.Recording Then
       Select Case RecordModeInUse
-        Case RecordingMode.RADARPulseCapture
+        Case RecordingMode.SingleRecord
           IMain.RecallRecordingFile(sRFRecording, sDETRecording)
         Case RecordingMode.ContinuousCapture
           IMain.UpdateContinuousCaptureRecordingFile(sRFRecording, sDETRecording)

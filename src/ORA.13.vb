@@ -45,9 +45,9 @@ Partial Public Class ORA
             ' A recording in use is read again so the new bias applies to it. Single shot recalls
             ' both files; continuous updates the capture instead.
             Select Case RecordModeInUse
-                Case RecordingMode.SingleShot
+                Case RecordingMode.SingleRecord
                     IMain.RecallRecordingFile(sRFRecording, sDETRecording)
-                Case RecordingMode.Continuous
+                Case RecordingMode.ContinuousCapture
                     IMain.UpdateContinuousCaptureRecordingFile(sRFRecording, sDETRecording)
             End Select
         End If

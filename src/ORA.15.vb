@@ -20,7 +20,7 @@ Partial Public Class ORA
       Try
          ' And evaluates both sides, so a Nothing DT2Data throws here and the catch shows the same
          ' alert as an empty or single-point array.
-         If (DT2Data.Length > 1) And (bAveragingEnable = True) Then
+         If (DT2Data.Length > 1) And (IMain.bAveragingEnable = True) Then
             ' The saved title carries the current FTAverages count, e.g. "DT2 Averaged Power vs
             ' Time of 8 Averages" when FTAverages is 8.
             FormattedSave(2, FormattedResults.PowerVsTimeAveraged, DT2Data.Length, "DT2 Averaged Power vs Time of " & CStr(FTAverages) & " Averages")
@@ -37,18 +37,18 @@ Partial Public Class ORA
       ' so iSmoothingFactor keeps its previous value.
       If bHoldExecute Then Exit Sub
       If Not bScopeInitialized Then Exit Sub
-      iSmoothingFactor = Convert.ToInt32(PointAverages.Value)
+      IMain.iSmoothingFactor = Convert.ToInt32(PointAverages.Value)
    End Sub
 
    Private Sub PulseSetForFreq_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PulseSetForFreq.ValueChanged
       If bHoldExecute Then Exit Sub
       If Not bScopeInitialized Then Exit Sub
-      iPulseToUseForAverage = Convert.ToInt32(PulseSetForFreq.Value)
+      IMain.iPulseToUseForAverage = Convert.ToInt32(PulseSetForFreq.Value)
    End Sub
 
    Private Sub FreezeScale_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
       If bHoldExecute Then Exit Sub
-      If FreezeScale.Checked Then bFreezeAutoscaling = True Else bFreezeAutoscaling = False
+      If FreezeScale.Checked Then IMain.bFreezeAutoscaling = True Else IMain.bFreezeAutoscaling = False
    End Sub
 
 #End Region
@@ -65,7 +65,7 @@ Partial Public Class ORA
             SegmentBox.ReadOnly = True
             ' Acquisition is stopped and the UI thread then blocks for two seconds before the mode
             ' fields are written and the change is requested.
-            StopAcquisition()
+            IMain.StopAcquisition()
             Thread.Sleep(2000)
             Try
                SaveSignalToolStripMenuItem.Enabled = False
@@ -74,10 +74,10 @@ Partial Public Class ORA
                SignalRF4ToolStripMenuItem.Enabled = False
                CWAnalyzerToolStripMenuItem.Enabled = True
                ' Mode, change kind and status are all set before RequestChangeToModel is called.
-               eOperatingMode = OperatingModes.CWCapture
+               IMain.eOperatingMode = OperatingModes.CWCapture
                Changes = ChangeValues.Mode
                Status = StatusValues.RequestChange
-               RequestChangeToModel()
+               IMain.RequestChangeToModel()
             Catch ex As Exception
                MsgBox("Mode Change Error", MsgBoxStyle.Information, "Error")
             End Try
@@ -160,7 +160,7 @@ Partial Public Class ORA
             CursorYSet.InactiveLedColor = colorData4
       End Select
       Try
-         iCursorControlSelection = MkrSelect.SelectedIndex
+         IMain.iCursorControlSelection = MkrSelect.SelectedIndex
       Catch ex As Exception
 
       End Try
@@ -170,7 +170,7 @@ Partial Public Class ORA
    Private Sub SetUpMkrNumberRemote()
       ' Setting the index runs SetUpMarkerToCursor, which writes the same value back into
       ' iCursorControlSelection.
-      MkrSelect.SelectedIndex = iCursorControlSelection
+      MkrSelect.SelectedIndex = IMain.iCursorControlSelection
    End Sub
 
    Private Sub SetMkrCursorInitControl()
@@ -237,8 +237,8 @@ Partial Public Class ORA
 
       CursorXSet.Update()
       CursorYSet.Update()
-      iCursorXControlValue = CursorXSet.Value
-      iCursorYControlValue = CursorYSet.Value
+      IMain.iCursorXControlValue = CursorXSet.Value
+      IMain.iCursorYControlValue = CursorYSet.Value
       UpdateMarkers()
 
    End Sub
@@ -307,11 +307,11 @@ Partial Public Class ORA
 #Region " CW Analyzer "
 
    Private Sub EnableToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EnableToolStripMenuItem1.Click
-      bCWAnalyzerRun = True
+      IMain.bCWAnalyzerRun = True
    End Sub
 
    Private Sub DisableToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DisableToolStripMenuItem1.Click
-      bCWAnalyzerRun = False
+      IMain.bCWAnalyzerRun = False
    End Sub
 
    Private Sub RunCWAnalysisDisplay()
@@ -344,8 +344,8 @@ Partial Public Class ORA
       Try
          ' At least two points are needed. A Nothing array lands in the catch with a status
          ' message; empty or single-point data does nothing silently.
-         If dFrequencyVsTimeData1Y.Length > 1 Then
-            RunCWAnalyzer(1)
+         If IMain.dFrequencyVsTimeData1Y.Length > 1 Then
+            IMain.RunCWAnalyzer(1)
          End If
       Catch ex As Exception
          StatusDisplay.Text = "No Valid FT Data on Channel 1"
@@ -355,8 +355,8 @@ Partial Public Class ORA
    Private Sub RF2ToolStripMenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RF2ToolStripMenuItem4.Click
 
       Try
-         If dFrequencyVsTimeData2Y.Length > 1 Then
-            RunCWAnalyzer(2)
+         If IMain.dFrequencyVsTimeData2Y.Length > 1 Then
+            IMain.RunCWAnalyzer(2)
          End If
       Catch ex As Exception
          StatusDisplay.Text = "No Valid FT Data on Channel 2"
@@ -366,8 +366,8 @@ Partial Public Class ORA
    Private Sub RF3ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RF3ToolStripMenuItem.Click
 
       Try
-         If dFrequencyVsTimeData3Y.Length > 1 Then
-            RunCWAnalyzer(3)
+         If IMain.dFrequencyVsTimeData3Y.Length > 1 Then
+            IMain.RunCWAnalyzer(3)
          End If
       Catch ex As Exception
          StatusDisplay.Text = "No Valid FT Data on Channel 3"
@@ -376,8 +376,8 @@ Partial Public Class ORA
 
    Private Sub RF4ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RF4ToolStripMenuItem.Click
       Try
-         If dFrequencyVsTimeData4Y.Length > 1 Then
-            RunCWAnalyzer(4)
+         If IMain.dFrequencyVsTimeData4Y.Length > 1 Then
+            IMain.RunCWAnalyzer(4)
          End If
       Catch ex As Exception
          StatusDisplay.Text = "No Valid FT Data on Channel 4"
@@ -392,7 +392,7 @@ Partial Public Class ORA
    Private Sub ModifySystemToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
       CWProgress.Value = 0
       ' Acquisition is stopped only when not already idle.
-      If Status <> StatusValues.Idle Then StopAcquisition()
+      If Status <> StatusValues.Idle Then IMain.StopAcquisition()
    End Sub
 
    Private Sub Label49_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label49.Click
@@ -405,7 +405,7 @@ Partial Public Class ORA
    Private Sub ClearAllCapturedFilesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ClearAllCapturedFilesToolStripMenuItem.Click
       ' UCase accepts any casing of "yes". Cancel returns an empty string, so nothing is deleted.
       Dim sPrompt As String = UCase(InputBox("Are you sure?  Type yes to confirm", "Files About to be Deleted"))
-      If sPrompt = "YES" Then ClearCapturedFiles()
+      If sPrompt = "YES" Then IMain.ClearCapturedFiles()
    End Sub
 
    Private Sub TimeSetVal_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)

@@ -244,6 +244,30 @@ Partial Public Class ORA
         StatusDisplay.Text = "Plot Chart Error"
     End Sub
 
+    ''' <summary>
+    ''' A click or the end of a mouse capture on the chart follows the chart's own zoom and pan,
+    ''' so the per-division labels are read again, as in PostProcessPlot.
+    ''' </summary>
+    Private Sub chart_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        ReadDisplayScalePerDivision()
+    End Sub
+
+    Private Sub chartXY_MouseCaptureChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        ReadDisplayScalePerDivision()
+    End Sub
+
+    ''' <summary>
+    ''' A cursor dragged or clicked on the chart moves, so the marker readouts follow it while the
+    ''' markers are active.
+    ''' </summary>
+    Private Sub chartXY_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        If bCursorActive = True And e.Button = System.Windows.Forms.MouseButtons.Left Then UpdateMarkerPanel()
+    End Sub
+
+    Private Sub chart_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        If bCursorActive = True Then UpdateMarkerPanel()
+    End Sub
+
     Private Sub ChartStatus()
 
     End Sub

@@ -104,22 +104,22 @@ Partial Public Class ORA
         ' Freq and Phase share one plot routine, and FreqTimeDif and FreqVScope share another. A
         ' measurement not listed draws nothing.
         Select Case Measurement  'which measurement type are we plotting
-            Case Measurements.PulseAmp 'extreme zoom in time, relative power units, arbitrary units
+            Case Measurements.VoltsVersusTime 'extreme zoom in time, relative power units, arbitrary units
                 PlotVoltsVsTime()
 
-            Case Measurements.Freq
+            Case Measurements.FrequencyVersusTime
                 PlotFreqVsTime()
 
-            Case Measurements.Phase
+            Case Measurements.PhaseVersusTime
                 PlotFreqVsTime()
 
-            Case Measurements.Pwr
+            Case Measurements.PowerVersusTime
                 PlotPwrVsTime()
 
-            Case Measurements.FreqTimeDif
+            Case Measurements.DifferentialFrequency
                 PlotFreqVsTimeDiff()
 
-            Case Measurements.FreqVScope
+            Case Measurements.DifferentialPhase
                 PlotFreqVsTimeDiff()
 
         End Select

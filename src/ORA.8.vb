@@ -196,7 +196,6 @@ Partial Public Class ORA
 
 
             'FOR CH B VMARKERS
-            Dim dvchay As Double
             Dim dvchayb As Double
             dvchay = NMathFunctions.Abs(dVMaxY - dVMinY)
             dvchayb = NMathFunctions.Abs(dVChdY - dVChcY)
@@ -230,21 +229,21 @@ Partial Public Class ORA
             ' text as it was. For power, each marker is an absolute dBm level, while the delta
             ' between two dBm levels is a ratio in dB.
             Select Case Measurement
-                Case Measurements.Amplitude
+                Case Measurements.VoltsVersusTime
                     VMkrDYB.Text = sdYb + "V"
                     VMkr2Yb.Text = sY2b + "V"
                     VMkr1Yb.Text = sY1b + "V"
                     VMkrYDelta.Text = sdY + "V"
                     VMkr2Y.Text = sY2 + "V"
                     VMkr1Y.Text = sY1 + "V"
-                Case Measurements.Phase
+                Case Measurements.PhaseVersusTime
                     VMkrDYB.Text = sdYb + "deg"
                     VMkr2Yb.Text = sY2b + "deg"
                     VMkr1Yb.Text = sY1b + "deg"
                     VMkrYDelta.Text = sdY + "deg"
                     VMkr2Y.Text = sY2 + "deg"
                     VMkr1Y.Text = sY1 + "deg"
-                Case Measurements.Power
+                Case Measurements.PowerVersusTime
                     VMkrDYB.Text = sdYb + "dB"
                     VMkr2Yb.Text = sY2b + "dBm"
                     VMkr1Yb.Text = sY1b + "dBm"
@@ -328,7 +327,6 @@ Partial Public Class ORA
 
 
         'FOR CH B VMARKERS
-        Dim dvchay As Double
         Dim dvchayb As Double
         dvchay = NMathFunctions.Abs(dVMaxY - dVMinY)
         dvchayb = NMathFunctions.Abs(dVChdY - dVChcY)
@@ -523,7 +521,7 @@ Partial Public Class ORA
         chart = New Arction.LightningChartUltimate.LightningChartUltimate
         AddHandler chart.Click, AddressOf chart_Click
         AddHandler chart.MouseCaptureChanged, AddressOf chartXY_MouseCaptureChanged
-        AddHandler chart.ChartError, AddressOf Chart_Error
+        AddHandler chart.ChartError, AddressOf ChartErrorHandler
         AddHandler chart.MouseMove, AddressOf chartXY_MouseMove
         AddHandler chart.MouseClick, AddressOf chart_MouseClick
 
@@ -644,13 +642,13 @@ Partial Public Class ORA
         ' The per-division labels are refreshed for the current measurement. Measurements not
         ' listed leave the labels unchanged.
         Select Case Measurement
-            Case Measurements.Amplitude
+            Case Measurements.VoltsVersusTime
                 ScaleZoomA()
             Case Measurements.FrequencyVersusTime
                 ScaleZoomFT()
-            Case Measurements.Phase
+            Case Measurements.PhaseVersusTime
                 ScaleZoomPT()
-            Case Measurements.Power
+            Case Measurements.PowerVersusTime
                 ScaleZoomPwrT()
             Case Measurements.PhaseVersusTime
                 ScaleZoomFT()

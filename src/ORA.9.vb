@@ -9,9 +9,9 @@ Partial Public Class ORA
         Dim iTemp As Integer
 
         Select Case IMain.eDataInputSource
-            Case DataInputSource.ExternalHWInput
+            Case DataInputSource.Hardware
                 SourceLabel.Text = "Data Source: HW"
-            Case DataInputSource.Recorded
+            Case DataInputSource.Recording
                 SourceLabel.Text = "Data Source: Rec"
             Case DataInputSource.Simulated
                 ' In simulation mode the rest of the status refresh is skipped, so none of the
@@ -178,7 +178,7 @@ Partial Public Class ORA
         Select Case IMain.eMeasurementType
             ' Both CW segment analysis types plot only the difference series. All channel and
             ' detector series are hidden.
-            Case Measurements.CWSegmentAnalysis
+            Case Measurements.DifferentialFrequency
                 ' Turn off the plotting
                 chart.BeginUpdate()
                 ls1.Visible = False
@@ -190,7 +190,7 @@ Partial Public Class ORA
                 lsdiff.Visible = True
 
                 chart.EndUpdate()
-            Case Measurements.CWSegmentAnalysisComp
+            Case Measurements.DifferentialPhase
                 ' Turn off the plotting
                 chart.BeginUpdate()
                 ls1.Visible = False
@@ -259,7 +259,7 @@ Partial Public Class ORA
         'Updates GUI after Acquisition and "Status Info" Recall
 
         Select Case IMain.eOperatingMode
-            Case OperatingModes.DeepCapture
+            Case OperatingModes.CaptureDisplay
                 ' bHoldModeChange is True only during the synchronous CheckedChanged event raised
                 ' by this assignment. The same bracket is used in every mode below.
                 bHoldModeChange = True
@@ -297,7 +297,7 @@ Partial Public Class ORA
                 End Try
                 FreqTimeBox.Visible = False
 
-            Case OperatingModes.Streaming
+            Case OperatingModes.CaptureToFile
                 bHoldModeChange = True
                 StreamBtn.Checked = True
                 bHoldModeChange = False
@@ -326,7 +326,7 @@ Partial Public Class ORA
                     Call CaptureToFileModeRemote()
                 End If
 
-            Case OperatingModes.Continuous
+            Case OperatingModes.ContinuousSweep
                 bHoldModeChange = True
                 ContDisplay.Checked = True
                 bHoldModeChange = False
@@ -344,7 +344,7 @@ Partial Public Class ORA
 
                 FreqTimeBox.Visible = False
 
-            Case OperatingModes.Single
+            Case OperatingModes.SingleSweep
                 bHoldModeChange = True
                 SingDisplay.Checked = True
                 bHoldModeChange = False
@@ -554,13 +554,13 @@ Partial Public Class ORA
             Case Measurements.PhaseVersusTime
                 ScaleZoomPT()
 
-            Case Measurements.SignalPower
+            Case Measurements.PowerVersusTime
                 ScaleZoomPwrT()
 
-            Case Measurements.CWSegmentAnalysis
+            Case Measurements.DifferentialFrequency
                 ScaleZoomFT()
 
-            Case Measurements.CWSegmentAnalysisComp
+            Case Measurements.DifferentialPhase
                 ScaleZoomPT()
         End Select
 

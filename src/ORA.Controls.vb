@@ -60,21 +60,21 @@ Partial Public Class ORA
         End If
         sUnits = sBaseUnitsY
         Select Case Measurement
-            Case Measurements.Frequency
+            Case Measurements.VoltsVersusTime
                 FreqMult = 1.0
-            Case Measurements.PowerDbm
+            Case Measurements.PowerVersusTime
                 FreqMult = 1.0
                 sUnits = "dB"
-            Case Measurements.SpectrumLevels     'freq unit same, only unit change
+            Case Measurements.FrequencyVersusTime     'freq unit same, only unit change
                 FreqMult = 0.000001
                 ' Rounds to the nearest thousandth, e.g. 0.0237 becomes 0.024.
                 YperDiv = Format((YperDiv * 1000), "#0") / 1000
                 sUnits = "Hz"
-            Case Measurements.ExternalFreq
+            Case Measurements.PhaseVersusTime
                 FreqMult = 1.0
-            Case Measurements.Impedance
+            Case Measurements.DifferentialFrequency
                 FreqMult = 1.0
-            Case Measurements.VoltageinChannelUnits
+            Case Measurements.DifferentialPhase
                 FreqMult = 1.0
         End Select
         ' Markers keep the base Y unit even when the label switches to dB or Hz.
