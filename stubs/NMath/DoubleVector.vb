@@ -6,6 +6,11 @@ Namespace CenterSpace.NMath.Core
 
         Private ReadOnly data As Double()
 
+        ' An empty vector.
+        Public Sub New()
+            data = New Double() {}
+        End Sub
+
         ' Copies the values, so later changes to the caller's array do not reach the vector.
         Public Sub New(ByVal values As Double())
             data = CType(values.Clone(), Double())
