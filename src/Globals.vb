@@ -20,7 +20,7 @@ Module Globals
     Public bModeLan As Boolean = False
 
     'chart file paths
-    Public sPathMain As String = AppDomain.CurrentDomain.BaseDirectory
+    Public sPathMain As String = IO.Path.GetDirectoryName(Reflection.Assembly.GetExecutingAssembly().Location) & "\"
     ''' <summary>
     ''' The derived paths below are built from the starting values of sPathMain and sPathUser.
     ''' Assigning either one later does not update sPathStates, sPathRecordings or the others, so
