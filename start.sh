@@ -14,5 +14,5 @@ export MONO_IOMAP=all
 if [ -n "${DISPLAY:-}" ]; then
   mono OscopeRADARAnalyzer.exe
 else
-  xvfb-run -a -s "-screen 0 1400x1000x24" mono OscopeRADARAnalyzer.exe
+  xvfb-run -a -s "-screen 0 1920x1200x24" mono OscopeRADARAnalyzer.exe
 fi

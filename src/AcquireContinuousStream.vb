@@ -665,8 +665,7 @@ Public Class AcquireContinuousStream
         End Try
     End Sub
     ''' <summary>
-    ''' Output goes to OSA_Capture_Chan plus the channel number under s_StreamPath, even when
-    ''' ManConvertFiles took the segments from ConvFilePath.
+    ''' Output goes to OSA_Capture_Chan plus the channel number under s_StreamPath.
     ''' </summary>
     Public Sub SDFFileWrite(ByVal channel As Integer, ByVal FileList() As String, ByVal FullFileSamples As Integer)
         Dim MyFolder As String = Me.s_StreamPath
@@ -902,6 +901,7 @@ Public Class AcquireContinuousStream
         Dim SamplesRF4 As Integer
         Dim fsi As System.IO.FileInfo
         FilePath = MyFolder
+        s_StreamPath = MyFolder                  'SDFFileWrite writes the SDF files beside the segments
         System.IO.Directory.SetCurrentDirectory(MyFolder)
         dirFileCount = System.IO.Directory.GetFiles(FilePath).Length
         If dirFileCount = 0 Then

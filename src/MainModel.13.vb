@@ -90,6 +90,7 @@ Partial Public Class MainModel
             Dim maxIndex As Integer
 
             NumRFRecFiles = System.IO.Directory.GetFiles(DirFilePath)
+            Array.Sort(NumRFRecFiles)
 
             maxIndex = NumRFRecFiles.Length
 
@@ -175,7 +176,7 @@ Partial Public Class MainModel
 
                 ' The RF channel comes from the fifth character (index 4) of the first DT1 file
                 ' name after the last backslash. For example, "DT1_3..." gives channel 3.
-                StringSCR = DigitalFilesToBeProcessed(0).Split("\")
+                StringSCR = DigitalFilesToBeProcessed(0).Split("\"c, "/"c)
                 SampChR = StringSCR(StringSCR.Length - 1)
                 RFChanNumber = SampChR.Substring(4, 1)
                 AvailableRFChan = CInt(RFChanNumber)
@@ -184,7 +185,7 @@ Partial Public Class MainModel
 
             If HaveMultiDT2 Then
 
-                StringSCR = DT2FilesToBeProcessed(0).Split("\")
+                StringSCR = DT2FilesToBeProcessed(0).Split("\"c, "/"c)
                 SampChD = StringSCR(StringSCR.Length - 1)
                 DetChanNumber = SampChD.Substring(4, 1)
                 AvailDETChan = CInt(DetChanNumber)

@@ -85,6 +85,13 @@ Partial Public Class MainModel
     ''' </summary>
     Public Sub RunMultipleAcquisitionsCapture()
         bMultAcq = True
+        nbrSegments = i_nbrSegments
+        oSC.WriteString("*CLS")
+        oSC.IO.Clear()
+        oSC.WriteString(":ACQuire:MODE SEGMented")
+        oSC.WriteString(":ACQuire:SEGMented:COUNt " & CStr(i_nbrSegments))
+        oSC.WriteString(":ACQuire:SEGMented:INDex 1")
+        oSC.WriteString(":ACQuire:SEGMented:TTAG ON")
         Dim j As Integer
         For j = 0 To FTAverages
             Try

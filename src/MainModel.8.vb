@@ -319,12 +319,9 @@ Partial Public Class MainModel
                             Dim PTAvg2(0) As Double
 
                             CalculateFTTraceAverage(Globals.FTAverageData2, FTAvg2)
-                            ' Detector 2 writes the same wfmFTAvgFinal and wfmPTAvgFinal globals
-                            ' as detector 1. With both detectors shown, these hold detector 2's
-                            ' averages after the pass.
-                            Globals.wfmFTAvgFinal = New DoubleVector(FTAvg2)
+                            Globals.wfmFTAvgFinal2 = New DoubleVector(FTAvg2)
                             CalculateFTTraceAverage(Globals.PTAverageData2, PTAvg2)
-                            Globals.wfmPTAvgFinal = New DoubleVector(PTAvg2)
+                            Globals.wfmPTAvgFinal2 = New DoubleVector(PTAvg2)
 
                             If Globals.Measurement = Measurements.FrequencyVersusTime Then
                                 d_FT2DataX = DetDataX

@@ -912,7 +912,7 @@ Partial Public Class MainModel : Implements IMainModel
             k = 0
             'Store array data of times'
 
-            ReDim SubTimeAry(TimeAry.Item(x).length - 1)
+            ReDim SubTimeAry(TimeAry.Item(x).length - 2)
             ' Spacing between consecutive crossings of this pulse.
             For y = 0 To (TimeAry.Item(x).Length - 2)
 

@@ -387,6 +387,7 @@ Partial Public Class ORA
         ' × 1e-9 = 1 µs window, and the frequency becomes 1/1e-9 = 1 GSa/s.
         NewTimeSpan = samplePointsSet * myTimeSet.SRateSet
         If NewTimeSpan > 0.00000003 Then
+          SRateIndex = myTimeSet.RtnIndex
           ' CW capture skips the display point limit.
           If OperatingMode = OperatingModes.CWCapture Then
             iMultiSegmentCaptureFactor = 1
@@ -443,7 +444,7 @@ Partial Public Class ORA
 
 #Region "Scale Control: Volts and Time"
 
-  Private Sub YAxisUp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+  Private Sub YAxisUp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles YAxisUp.Click
     If bPerDivisionControl Then
       ScaleZoomVoltRndUpY()
     Else
@@ -451,7 +452,7 @@ Partial Public Class ORA
     End If
   End Sub
 
-  Private Sub YAxisDown_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+  Private Sub YAxisDown_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles YAxisDown.Click
     If bPerDivisionControl Then
       ScaleZoomVoltRndDnY()
     Else
@@ -463,7 +464,7 @@ Partial Public Class ORA
   ''' Sets the Y scale per division over 10 divisions, keeping the current centre. For example,
   ''' -1..1 gives 0.2 per division and centre 0. Entering 0.5 gives -2.5..2.5.
   ''' </summary>
-  Private Sub YPerDivA_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+  Private Sub YPerDivA_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles YPerDivA.LinkClicked
     Dim YperDiv As Double
     Dim ResponseVal As String
     Dim YCenterVal As Double 'Retrieve from Y-Axis Maximum and Minimum Values
@@ -512,7 +513,7 @@ Partial Public Class ORA
   ''' <summary>
   ''' Sets time per division over 10 divisions. Only Maximum moves; Minimum stays fixed.
   ''' </summary>
-  Private Sub XPerDivA_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+  Private Sub XPerDivA_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles XPerDivA.LinkClicked
     Dim XperDiv As Double
     Dim ResponseVal As String
     Dim DataDivBy As Double
@@ -544,7 +545,7 @@ Partial Public Class ORA
 
   End Sub
 
-  Private Sub ScaleRndVoltsUpBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+  Private Sub ScaleRndVoltsUpBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ScaleRndVoltsUpBtn.Click
     If bPerDivisionControl Then
       ScaleZoomVoltRndUp()
     Else
@@ -553,7 +554,7 @@ Partial Public Class ORA
 
   End Sub
 
-  Private Sub ScaleRndVoltsDnBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+  Private Sub ScaleRndVoltsDnBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ScaleRndVoltsDnBtn.Click
     If bPerDivisionControl Then
       ScaleZoomVoltRndDn()
     Else

@@ -399,12 +399,12 @@ Partial Public Class ORA
         End If
     End Sub
     Private Sub ConfirmYToolStripMenuItem_Click(ByVal sender As System.Object,
-                                            ByVal e As System.EventArgs)
+                                            ByVal e As System.EventArgs) Handles ConfirmYToolStripMenuItem.Click
         IMain.ExitApplication()
     End Sub
 
     Private Sub PrintScreenToolStripMenuItem_Click(ByVal sender As System.Object,
-                                               ByVal e As System.EventArgs)
+                                               ByVal e As System.EventArgs) Handles PrintScreenToolStripMenuItem.Click
         SaveScreen()
     End Sub
     ''' <summary>
@@ -528,7 +528,7 @@ Partial Public Class ORA
         Try
             Dim bmp As New Bitmap(BMPFullPath)
             Dim SavePath As String = IO.Path.GetDirectoryName(BMPFullPath)
-            SavePath = SavePath & "\" & IO.Path.GetFileNameWithoutExtension(BMPFullPath)
+            SavePath = SavePath & IO.Path.DirectorySeparatorChar & IO.Path.GetFileNameWithoutExtension(BMPFullPath)
             ' The extension comes from imgFormat.ToString, e.g. ImageFormat.Png gives "Png" and
             ' ImageFormat.Jpeg gives "Jpeg", not the three letters typed in the dialog.
             SavePath = SavePath & "." & imgFormat.ToString

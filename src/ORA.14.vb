@@ -333,21 +333,21 @@ Partial Public Class ORA
     End Sub
 
 
-    Private Sub StartToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub StartToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StartToolStripMenuItem.Click
         ' Start is only issued when not already running; focus then moves to Stop.
         If Status <> StatusValues.Running Then IMain.StartAcquisition()
         StopBtn.Select()
 
     End Sub
 
-    Private Sub StopToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub StopToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StopToolStripMenuItem.Click
         ' Stop is only issued when the status is not Idle.
         If Status <> StatusValues.Idle Then IMain.StopAcquisition()
     End Sub
-    Private Sub HWInputSelectToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub HWInputSelectToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HWInputSelectToolStripMenuItem.Click
         EnableHWInput()
     End Sub
-    Private Sub LocalToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub LocalToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LocalToolStripMenuItem.Click
         SetLocalMode()
     End Sub
     Private Sub SetLocalMode()
@@ -377,21 +377,21 @@ Partial Public Class ORA
         StartBtn.Enabled = False
     End Sub
 
-    Private Sub ExtClkMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ExtClkMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExtClkMenu.Click
         IMain.SetReferenceExternal()
     End Sub
-    Private Sub InternalToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub InternalToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles InternalToolStripMenuItem.Click
         IMain.SetReferenceInternal()
     End Sub
     Private Sub ShowSystemInformationToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
     End Sub
-    Private Sub AboutAgilentPulseAnalyzerToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub AboutAgilentPulseAnalyzerToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AboutAgilentPulseAnalyzerToolStripMenuItem.Click
         Dim AboutForm As New HelpAboutForm
         AboutForm.myVer = "02.01.0058"
         AboutForm.ShowDialog()
     End Sub
-    Private Sub HelpOnRFPulseAnalyzerToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub HelpOnRFPulseAnalyzerToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HelpOnRFPulseAnalyzerToolStripMenuItem.Click
         Try
             ' The PDF opens in the shell's default viewer; a missing file or missing viewer shows
             ' the message box.
@@ -403,8 +403,8 @@ Partial Public Class ORA
     End Sub
 
 
-    Private Sub ADCParameterCalculatorToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-
+    Private Sub ADCParameterCalculatorToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ADCParameterCalculatorToolStripMenuItem.Click
+        TCalculator.Show()
     End Sub
 
 
@@ -540,7 +540,7 @@ Partial Public Class ORA
         End Try
     End Sub
 
-    Private Sub RF1AverageToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub RF1AverageToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RF1AverageToolStripMenuItem.Click
         Try
             If wfmPTAvg.Length > 1 Then
                 FormattedSave(1, FormattedResults.PhaseVsTimeAveraged, wfmPTAvg.Length, "DT1 Averaged Phase vs Time with, " & FTAverages & " , Averages")
@@ -552,7 +552,7 @@ Partial Public Class ORA
         End Try
     End Sub
 
-    Private Sub RF2AverageToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub RF2AverageToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RF2AverageToolStripMenuItem1.Click
         Try
             If wfmPTAvg2.Length > 1 Then
                 FormattedSave(2, FormattedResults.PhaseVsTimeAveraged, wfmPTAvg2.Length, "DT2 Averaged Phase vs Time with, " & FTAverages & " , Averages")

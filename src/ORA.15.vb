@@ -46,7 +46,7 @@ Partial Public Class ORA
       IMain.iPulseToUseForAverage = Convert.ToInt32(PulseSetForFreq.Value)
    End Sub
 
-   Private Sub FreezeScale_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+   Private Sub FreezeScale_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FreezeScale.CheckedChanged
       If bHoldExecute Then Exit Sub
       If FreezeScale.Checked Then IMain.bFreezeAutoscaling = True Else IMain.bFreezeAutoscaling = False
    End Sub

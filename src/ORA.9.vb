@@ -330,7 +330,6 @@ Partial Public Class ORA
                 bHoldModeChange = True
                 ContDisplay.Checked = True
                 bHoldModeChange = False
-                bContinuousSweep = True
                 Label6.Text = "#Points:"
                 DisplaySelect.Visible = True
                 FreqTimeBox.Visible = True

@@ -142,6 +142,7 @@ Partial Class ORA
         Me.SegmentBox = New System.Windows.Forms.TextBox()
         Me.CWProgress = New System.Windows.Forms.ProgressBar()
         Me.TimeGroup = New System.Windows.Forms.GroupBox()
+        Me.XAxisPanel = New System.Windows.Forms.Panel()
         Me.TimeWindVal = New System.Windows.Forms.NumericUpDown()
         Me.TimeSetTerm = New System.Windows.Forms.ComboBox()
         Me.ManSetBtn = New System.Windows.Forms.Button()
@@ -1213,6 +1214,20 @@ Partial Class ORA
         Me.CWProgress.TabIndex = 25
         Me.CWProgress.Visible = False
         '
+        'XAxisPanel
+        '
+        Me.XAxisPanel.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.XAxisPanel.Controls.Add(Me.Label22)
+        Me.XAxisPanel.Controls.Add(Me.XPerDivA)
+        Me.XAxisPanel.Controls.Add(Me.ShapeLed8)
+        Me.XAxisPanel.Controls.Add(Me.ScaleRndVoltsDnBtn)
+        Me.XAxisPanel.Controls.Add(Me.ShapeLed7)
+        Me.XAxisPanel.Controls.Add(Me.ScaleRndVoltsUpBtn)
+        Me.XAxisPanel.Location = New System.Drawing.Point(1150, 448)
+        Me.XAxisPanel.Name = "XAxisPanel"
+        Me.XAxisPanel.Size = New System.Drawing.Size(95, 63)
+        Me.XAxisPanel.TabIndex = 37
+        '
         'TimeGroup
         '
         Me.TimeGroup.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
@@ -1226,12 +1241,6 @@ Partial Class ORA
         Me.TimeGroup.Controls.Add(Me.SampFreqBox)
         Me.TimeGroup.Controls.Add(Me.Label6)
         Me.TimeGroup.Controls.Add(Me.sPoints)
-        Me.TimeGroup.Controls.Add(Me.Label22)
-        Me.TimeGroup.Controls.Add(Me.XPerDivA)
-        Me.TimeGroup.Controls.Add(Me.ShapeLed8)
-        Me.TimeGroup.Controls.Add(Me.ScaleRndVoltsDnBtn)
-        Me.TimeGroup.Controls.Add(Me.ShapeLed7)
-        Me.TimeGroup.Controls.Add(Me.ScaleRndVoltsUpBtn)
         Me.TimeGroup.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.TimeGroup.Location = New System.Drawing.Point(1004, 368)
         Me.TimeGroup.Name = "TimeGroup"
@@ -1336,7 +1345,8 @@ Partial Class ORA
         'Label22
         '
         Me.Label22.AutoSize = True
-        Me.Label22.Location = New System.Drawing.Point(146, 80)
+        Me.Label22.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label22.Location = New System.Drawing.Point(0, 0)
         Me.Label22.Name = "Label22"
         Me.Label22.Size = New System.Drawing.Size(81, 13)
         Me.Label22.TabIndex = 37
@@ -1346,7 +1356,7 @@ Partial Class ORA
         '
         Me.XPerDivA.AutoSize = True
         Me.XPerDivA.Font = New System.Drawing.Font("Microsoft Sans Serif", 10.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.XPerDivA.Location = New System.Drawing.Point(150, 96)
+        Me.XPerDivA.Location = New System.Drawing.Point(4, 16)
         Me.XPerDivA.Name = "XPerDivA"
         Me.XPerDivA.Size = New System.Drawing.Size(0, 17)
         Me.XPerDivA.TabIndex = 38
@@ -1356,7 +1366,7 @@ Partial Class ORA
         '
         Me.ShapeLed8.Bevel.Style = NineRays.Win.Widgets.BevelStyle.None
         Me.ShapeLed8.InactiveLedColor = System.Drawing.Color.Black
-        Me.ShapeLed8.Location = New System.Drawing.Point(159, 122)
+        Me.ShapeLed8.Location = New System.Drawing.Point(13, 42)
         Me.ShapeLed8.Name = "ShapeLed8"
         Me.ShapeLed8.Shape = NineRays.Win.Widgets.ShapeKinds.RightArrowHead
         Me.ShapeLed8.Size = New System.Drawing.Size(21, 17)
@@ -1366,7 +1376,7 @@ Partial Class ORA
         'ScaleRndVoltsDnBtn
         '
         Me.ScaleRndVoltsDnBtn.Font = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.ScaleRndVoltsDnBtn.Location = New System.Drawing.Point(150, 119)
+        Me.ScaleRndVoltsDnBtn.Location = New System.Drawing.Point(4, 39)
         Me.ScaleRndVoltsDnBtn.Name = "ScaleRndVoltsDnBtn"
         Me.ScaleRndVoltsDnBtn.Size = New System.Drawing.Size(40, 24)
         Me.ScaleRndVoltsDnBtn.TabIndex = 40
@@ -1376,7 +1386,7 @@ Partial Class ORA
         '
         Me.ShapeLed7.Bevel.Style = NineRays.Win.Widgets.BevelStyle.None
         Me.ShapeLed7.InactiveLedColor = System.Drawing.Color.Black
-        Me.ShapeLed7.Location = New System.Drawing.Point(206, 123)
+        Me.ShapeLed7.Location = New System.Drawing.Point(60, 43)
         Me.ShapeLed7.Name = "ShapeLed7"
         Me.ShapeLed7.Shape = NineRays.Win.Widgets.ShapeKinds.LeftArrowHead
         Me.ShapeLed7.Size = New System.Drawing.Size(21, 17)
@@ -1386,7 +1396,7 @@ Partial Class ORA
         'ScaleRndVoltsUpBtn
         '
         Me.ScaleRndVoltsUpBtn.Font = New System.Drawing.Font("Microsoft Sans Serif", 7.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.ScaleRndVoltsUpBtn.Location = New System.Drawing.Point(196, 119)
+        Me.ScaleRndVoltsUpBtn.Location = New System.Drawing.Point(50, 39)
         Me.ScaleRndVoltsUpBtn.Name = "ScaleRndVoltsUpBtn"
         Me.ScaleRndVoltsUpBtn.Size = New System.Drawing.Size(41, 24)
         Me.ScaleRndVoltsUpBtn.TabIndex = 42
@@ -2148,7 +2158,6 @@ Partial Class ORA
         '
         'CursorTimer
         '
-        Me.CursorTimer.Enabled = True
         Me.CursorTimer.Interval = 250
         '
         'PlotTimer
@@ -2176,6 +2185,7 @@ Partial Class ORA
         Me.Controls.Add(Me.MainGroup)
         Me.Controls.Add(Me.SettingsBtn)
         Me.Controls.Add(Me.AcqGroup)
+        Me.Controls.Add(Me.XAxisPanel)
         Me.Controls.Add(Me.TimeGroup)
         Me.Controls.Add(Me.FreqTimeBox)
         Me.Controls.Add(Me.MkrPanel)
@@ -2227,6 +2237,7 @@ Partial Class ORA
     End Sub
 
     Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+    Friend WithEvents XAxisPanel As System.Windows.Forms.Panel
     Friend WithEvents FileToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents RecallToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents StateToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem

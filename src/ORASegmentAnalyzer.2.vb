@@ -51,8 +51,8 @@ Partial Public Class ORASegmentAnalyzer
 
         oPulseCompare = New PulseCompare
         AddHandler oPulseCompare.GeneratePlot, AddressOf RetrievePlotComparisonData
-        ' The channel and counts are copied once at load, so later changes to the radio buttons or
-        ' counts do not reach these objects.
+        ' The channel and counts copied here are those at load; ComparePlot and LocalPlot copy
+        ' them again each time they show these windows.
         If CH1Button.Checked = True Then
             oPulseCompare.iChannel = 1
         Else
@@ -90,12 +90,12 @@ Partial Public Class ORASegmentAnalyzer
         Control.CheckForIllegalCrossThreadCalls = False
 
         Try
-            ' If the stored start folder cannot be used, C:\ becomes both the current directory
-            ' and the dialog's starting folder.
+            ' If the stored start folder cannot be used, the root folder (\) becomes both the
+            ' current directory and the dialog's starting folder.
             Directory.SetCurrentDirectory(DirectoryFirst)
             FolderBrowserDialogProcess.SelectedPath = DirectoryFirst
         Catch ex As Exception
-            DirectoryFirst = "C:\"
+            DirectoryFirst = "\"
             Directory.SetCurrentDirectory(DirectoryFirst)
             FolderBrowserDialogProcess.SelectedPath = DirectoryFirst
         End Try
@@ -417,9 +417,14 @@ Partial Public Class ORASegmentAnalyzer
 
     Private Sub oBWManConvert_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles oBWManConvert.DoWork
 
-        ' DoWork runs on a thread-pool thread, not the UI thread.
-        Call ProcessFiles()
+        ' DoWork runs on a thread-pool thread, not the UI thread. ProcessFiles writes to the form's
+        ' controls, so it is handed to the UI thread through ProgressChanged.
+        oBWManConvert.ReportProgress(0)
 
+    End Sub
+
+    Private Sub oBWManConvert_ProgressChanged(ByVal sender As System.Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles oBWManConvert.ProgressChanged
+        Call ProcessFiles()
     End Sub
 
 End Class

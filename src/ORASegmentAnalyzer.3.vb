@@ -281,9 +281,6 @@ Partial Public Class ORASegmentAnalyzer
                     subFNo = 0
                     OverallBarSet = i
                     OverallBarUpdate()
-                    ' ReadFileData writes Chan back as 1 by reference, so Chan must be set to 2
-                    ' again inside the loop before every call. Otherwise every file after the
-                    ' first would be read from RFAData and DETAData.
                     Chan = 2
                     ChanDet = 4
                     ReadFileData(i, Chan, ChanDet, SegNum1, DetSegNum, RFDataNumSamples, _
@@ -319,7 +316,7 @@ Partial Public Class ORASegmentAnalyzer
                             PreviousPulseStartTime = PulseGlobal.StartTime
                         End If
 
-                        CalculatePulseFrequency(2, SegPulseStart1(j), SegPulseEnd1(j), RFSampleInterval, SegPulseFrequencyEnd, SegPulseFreqStart, sFrequencyEnd)
+                        CalculatePulseFrequency(2, SegPulseStartRF1(j), SegPulseEndRF1(j), RFSampleInterval, SegPulseFrequencyEnd, SegPulseFreqStart, sFrequencyEnd)
                         PulseGlobal.FrequencyStart = SegPulseFrequencyEnd
                         PulseGlobal.FrequencyEnd = sFrequencyEnd
                         PulseGlobal.FrequencyMean = SegPulseFreqStart
@@ -481,9 +478,7 @@ Partial Public Class ORASegmentAnalyzer
                 TimeTagVal = rdr.ReadDouble
                 NoOfSamples = rdr.ReadInt32()
                 numSamples = NoOfSamples
-                ' Chan is written back as 1 in this branch too, which is why the caller sets Chan
-                ' = 2 before each call.
-                Chan = 1
+                Chan = 2
                 Seg = LoopCount + 1
                 sampTimeVal = SampTime 'used in file read and written to text file
                 XOrig = XOffset1

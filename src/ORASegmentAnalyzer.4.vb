@@ -503,9 +503,11 @@ Partial Public Class ORASegmentAnalyzer
         BoxResult(LoopCtr, MeasSelectBox3.SelectedIndex, tmpPulseList, resultRowBox3Text)
         BoxResult(LoopCtr, MeasSelectBox4.SelectedIndex, tmpPulseList, resultRowBox4Text)
         BoxResult(LoopCtr, MeasSelectBox5.SelectedIndex, tmpPulseList, resultRowBox5Text)
-        ResBox0.AppendText(LoopCtr + 1 & Chr(13))
-        Res1Box.AppendText(resultRowBox1Text) : Res2Box.AppendText(resultRowBox2Text) : Res3Box.AppendText(resultRowBox3Text)
-        Res4Box.AppendText(resultRowBox4Text) : Res5Box.AppendText(resultRowBox5Text)
+        ' Each row ends in CR LF (BoxResult's text ends in CR), which every text box shows as a line
+        ' break.
+        ResBox0.AppendText(LoopCtr + 1 & vbCrLf)
+        Res1Box.AppendText(resultRowBox1Text & vbLf) : Res2Box.AppendText(resultRowBox2Text & vbLf) : Res3Box.AppendText(resultRowBox3Text & vbLf)
+        Res4Box.AppendText(resultRowBox4Text & vbLf) : Res5Box.AppendText(resultRowBox5Text & vbLf)
       Next LoopCtr
       System.Threading.Thread.Sleep(500)
     Catch exceptMsg

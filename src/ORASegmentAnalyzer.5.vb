@@ -263,7 +263,7 @@ Partial Public Class ORASegmentAnalyzer
             Dim newName As String
             ' Specify your new path below.
             newName = System.IO.Path.GetDirectoryName(BMPFullPath)
-            newName &= "\" & System.IO.Path.GetFileNameWithoutExtension(BMPFullPath)
+            newName &= System.IO.Path.DirectorySeparatorChar & System.IO.Path.GetFileNameWithoutExtension(BMPFullPath)
             ' The new extension comes from imgFormat.ToString, such as "Png" or "Jpeg", not from
             ' the extension chosen in the dialog.
             newName &= "." & imgFormat.ToString

@@ -425,18 +425,18 @@ Partial Public Class ORASegmentAnalyzer
         If oPulsePlot.IsDisposed Then
             oPulsePlot = New PulseSelect
             AddHandler oPulsePlot.GeneratePlot, AddressOf PlotIndividualPulse
-
-            ' Channel and segment counts are set only when the window is created, so changing
-            ' CH1Button while it stays open does not reach it.
-            If CH1Button.Checked = True Then
-                oPulsePlot.iChannel = 1
-            Else
-                oPulsePlot.iChannel = 2
-            End If
-            oPulsePlot.iCount1 = subFileCnt1
-            oPulsePlot.iCount2 = subFileCnt2
-            oPulsePlot.InitializePlotForm()
         End If
+
+        ' Channel and segment counts are set each time the window is shown: the files are
+        ' processed after the form's Load has made the window.
+        If CH1Button.Checked = True Then
+            oPulsePlot.iChannel = 1
+        Else
+            oPulsePlot.iChannel = 2
+        End If
+        oPulsePlot.iCount1 = subFileCnt1
+        oPulsePlot.iCount2 = subFileCnt2
+        oPulsePlot.InitializePlotForm()
 
         oPulsePlot.Show()
         oPulsePlot.BringToFront()

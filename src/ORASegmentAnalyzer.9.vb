@@ -401,24 +401,24 @@ Partial Public Class ORASegmentAnalyzer
         Call ComparePlot()
     End Sub
     Private Sub ComparePlot()
-        ' The channel, file counts and initialisation are applied only when a new compare window
-        ' is made, so an existing window keeps the channel it was created with. oPulseCompare must
+        ' The channel, file counts and initialisation are applied each time the window is shown,
+        ' since the files are processed after the form's Load has made it. oPulseCompare must
         ' already exist.
         If oPulseCompare.IsDisposed = True Then
             oPulseCompare = New PulseCompare
             AddHandler oPulseCompare.GeneratePlot, AddressOf RetrievePlotComparisonData
-
-            If CH1Button.Checked = True Then
-                oPulseCompare.iChannel = 1
-            Else
-                oPulseCompare.iChannel = 2
-            End If
-
-            oPulseCompare.iCount1 = subFileCnt1
-            oPulseCompare.iCount2 = subFileCnt2
-            oPulseCompare.InitializePlotForm()
-
         End If
+
+        If CH1Button.Checked = True Then
+            oPulseCompare.iChannel = 1
+        Else
+            oPulseCompare.iChannel = 2
+        End If
+
+        oPulseCompare.iCount1 = subFileCnt1
+        oPulseCompare.iCount2 = subFileCnt2
+        oPulseCompare.InitializePlotForm()
+
         oPulseCompare.Show()
 
         oPulseCompare.BringToFront()

@@ -162,6 +162,10 @@ Partial Class ORASegmentAnalyzer
         Me.FilePathBox.TabIndex = 254
         Me.FilePathBox.Text = "C:Program Files\Agilent\Streaming Captures"
         '
+        'oBWManConvert
+        '
+        Me.oBWManConvert.WorkerReportsProgress = True
+        '
         'StatusDisplay
         '
         Me.StatusDisplay.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)

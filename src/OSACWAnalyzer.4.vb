@@ -408,7 +408,7 @@ Partial Public Class OSACWAnalyzer
             Dim Bmp As New Bitmap(BMPFullPath)
             Dim FileDirPath As String
             FileDirPath = Path.GetDirectoryName(BMPFullPath)
-            FileDirPath = FileDirPath + "\" + Path.GetFileNameWithoutExtension(BMPFullPath)
+            FileDirPath = FileDirPath + Path.DirectorySeparatorChar + Path.GetFileNameWithoutExtension(BMPFullPath)
             ' The output extension comes from the format's name, for example Png gives "name.Png".
             FileDirPath = FileDirPath + "." + imgFormat.ToString
             Bmp.Save(FileDirPath, imgFormat)

@@ -778,7 +778,7 @@ Partial Public Class OSACWAnalyzer
                 Case Sources.FrequencyDevMargin
                     CWDataSet(x) = oCW.dFreqDeviationMargin
                 Case Sources.Modulation
-                    CWDataSet(x) = CType(oCW.eFreqModulation.ToString, Double)
+                    CWDataSet(x) = CType(oCW.eFreqModulation, Double)
             End Select
 
 

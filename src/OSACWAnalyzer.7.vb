@@ -182,6 +182,7 @@ Partial Public Class OSACWAnalyzer
     Private Sub OSACWAnalyzer_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' The timer is stopped first so Tick no longer writes into controls of a closing form.
         Timer1.Enabled = False
+        RemoveHandler IMain.UpdateCWAnalysisParameters, AddressOf UpdateParameterInformation
         ' One Try covers both plots, so an exception from myPlot1 also skips myplot2. Plots that
         ' are already hidden are not disposed.
         Try

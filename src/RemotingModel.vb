@@ -807,8 +807,8 @@ Public Class RemotingModel
             iCWChannel = channel
             iCWReadParameter = readparameter
             iCWFilterParameter = 0
-            dCWLowerBound = index - 1
-            dCWUpperBound = index + 1
+            dCWLowerBound = index
+            dCWUpperBound = index
             iCWOpCode = CWOpCodeDefinitions.eBETWEEN
             RunCWAnalysisDisplay()
 

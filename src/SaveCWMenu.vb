@@ -85,9 +85,10 @@ Public Class SaveCWMenu
             bFreqModulation = True
         End If
 
-        ' Hide rather than Close keeps this instance and its ticked boxes alive, so the caller can
-        ' read the flags and show the dialog again.
-        Me.Hide()
+        ' Ending the dialog with a result, rather than Close, keeps this instance and its ticked boxes
+        ' alive, so the caller can read the flags and show the dialog again. (Hide would leave the
+        ' other windows disabled under Mono.)
+        Me.DialogResult = Windows.Forms.DialogResult.OK
 
     End Sub
 

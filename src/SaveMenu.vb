@@ -50,9 +50,10 @@ Public Class SaveMenu
         If (RiseBox.Checked) Then bRiseTime = True
         If (FallBox.Checked) Then bFallTime = True
 
-        ' Hide keeps this instance alive, so the caller can still read the public flags after the
-        ' dialog closes.
-        Me.Hide()
+        ' Ending the dialog with a result keeps this instance alive, so the caller can still read the
+        ' public flags after the dialog closes. (Hide would leave the other windows disabled under
+        ' Mono.)
+        Me.DialogResult = Windows.Forms.DialogResult.OK
 
     End Sub
 End Class

@@ -188,22 +188,22 @@ Public Class SearchControls
 
             'Change Units based on parameter and available cases
             Case 0
-                Unit1E.Select()
+                Unit1E.Checked = True
 
             Case 1, 2, 3
-                Unit1A.Select()
+                Unit1A.Checked = True
 
             Case 4
-                Unit1E.Select()
+                Unit1E.Checked = True
 
             Case 5, 6, 7, 8, 9
-                Unit1C.Select()
+                Unit1C.Checked = True
 
             Case 10, 11, 12, 13
-                Unit1D.Select()
+                Unit1D.Checked = True
 
             Case 14, 15
-                Unit1B.Select()
+                Unit1B.Checked = True
 
         End Select
 
@@ -251,22 +251,22 @@ Public Class SearchControls
 
             'Change Units based on parameter and available cases
             Case 0
-                Unit2E.Select()
+                Unit2E.Checked = True
 
             Case 1, 2, 3
-                Unit2A.Select()
+                Unit2A.Checked = True
 
             Case 4
-                Unit2E.Select()
+                Unit2E.Checked = True
 
             Case 5, 6, 7, 8, 9
-                Unit2C.Select()
+                Unit2C.Checked = True
 
             Case 10, 11, 12, 13
-                Unit2D.Select()
+                Unit2D.Checked = True
 
             Case 14, 15
-                Unit2B.Select()
+                Unit2B.Checked = True
 
         End Select
 
@@ -313,22 +313,22 @@ Public Class SearchControls
 
             'Change Units based on parameter and available cases
             Case 0
-                Unit3E.Select()
+                Unit3E.Checked = True
 
             Case 1, 2, 3
-                Unit3A.Select()
+                Unit3A.Checked = True
 
             Case 4
-                Unit3E.Select()
+                Unit3E.Checked = True
 
             Case 5, 6, 7, 8, 9
-                Unit3C.Select()
+                Unit3C.Checked = True
 
             Case 10, 11, 12, 13
-                Unit3D.Select()
+                Unit3D.Checked = True
 
             Case 14, 15
-                Unit3B.Select()
+                Unit3B.Checked = True
 
         End Select
 

@@ -934,6 +934,7 @@ Public Class StreamingADC
     Public Sub ConvertVSAFiles()
 
         AddHandler myAcquireVSA.ADCErrorCont, AddressOf AcquireErrorHandler
+        AddHandler myAcquireVSA.VSAConverted, AddressOf ConvertComplete
         StatusInd.ActiveLedColor = Color.LimeGreen
         ManConvert.Enabled = False
         StrStatusDisplay.Text = "Converting Files"

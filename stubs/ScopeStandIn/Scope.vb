@@ -9,6 +9,9 @@
 ' two detectors, low-pass of |CHANn|) serve the detector recording as it was recorded, on the same
 ' time grid. Time 0 is the trigger: a normal acquisition holds ACQ:POIN samples at TIM:POS + i / SRAT
 ' in the recording's own time; in segmented mode segment k is triggered by pulse k of the recording.
+' In AUTO sweep an acquisition always completes; in triggered sweep (:TRIG:SWE TRIG) only when the
+' trigger source's recording crosses the trigger level on the trigger slope. Until then *OPC? gets
+' no reply and :ADER? reads 0, as on an instrument that waits for its trigger; :STOP ends the wait.
 Imports System.Globalization
 Imports System.Text
 
@@ -22,6 +25,8 @@ Friend Class Scope
     Private ReadOnly triggers As List(Of Double)
     Private ReadOnly settings As New Dictionary(Of String, String)
     Private acquisitionDone As Boolean
+    ''' <summary>An acquisition is waiting for a trigger that does not come.</summary>
+    Private waiting As Boolean
 
     ''' <param name="detector">Nothing when there is no detector recording: the detectors then read 0 V.</param>
     Public Sub New(rfRecording As Recording, detector As Recording)
@@ -69,7 +74,8 @@ Friend Class Scope
 
             Try
                 If query Then
-                    replies.Add(Answer(key, args))
+                    Dim answered As Byte() = Answer(key, args)
+                    If answered IsNot Nothing Then replies.Add(answered)
                 Else
                     Apply(key, args)
                 End If
@@ -121,6 +127,7 @@ Friend Class Scope
         settings("WAV:BYT") = "LSBF"
         settings("WAV:SEGM:ALL") = "0"
         acquisitionDone = False
+        waiting = False
     End Sub
 
     Private Sub Apply(key As String, args() As String)
@@ -128,8 +135,11 @@ Friend Class Scope
             Case "*RST"
                 Reset()
             Case "DIG", "SING"
-                ' The recording is there at once, so an acquisition completes as soon as it starts.
-                acquisitionDone = True
+                ' The recording is there at once, so an acquisition completes as soon as it triggers.
+                acquisitionDone = Triggered()
+                waiting = Not acquisitionDone
+            Case "STOP"
+                waiting = False
             Case "AUT"
                 ' AUTOSCALE
                 Autoscale()
@@ -160,6 +170,7 @@ Friend Class Scope
                 ' :OPTIONID?
                 reply = "STANDIN0000001"
             Case "*OPC"
+                If waiting Then Return Nothing
                 reply = "1"
             Case "ADER"
                 ' 1 once per completed acquisition, then 0 until the next one.
@@ -308,6 +319,22 @@ Friend Class Scope
             source = operand.Split(","c)(0)
         Next
         Return "CHAN1"
+    End Function
+
+    ''' <summary>
+    ''' Whether an acquisition triggers: always in AUTO sweep (and on a source other than a channel);
+    ''' in triggered sweep when the recording crosses the source's level on the edge slope.
+    ''' </summary>
+    Private Function Triggered() As Boolean
+        Dim source As String = settings("TRIG:EDGE:SOUR")
+        If settings("TRIG:SWE") = "AUTO" OrElse Not source.StartsWith("CHAN") Then Return True
+        Dim level As Double = Num("TRIG:LEV:" & source)
+        Dim rising As Boolean = settings("TRIG:EDGE:SLOP") <> "NEG"
+        For i As Integer = 1 To rf.Volts.Length - 1
+            Dim before As Double = rf.Volts(i - 1), after As Double = rf.Volts(i)
+            If If(rising, before < level AndAlso after >= level, before > level AndAlso after <= level) Then Return True
+        Next
+        Return False
     End Function
 
     ''' <summary>AUTOSCALE: each displayed channel's range is set so the recording's peak fills 80% of it.</summary>

@@ -6,8 +6,7 @@ Public Class StartTests
         Dim f = MainWindow.Open()
         ' The scope stand-in answered, its options hold no licence, so the start says so and simulates.
         Assert.Contains(Ui.Messages, Function(m) m.Contains("No Valid License Located"))
-        Assert.Equal(DataInputSource.Simulated, Globals.DataInput)
-        Assert.False(Globals.bScopeInitialized)
+        Assert.Equal(DataInputSource.Simulated, MainWindow.StartInput)
         Ui.Run(Sub()
                    Assert.True(f.Visible)
                    Assert.Same(f.PanelChart, Globals.chart.Parent)

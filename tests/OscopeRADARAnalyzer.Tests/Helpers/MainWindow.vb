@@ -14,6 +14,8 @@ Friend Module MainWindow
     Friend ScopePort As Integer
     Friend RemotePort As Integer
     Friend RunFolder As String
+    ''' <summary>Where the start left the data input: the model's choice after the licence check.</summary>
+    Friend StartInput As DataInputSource
 
     Friend Function Open() As ORA
         If window IsNot Nothing Then Return window
@@ -32,16 +34,21 @@ Friend Module MainWindow
         config = config.Replace("::5025::", "::" & ScopePort & "::").Replace("/var/tmp/OscopeRADARAnalyzer/", RunFolder & "/")
         Directory.CreateDirectory(Path.Combine(RunFolder, "Config"))
         File.WriteAllText(Path.Combine(RunFolder, "Config", "OSA Configuration File.xml"), config)
-        Globals.sPathConfig = RunFolder & "/Config/"
+        ' Globals makes its forms when first touched: on the UI thread, so that they and the
+        ' background workers' completions (posted to the first control's thread) belong to it.
+        Ui.Run(Sub() Globals.sPathConfig = RunFolder & "/Config/")
         ' ORA_Load reads <AssemblyName>.exe.config from the working directory, as the README starts it.
         Dim remoting = File.ReadAllText(Path.Combine(bin, "OscopeRADARAnalyzer.exe.config")).Replace("port=""8085""", "port=""" & RemotePort & """")
         File.WriteAllText(Path.Combine(RunFolder, "OscopeRADARAnalyzer.exe.config"), remoting)
         Environment.CurrentDirectory = RunFolder
         window = Ui.Run(Function()
-                            Dim f As New ORA()
+                            ' ORA's default instance, as MyApplication.OnCreateMainForm makes it: the
+                            ' program reaches its main window through it (ORA.Show(), ORA.oStream).
+                            Dim f = Global.Oscope_RADAR_Analyzer.My.MyProject.Forms.ORA
                             f.Show()
                             Return f
                         End Function)
+        StartInput = Globals.DataInput
         Environment.CurrentDirectory = RunFolder
         Return window
     End Function

@@ -9,6 +9,11 @@ Friend Module Ui
     Private ReadOnly answers As New Queue(Of String)
     ''' <summary>The texts of the message boxes the program showed, oldest first.</summary>
     Friend ReadOnly Messages As New List(Of String)
+    ''' <summary>
+    ''' What a modal window of the program's own gets instead of an answer, by its type: the test works
+    ''' it itself (ticks its boxes, clicks its button), or does nothing to leave it open.
+    ''' </summary>
+    Friend ReadOnly Drivers As New Dictionary(Of Type, Action(Of Form))
 
     Private Sub EnsureStarted()
         If pump IsNot Nothing Then Return
@@ -17,6 +22,12 @@ Friend Module Ui
                 pump = New Control()
                 pump.CreateControl()
                 Dim handle = pump.Handle
+                ' Mono posts the callbacks of every UI synchronization context (BackgroundWorker
+                ' completions among them) to one control, made by the thread that made the first
+                ' control of the process. A test method that reads Globals directly makes Globals'
+                ' forms on the test thread when it is compiled, and that thread runs no messages:
+                ' the callbacks go to this thread's control instead.
+                GetType(WindowsFormsSynchronizationContext).GetField("invoke_control", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).SetValue(Nothing, pump)
                 Dim timer As New System.Windows.Forms.Timer With {.Interval = 150}
                 AddHandler timer.Tick, AddressOf AnswerOpenDialogs
                 timer.Start()
@@ -89,6 +100,11 @@ Friend Module Ui
     Private Sub AnswerOpenDialogs(sender As Object, e As EventArgs)
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
             If Not f.Visible OrElse Not f.Modal Then Continue For
+            Dim driver As Action(Of Form) = Nothing
+            SyncLock Drivers
+                If Not Drivers.TryGetValue(f.GetType(), driver) Then driver = Nothing
+            End SyncLock
+            If driver IsNot Nothing Then driver(f) : Continue For
             Dim answer = NextAnswer()
             Dim isMessage = f.GetType().Name = "MessageBoxForm"
             Dim buttons = AllControls(f).OfType(Of Button)().Where(Function(b) b.Visible).ToList()
@@ -99,13 +115,20 @@ Friend Module Ui
             ElseIf answer IsNot Nothing AndAlso answer <> "Cancel" Then
                 ' An input box or a file dialog: the answer is typed into its editable entry field.
                 Dim entry = AllControls(f).FirstOrDefault(Function(c) c.Visible AndAlso (TypeOf c Is TextBox OrElse (c.GetType() Is GetType(ComboBox) AndAlso CType(c, ComboBox).DropDownStyle = ComboBoxStyle.DropDown)))
-                If entry IsNot Nothing Then entry.Text = answer
+                If entry IsNot Nothing Then entry.Text = answer Else AnswerFolder(f, answer)
             End If
             Dim wanted = If(isMessage OrElse answer = "Cancel", answer, Nothing)
             Dim button = buttons.FirstOrDefault(Function(b) wanted IsNot Nothing AndAlso Plain(b.Text) = wanted)
             If button Is Nothing Then button = buttons.FirstOrDefault(Function(b) Array.IndexOf({"OK", "Open", "Save", "Yes"}, Plain(b.Text)) >= 0)
             If button IsNot Nothing Then button.PerformClick() Else f.DialogResult = DialogResult.OK
         Next
+    End Sub
+
+    ''' <summary>A folder dialog has no entry field: the path answered becomes its selected folder.</summary>
+    Private Sub AnswerFolder(f As Form, path As String)
+        Dim owner = f.GetType().GetField("owner", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Dim dialog = TryCast(owner?.GetValue(f), FolderBrowserDialog)
+        If dialog IsNot Nothing Then dialog.SelectedPath = path
     End Sub
 
     Private Function Plain(text As String) As String

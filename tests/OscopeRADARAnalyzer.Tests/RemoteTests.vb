@@ -1,0 +1,154 @@
+' Tests of the remote job: a host's IRemoteApp calls reach RemotingModel in the running main window over
+' the real TCP channel that ORA_Load configures (tcp://127.0.0.1:<RemotePort>/RemoteApp), as the
+' example client connects. The answers are the program's own.
+' RemotingModel runs each call on a remoting thread and its window handlers touch the controls from
+' there; the calls are made while the UI thread waits in Ui.Run, so that it paints nothing meanwhile.
+Imports System.IO
+Imports Agilent.DigitalTestApps.RemotableAppDemo.Remote
+Imports Xunit
+
+Public Class RemoteTests
+    Private Shared Function Remote() As IRemoteApp
+        MainWindow.Open()
+        Return CType(Activator.GetObject(GetType(IRemoteApp), "tcp://127.0.0.1:" & MainWindow.RemotePort & "/RemoteApp"), IRemoteApp)
+    End Function
+
+    <Fact>
+    Public Sub ReadsIdentityAndRunningStatus()
+        Dim app = Remote()
+        Dim f = MainWindow.Open()
+        Dim status = Globals.Status
+        Try
+            Globals.Status = StatusValues.Idle
+            Ui.Run(Sub()
+                       ' The program's version, then the oscilloscope's *IDN? reply read at the start.
+                       Assert.StartsWith("OSA:02.01.0058,STANDIN,SCOPE,SN0000001,", app.IDNReply())
+                       Assert.Equal(CStr(CInt(StatusValues.Idle)), app.RunningStatus())
+                       Assert.Equal("Remote Message", f.StatusDisplay.Text)
+                   End Sub)
+        Finally
+            Globals.Status = status
+        End Try
+    End Sub
+
+    ''' <summary>Behind the licence check: the session to the stand-in and the state InitializeORA sets after a passed check.</summary>
+    Private Shared Sub Hardware(present As Boolean)
+        If present Then
+            Globals.rm = New VisaComLib.ResourceManagerClass
+            Globals.oSC = New VisaComLib.FormattedIO488Class
+            Globals.oSC.IO = Globals.rm.Open("TCPIP0::127.0.0.1::" & MainWindow.ScopePort & "::SOCKET")
+        Else
+            Globals.oSC.IO.Close()
+            Globals.oSC = Nothing
+            Globals.rm = Nothing
+        End If
+        Globals.bScopeInitialized = present
+        Globals.DataInput = If(present, DataInputSource.Hardware, DataInputSource.Simulated)
+    End Sub
+
+    <Fact>
+    Public Sub SetsModeAndMeasurementAndTheMainWindowFollows()
+        Dim app = Remote()
+        Dim f = MainWindow.Open()
+        Dim sweep = Globals.bContinuousSweep, segments = Globals.nbrSegments, measurement = Globals.Measurement
+        Dim status = Globals.Status, smoothing = ORA.IMain.iSmoothingFactor
+        Hardware(True)
+        Try
+            Ui.Run(Sub()
+                       app.ModeSet(0, 1)
+                       Assert.Equal("SingleSweep", app.ModeRead())
+                       Assert.True(f.SingDisplay.Checked)
+                       app.MeasurementSet(2)
+                       Assert.Equal("FrequencyVersusTime", app.MeasurementRead())
+                       Assert.Equal(2, f.DisplaySelect.SelectedIndex)
+                       Assert.True(f.FreqTimeBox.Visible)
+                   End Sub)
+        Finally
+            Ui.Run(Sub()
+                       app.ModeSet(1, segments)
+                       app.MeasurementSet(measurement)
+                   End Sub)
+            Hardware(False)
+            Globals.bContinuousSweep = sweep
+            Globals.Status = status
+            ORA.IMain.iSmoothingFactor = smoothing
+            Globals.bRemoteSegmentAnalysis = False
+        End Try
+        Assert.True(Ui.Run(Function() f.ContDisplay.Checked))
+    End Sub
+
+    <Fact>
+    Public Sub SavesTheStateToAFileAndRecallsIt()
+        Dim app = Remote()
+        Dim f = MainWindow.Open()
+        Dim measurement = Globals.Measurement
+        Dim file = Path.Combine(Signals.TempFolder("remote-state"), "state.xml")
+        Try
+            Ui.Run(Sub()
+                       app.MeasurementSet(3)
+                       app.SaveState(file)
+                       Assert.Contains("<Measurement>4</Measurement>", IO.File.ReadAllText(file))
+                       app.MeasurementSet(1)
+                       Assert.Equal("PowerVersusTime", app.MeasurementRead())
+                       app.RecallState(file)
+                       Assert.Equal("PhaseVersusTime", app.MeasurementRead())
+                       Assert.Equal(3, f.DisplaySelect.SelectedIndex)
+                   End Sub)
+        Finally
+            Ui.Run(Sub()
+                       app.MeasurementSet(measurement)
+                       f.FreezeScale.Checked = False
+                   End Sub)
+        End Try
+    End Sub
+
+    ''' <summary>Pulses as Signals makes them, each on its own carrier: 100 MHz, then 20 MHz more per pulse.</summary>
+    Private Shared Function SteppedCarrier(folder As String) As String
+        Dim rf(Signals.Samples - 1) As Double, det(Signals.Samples - 1) As Double
+        For i = 0 To Signals.Samples - 1
+            Dim t = i * Signals.SampleInterval
+            If Signals.InPulse(t) Then
+                Dim pulse = Math.Floor((t - 0.000001) / Signals.PulseRepetition)
+                rf(i) = Signals.Amplitude * Math.Sin(2 * Math.PI * (Signals.Carrier + pulse * 20000000.0) * t)
+                det(i) = Signals.Amplitude
+            End If
+        Next
+        Signals.WriteBin(Path.Combine(folder, "cw.bin"), rf)
+        Signals.WriteBin(Path.Combine(folder, "cwDET.bin"), det)
+        Return Path.Combine(folder, "cw.bin")
+    End Function
+
+    <Fact>
+    Public Sub RunsCWAnalysisOnTheCurrentFrequencyDataAndReadsItsNumbers()
+        Dim app = Remote()
+        Dim measurement = Globals.Measurement, input = Globals.DataInput
+        Dim folder = Signals.TempFolder("remote-cw")
+        Dim rf = SteppedCarrier(folder)
+        Try
+            Ui.Run(Sub()
+                       ' The host picks frequency vs time; the recording recalled then gives the current frequency data.
+                       app.MeasurementSet(2)
+                       ORA.IMain.RecallRecordingFile(rf, Path.Combine(folder, "cwDET.bin"))
+                       app.RunCWAnalysis(1)
+                       Assert.Equal(1, app.CheckOpComplete())
+                       ' Column 0 numbers the CW segments; in Hz, 4 is a segment's start frequency, 6 its end, 11 its maximum.
+                       Dim entries = app.GetCWNumberDataAll(1, 0)
+                       Assert.Equal(Enumerable.Range(1, entries.Length).Select(Function(n) CDbl(n)), entries)
+                       Assert.InRange(app.GetCWNumberDataAll(1, 4)(0), 99000000.0, 101000000.0)
+                       Assert.InRange(app.GetCWNumberDataIndex(1, 6, entries.Length), 179000000.0, 181000000.0)
+                       Dim maxima = app.GetCWNumberDataAll(1, 11)
+                       Assert.InRange(maxima.Max(), 179000000.0, 181000000.0)
+                       ' A filter on the maximum (in MHz): only the segments reaching above 150 MHz.
+                       Assert.Equal(maxima.Where(Function(hz) hz > 150000000.0), app.GetCWNumberData(1, 11, 11, ">", 150, 0))
+                       ' No such segment: the answer is 0 and the error waits for CheckErrorStatus until cleared.
+                       Assert.Equal(0.0, app.GetCWNumberDataIndex(1, 8, entries.Length + 5))
+                       Assert.NotEqual("", app.CheckErrorStatus())
+                       app.ClearErrorStatus()
+                       Assert.Equal("", app.CheckErrorStatus())
+                   End Sub)
+        Finally
+            Ui.Run(Sub() app.MeasurementSet(measurement))
+            Globals.DataInput = input
+        End Try
+    End Sub
+End Class
