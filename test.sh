@@ -9,5 +9,11 @@ results=$(mktemp)
 export MONO_IOMAP=all
 xvfb-run -a -s "-screen 0 1920x1200x24" mono "$packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" \
   tests/OscopeRADARAnalyzer.Tests/bin/Release/net48/OscopeRADARAnalyzer.Tests.dll \
-  -parallel none -appdomains denied -xml "$results" "$@"
-grep -o '<assembly [^>]*' "$results" | sed -E 's/.* passed="([0-9]+)" failed="([0-9]+)".*/\1 passed, \2 failed/'
+  -parallel none -appdomains denied -xml "$results" "$@" || true
+# The verdict is the runner's results file: Mono may end the tests' UI thread roughly as the runner
+# exits, after the results are written.
+summary=$(grep -o '<assembly [^>]*' "$results" || true)
+[ -n "$summary" ] || { echo "no test results"; exit 1; }
+value() { sed -E "s/.* $1=\"([0-9]+)\".*/\1/" <<<"$summary"; }
+echo "$(value passed) passed, $(value failed) failed"
+[ "$(value failed)" = 0 ] && [ "$(value errors)" = 0 ] && [ "$(value total)" -gt 0 ]

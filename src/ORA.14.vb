@@ -287,6 +287,7 @@ Partial Public Class ORA
     End Sub
 
     Private Sub AsCSVToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AsCSVToolStripMenuItem1.Click
+        If CH2Data.Length > 1 Then SaveRecordingCSV(2) Else DisplayAlert("No CH2 Data to Record")
     End Sub
 
     Private Sub AsBinaryToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AsBinaryToolStripMenuItem1.Click
@@ -306,6 +307,7 @@ Partial Public Class ORA
     End Sub
 
     Private Sub AsCSVToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AsCSVToolStripMenuItem.Click
+        If CH3Data.Length > 1 Then SaveRecordingCSV(3) Else DisplayAlert("No CH3 Data to Record")
     End Sub
 
     Private Sub AsBinaryToolStripMenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AsBinaryToolStripMenuItem3.Click
@@ -325,7 +327,7 @@ Partial Public Class ORA
     End Sub
 
     Private Sub AsCSVToolStripMenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AsCSVToolStripMenuItem2.Click
-
+        If CH4Data.Length > 1 Then SaveRecordingCSV(4) Else DisplayAlert("No CH4 Data to Record")
     End Sub
 
     Private Sub RecordingToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RecordingToolStripMenuItem.Click

@@ -309,11 +309,18 @@ Public Class FileTests
                                  Ui.Answer("Cancel")
                                  Ui.Run(Sub() item.PerformClick())
                              Next
-                             ' A recording has no second channel: its saves say so and open no dialog.
-                             Ui.Run(Sub() f.AsBinaryToolStripMenuItem2.PerformClick())
-                             Assert.Equal("No CH2 Data to Record", Ui.Run(Function() f.StatusDisplay.Text))
-                             Ui.Run(Sub() f.RF2ToolStripMenuItem1.PerformClick())
-                             Assert.Equal("No Valid DT2 Power Data", Ui.Run(Function() f.StatusDisplay.Text))
+                             ' Without a second channel (a recording has none) its saves say so and open no dialog.
+                             Dim said As New List(Of String)
+                             Dim record As EventHandler = Sub() said.Add(f.StatusDisplay.Text)
+                             Ui.Run(Sub()
+                                        Globals.CH2Data = New Double() {}
+                                        Globals.DT2Data = New Double() {}
+                                        AddHandler f.StatusDisplay.TextChanged, record
+                                        f.AsCSVToolStripMenuItem1.PerformClick()
+                                        f.RF2ToolStripMenuItem1.PerformClick()
+                                        RemoveHandler f.StatusDisplay.TextChanged, record
+                                    End Sub)
+                             Assert.Equal({"No CH2 Data to Record", "No Valid DT2 Power Data"}, said)
                          End Sub)
         Assert.Equal(before, folders.Select(Function(d) Directory.GetFiles(d).Length).ToList())
     End Sub

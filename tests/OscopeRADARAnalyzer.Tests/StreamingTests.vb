@@ -40,8 +40,8 @@ Public Class StreamingTests
             End SyncLock
             Ui.Run(Sub()
                        Globals.myControls.Hide()
-                       If f.oStream.Visible Then f.oStream.ExitStreamBtn.PerformClick()
-                       f.oStream.Dispose()
+                       If f.oStream IsNot Nothing AndAlso f.oStream.Visible Then f.oStream.ExitStreamBtn.PerformClick()
+                       f.oStream?.Dispose()
                        f.ContDisplay.Checked = True
                        Globals.oSC.WriteString("*RST")
                        Globals.oSC.IO.Close()
