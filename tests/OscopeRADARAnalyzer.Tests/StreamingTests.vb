@@ -21,16 +21,16 @@ Public Class StreamingTests
         Dim restore = {Keep(GetType(Globals), Nothing), Keep(ORA.IMain.GetType(), ORA.IMain)}
         Dim cwd = Environment.CurrentDirectory
         Dim store = Signals.TempFolder("captures")
-        Ui.Run(Sub()
-                   Globals.rm = New VisaComLib.ResourceManagerClass
-                   Globals.oSC = New VisaComLib.FormattedIO488Class
-                   ORA.IMain.InitialHardwareSetup(Globals.HardwarePresent, Globals.SerialNumber, Globals.OptionID)
-                   Globals.HWLicensed = True
-                   f.MainGroup.Enabled = True : f.AcqGroup.Enabled = True : f.TimeGroup.Enabled = True
-                   f.StopBtn.PerformClick()
-                   f.StreamBtn.PerformClick()
-               End Sub)
         Try
+            Ui.Run(Sub()
+                       Globals.rm = New VisaComLib.ResourceManagerClass
+                       Globals.oSC = New VisaComLib.FormattedIO488Class
+                       ORA.IMain.InitialHardwareSetup(Globals.HardwarePresent, Globals.SerialNumber, Globals.OptionID)
+                       Globals.HWLicensed = True
+                       f.MainGroup.Enabled = True : f.AcqGroup.Enabled = True : f.TimeGroup.Enabled = True
+                       f.StopBtn.PerformClick()
+                       f.StreamBtn.PerformClick()
+                   End Sub)
             Ui.Answer(store)
             Ui.Run(Sub() f.oStream.ChoosePathBtn.PerformClick())
             test(f.oStream, store)
@@ -39,16 +39,19 @@ Public Class StreamingTests
                 Ui.Drivers.Remove(GetType(ORASegmentAnalyzer))
             End SyncLock
             Ui.Run(Sub()
-                       Globals.myControls.Hide()
-                       If f.oStream IsNot Nothing AndAlso f.oStream.Visible Then f.oStream.ExitStreamBtn.PerformClick()
-                       f.oStream?.Dispose()
-                       f.ContDisplay.Checked = True
-                       Globals.oSC.WriteString("*RST")
-                       Globals.oSC.IO.Close()
-                       For Each r In restore
-                           r()
-                       Next
-                       f.SetSimulationMode()
+                       Try
+                           Globals.myControls.Hide()
+                           If f.oStream IsNot Nothing AndAlso f.oStream.Visible Then f.oStream.ExitStreamBtn.PerformClick()
+                           f.oStream?.Dispose()
+                           f.ContDisplay.Checked = True
+                           Globals.oSC.WriteString("*RST")
+                       Finally
+                           Globals.oSC.IO?.Close()
+                           For Each r In restore
+                               r()
+                           Next
+                           f.SetSimulationMode()
+                       End Try
                    End Sub)
             Environment.CurrentDirectory = cwd
         End Try
