@@ -175,7 +175,7 @@ Partial Public Class MainModel
             If HaveMultiDT1 Then
 
                 ' The RF channel comes from the fifth character (index 4) of the first DT1 file
-                ' name after the last backslash. For example, "DT1_3..." gives channel 3.
+                ' name after the last path separator. For example, "DT1_3..." gives channel 3.
                 StringSCR = DigitalFilesToBeProcessed(0).Split("\"c, "/"c)
                 SampChR = StringSCR(StringSCR.Length - 1)
                 RFChanNumber = SampChR.Substring(4, 1)
