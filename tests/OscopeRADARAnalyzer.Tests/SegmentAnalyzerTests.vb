@@ -61,6 +61,7 @@ Public Class SegmentAnalyzerTests
     Private ReadOnly main As ORA = MainWindow.Open()
     Private ReadOnly cwd As String = Environment.CurrentDirectory
     Private ReadOnly timerWasOn As Boolean = Ui.Run(Function() main.PlotTimer.Enabled)
+    Private ReadOnly validBefore As Boolean = Globals.dataValid       ' the filter sets it
     Private ReadOnly saves As String = Signals.TempFolder("segment-saves")
     Private a As ORASegmentAnalyzer
 
@@ -140,13 +141,15 @@ Public Class SegmentAnalyzerTests
                        a.Close()
                    End If
                    main.PlotTimer.Enabled = timerWasOn
+                   Globals.dataValid = validBefore
                End Sub)
         Environment.CurrentDirectory = cwd
     End Sub
 
     <Fact>
     Public Sub RecallSegmentedRecordsTabulatesTheFolder()
-        Dim source = Globals.DataInput, start = Ui.Run(Function() main.StartBtn.Enabled), label = Ui.Run(Function() main.SourceLabel.Text)
+        Dim source = Globals.DataInput, mode = Globals.RecordModeInUse
+        Dim start = Ui.Run(Function() main.StartBtn.Enabled), label = Ui.Run(Function() main.SourceLabel.Text)
         SyncLock Ui.Drivers
             Ui.Drivers(GetType(ORASegmentAnalyzer)) = Sub(f) Return   ' the analyzer is shown modally: left open
         End SyncLock
@@ -170,6 +173,7 @@ Public Class SegmentAnalyzerTests
             End SyncLock
             Ui.Run(Sub()
                        Globals.DataInput = source
+                       Globals.RecordModeInUse = mode
                        main.StartBtn.Enabled = start
                        main.SourceLabel.Text = label
                    End Sub)
