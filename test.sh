@@ -7,12 +7,17 @@ dotnet build OscopeRADARAnalyzer.slnx -c Release -nologo -v q
 packages=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')
 results=$(mktemp)
 export MONO_IOMAP=all
-xvfb-run -a -s "-screen 0 1920x1200x24" mono "$packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" \
-  tests/OscopeRADARAnalyzer.Tests/bin/Release/net48/OscopeRADARAnalyzer.Tests.dll \
-  -parallel none -appdomains denied -xml "$results" "$@" || true
 # The verdict is the runner's results file: Mono may end the tests' UI thread roughly as the runner
-# exits, after the results are written.
-summary=$(grep -o '<assembly [^>]*' "$results" || true)
+# exits, after the results are written. A run that Mono ended (or that hung past 25 minutes) before
+# it wrote them is run once more.
+for attempt in 1 2; do
+  timeout 1500 xvfb-run -a -s "-screen 0 1920x1200x24" mono "$packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" \
+    tests/OscopeRADARAnalyzer.Tests/bin/Release/net48/OscopeRADARAnalyzer.Tests.dll \
+    -parallel none -appdomains denied -xml "$results" "$@" || true
+  summary=$(grep -o '<assembly [^>]*' "$results" || true)
+  [ -n "$summary" ] && break
+  echo "the test run ended without results (attempt $attempt)"
+done
 [ -n "$summary" ] || { echo "no test results"; exit 1; }
 value() { sed -E "s/.* $1=\"([0-9]+)\".*/\1/" <<<"$summary"; }
 echo "$(value passed) passed, $(value failed) failed"
