@@ -54,18 +54,6 @@ Public Class AcquisitionTests
         Return Globals.Status = StatusValues.Idle AndAlso Not workers.Any(Function(w) w IsNot Nothing AndAlso w.IsBusy)
     End Function
 
-    ''' <summary>Keeps the fields of a type (its Shared ones when target is Nothing); returns what puts them back.</summary>
-    Private Shared Function Keep(type As Type, target As Object) As Action
-        Dim flags = BindingFlags.Public Or BindingFlags.NonPublic Or If(target Is Nothing, BindingFlags.Static, BindingFlags.Instance)
-        Dim fields = type.GetFields(flags).Where(Function(x) Not x.IsInitOnly AndAlso Not x.IsLiteral).ToArray()
-        Dim values = fields.Select(Function(x) x.GetValue(target)).ToArray()
-        Return Sub()
-                   For i = 0 To fields.Length - 1
-                       fields(i).SetValue(target, values(i))
-                   Next
-               End Sub
-    End Function
-
     ''' <summary>Start, then waits until the acquisition has ended with the status line's text.</summary>
     Private Shared Sub StartAndWait(f As ORA, statusText As String)
         Ui.Run(Sub() f.StartBtn.PerformClick())

@@ -86,18 +86,6 @@ Public Class RecordingTests
         End Try
     End Sub
 
-    ''' <summary>Keeps the fields of a type (its Shared ones when target is Nothing); returns what puts them back.</summary>
-    Private Shared Function Keep(type As Type, target As Object) As Action
-        Dim flags = BindingFlags.Public Or BindingFlags.NonPublic Or If(target Is Nothing, BindingFlags.Static, BindingFlags.Instance)
-        Dim fields = type.GetFields(flags).Where(Function(x) Not x.IsInitOnly AndAlso Not x.IsLiteral).ToArray()
-        Dim values = fields.Select(Function(x) x.GetValue(target)).ToArray()
-        Return Sub()
-                   For i = 0 To fields.Length - 1
-                       fields(i).SetValue(target, values(i))
-                   Next
-               End Sub
-    End Function
-
     ''' <summary>A mouse click on a control: its Click event; a check box also toggles.</summary>
     Private Shared Sub Click(c As Control)
         GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {EventArgs.Empty})

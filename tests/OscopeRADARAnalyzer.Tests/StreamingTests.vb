@@ -57,18 +57,6 @@ Public Class StreamingTests
         End Try
     End Sub
 
-    ''' <summary>Keeps the fields of a type (its Shared ones when target is Nothing); returns what puts them back.</summary>
-    Private Shared Function Keep(type As Type, target As Object) As Action
-        Dim flags = BindingFlags.Public Or BindingFlags.NonPublic Or If(target Is Nothing, BindingFlags.Static, BindingFlags.Instance)
-        Dim fields = type.GetFields(flags).Where(Function(x) Not x.IsInitOnly AndAlso Not x.IsLiteral).ToArray()
-        Dim values = fields.Select(Function(x) x.GetValue(target)).ToArray()
-        Return Sub()
-                   For i = 0 To fields.Length - 1
-                       fields(i).SetValue(target, values(i))
-                   Next
-               End Sub
-    End Function
-
     Private Shared Function Query(q As String) As String
         Return Ui.Run(Function()
                           Globals.oSC.WriteString(q)

@@ -61,3 +61,17 @@ Friend Module MainWindow
         Return port
     End Function
 End Module
+
+Friend Module State
+    ''' <summary>Keeps the fields of a type (its Shared ones when target is Nothing); returns what puts them back.</summary>
+    Friend Function Keep(type As Type, target As Object) As Action
+        Dim flags = Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic Or If(target Is Nothing, Reflection.BindingFlags.Static, Reflection.BindingFlags.Instance)
+        Dim fields = type.GetFields(flags).Where(Function(x) Not x.IsInitOnly AndAlso Not x.IsLiteral).ToArray()
+        Dim values = fields.Select(Function(x) x.GetValue(target)).ToArray()
+        Return Sub()
+                   For i = 0 To fields.Length - 1
+                       fields(i).SetValue(target, values(i))
+                   Next
+               End Sub
+    End Function
+End Module
