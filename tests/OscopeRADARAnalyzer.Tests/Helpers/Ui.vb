@@ -19,6 +19,10 @@ Friend Module Ui
         If pump IsNot Nothing Then Return
         Dim t As New Thread(
             Sub()
+                ' Mono's double buffer now and then fails inside a paint (Region.Exclude, GDI+
+                ' InvalidParameter); unhandled, that closes every form of the thread. The run notes it
+                ' and goes on, as the window repaints at its next paint.
+                AddHandler Application.ThreadException, Sub(sender, e) Console.Error.WriteLine("UI thread: " & e.Exception.Message)
                 pump = New Control()
                 pump.CreateControl()
                 Dim handle = pump.Handle
