@@ -8,10 +8,11 @@ packages=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //'
 results=$(mktemp)
 export MONO_IOMAP=all
 # The verdict is the runner's results file: Mono may end the tests' UI thread roughly as the runner
-# exits, after the results are written. A run that Mono ended (or that hung past 25 minutes) before
-# it wrote them is run once more.
-for attempt in 1 2; do
-  timeout 1500 xvfb-run -a -s "-screen 0 1920x1200x24" mono "$packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" \
+# exits, after the results are written. A run that Mono ended (a native crash of its drawing
+# library can end it, or leave it hanging: bounded at 15 minutes; a whole run takes about 4) before
+# it wrote them is run again, up to three runs.
+for attempt in 1 2 3; do
+  timeout -k 30 900 xvfb-run -a -s "-screen 0 1920x1200x24" mono "$packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" \
     tests/OscopeRADARAnalyzer.Tests/bin/Release/net48/OscopeRADARAnalyzer.Tests.dll \
     -parallel none -appdomains denied -xml "$results" "$@" || true
   summary=$(grep -o '<assembly [^>]*' "$results" || true)
