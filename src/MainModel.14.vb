@@ -238,16 +238,14 @@ Partial Public Class MainModel
 
             Dim dummyvar(d_SmoothDataX.Length - 1) As Double
             ApplyTimeMultToData(TimeMult, d_SmoothDataX, dummyvar)
-            ' Unlike CWAnalysis, the scaled times replace d_SmoothDataX here, so when plotting is
-            ' on, the peaks and segment times below are in multiplied units.
-            d_SmoothDataX = dummyvar
-            d_CWSmoothDataX = d_SmoothDataX
+            ' As in CWAnalysis, only the plotted copy is multiplied.
+            d_CWSmoothDataX = dummyvar
             d_CWSmoothDataY = d_SmoothDataY
 
             d_CWSlopeDataX = New Double(d_SmoothDataX.Length - 1) {}
             d_CWSlopeDataY = New Double(d_SlopeDataY.Length - 1) {}
 
-            d_CWSlopeDataX = d_SmoothDataX
+            d_CWSlopeDataX = dummyvar
             d_CWSlopeDataY = d_SlopeDataY
         End If
 

@@ -103,10 +103,9 @@ Partial Public Class OSACWAnalyzer
                 RtnValue = myLocCW.dFreqDeviationMargin * 10 ^ 6
             Case 14
                 ModType = ""
-                ModType = myLocCW.eFreqModulation.ToString
+                ModType = UCase(myLocCW.eFreqModulation.ToString)
                 Select Case ModType
-                    ' Matches the enum's ToString text, so the enum member names must be exactly
-                    ' these upper-case words.
+                    ' The enum's ToString text is compared in upper case.
                     Case UCase("INCREASING")
                         RtnValue = 1
                     Case UCase("DECREASING")

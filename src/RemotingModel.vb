@@ -704,6 +704,7 @@ Public Class RemotingModel
 
     Public Sub CWModThreshold(ByVal threshold As Double) Implements IRemoteApp.CWModThreshold
         dCWModulationThreshold = threshold
+        IRealMainModel.CWModulationThreshold = threshold
     End Sub
 
     Public Function CWModThresholdRead() As Double Implements IRemoteApp.CWModThresholdRead
@@ -713,6 +714,7 @@ Public Class RemotingModel
 
     Public Sub CWSupplementalSmoothing(ByVal ssfactor As Integer) Implements IRemoteApp.CWSupplementalSmoothing
         iCWSupplementalSmoothing = ssfactor
+        IRealMainModel.CWSmoothingFactor = ssfactor
     End Sub
 
     Public Function CWSupplementalSmoothingRead() As Integer Implements IRemoteApp.CWSupplementalSmoothingRead
@@ -733,6 +735,7 @@ Public Class RemotingModel
     Public Sub StartStopMargin(ByVal margin As Integer) Implements IRemoteApp.StartStopMargin
         margin = margin
         iCWStartStopMargin = margin
+        IRealMainModel.CWMarginFactor = margin / 100
     End Sub
 
     Public Function StartStopMarginRead() As Integer Implements IRemoteApp.StartStopMarginRead
@@ -896,6 +899,7 @@ Public Class RemotingModel
             iOpComplete = -1
             bRemoteSegmentAnalysis = True
             oSAPulse = New ORASegmentAnalyzer
+            oSAPulse.SegmentAnalyzerInitialize()
 
             ' This enable will use the RSA settings and not require the full Control Window
             bStreamPanelEnabled = True
@@ -912,7 +916,7 @@ Public Class RemotingModel
     End Sub
 
     Public Sub ShowCWGraphs(ByVal enable As Boolean) Implements IRemoteApp.ShowCWGraphs
-
+        IRealMainModel.bPlotCWAnalysisData = enable
     End Sub
 
 
@@ -982,8 +986,8 @@ Public Class RemotingModel
             iPulseChannel = channel
             iPulseReadParameter = readparameter
             iPulseFilterParameter = 0
-            dPulseLowerBound = index - 1
-            dPulseUpperBound = index + 1
+            dPulseLowerBound = index
+            dPulseUpperBound = index
             iPulseOpCode = CWOpCodeDefinitions.eBETWEEN
             oSAPulse.ProcessPulseRemotely()
 

@@ -151,4 +151,55 @@ Public Class RemoteTests
             Globals.DataInput = input
         End Try
     End Sub
+
+    ''' <summary>
+    ''' Pulses: six segments of 100 MHz at 0.5 V, 1 us and 2 us wide alternately (SegmentFolder). CW: a
+    ''' carrier of 10 us each at 100 MHz, 130 MHz, a ramp of +1 MHz/us from 70 MHz and one of -1 MHz/us
+    ''' from 110 MHz, analysed with a 20 % margin and the graphs on.
+    ''' </summary>
+    <Fact>
+    Public Sub PulseAndCWAnswersComeInTheWindowsUnitsAndTheCWSettingsReachTheAnalysis()
+        Dim app = Remote()
+        Dim measurement = Globals.Measurement
+        Dim restore = {Keep(GetType(Globals), Nothing), Keep(ORA.IMain.GetType(), ORA.IMain)}
+        Dim cwd = Environment.CurrentDirectory
+        Dim folder = Signals.TempFolder("remote-ramps")
+        Dim rf(39999) As Double, det(39999) As Double, phase = 0.0
+        For i = 0 To rf.Length - 1
+            Dim us = i / 1000.0
+            rf(i) = Signals.Amplitude * Math.Sin(phase)
+            det(i) = Signals.Amplitude
+            phase += 2 * Math.PI * {100, 130, 50 + us, 140 - us}(CInt(Math.Floor(us / 10))) * 1000000.0 * Signals.SampleInterval
+        Next
+        Signals.WriteBin(Path.Combine(folder, "ramps.bin"), rf)
+        Signals.WriteBin(Path.Combine(folder, "rampsDET.bin"), det)
+        Globals.sPulseCurrentAnalysisPath = SegmentFolder.Write(6, False)
+        Try
+            Ui.Run(Sub()
+                       app.RunPulseAnalysis(1)
+                       Assert.Equal(0.000002, app.GetPulseNumberDataIndex(1, 2, 2), 9)
+                       ' The detector peak in dBm, as the analyzer window shows it: 0.5 V against 0.195 V.
+                       Assert.Equal(20 * Math.Log10(0.5 / 0.195), app.GetPulseNumberDataIndex(1, 10, 3), 2)
+                       app.ShowCWGraphs(False)
+                       Assert.False(ORA.IMain.bPlotCWAnalysisData)
+                       app.ShowCWGraphs(True)
+                       Assert.True(ORA.IMain.bPlotCWAnalysisData)
+                       app.CWThreshold(10000000)
+                       app.StartStopMargin(20)
+                       app.MeasurementSet(2)
+                       ORA.IMain.RecallRecordingFile(Path.Combine(folder, "ramps.bin"), Path.Combine(folder, "rampsDET.bin"))
+                       app.RunCWAnalysis(1)
+                       Assert.Equal({0.0, 0, 1, -1}, app.GetCWNumberDataAll(1, 14))
+                       Assert.All(app.GetCWNumberDataAll(1, 3), Sub(s) Assert.InRange(s, 0.000009, 0.000011))
+                       ' The rising ramp 20 % in: 72 MHz.
+                       Assert.InRange(app.GetCWNumberDataAll(1, 5)(2), 71500000.0, 72500000.0)
+                   End Sub)
+        Finally
+            Ui.Run(Sub() app.MeasurementSet(measurement))
+            For Each r In restore
+                r()
+            Next
+            Environment.CurrentDirectory = cwd
+        End Try
+    End Sub
 End Class
