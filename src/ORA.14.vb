@@ -406,7 +406,24 @@ Partial Public Class ORA
 
 
     Private Sub ADCParameterCalculatorToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ADCParameterCalculatorToolStripMenuItem.Click
+        myCalc = TCalculator
         TCalculator.Show()
+    End Sub
+
+    ''' <summary>
+    ''' On Apply the calculated timeout goes to the model and the points and sample rate to the
+    ''' oscilloscope as a timing change; closing without Apply changes nothing.
+    ''' </summary>
+    Private Sub ApplyCalculatorSettings() Handles myCalc.ApplyCalculation
+        If myCalc.ApplyChange Then
+            IMain.dTimeOut = myCalc.TimeOutValueNew
+            samplePointsSet = myCalc.MemoryValueNew
+            sampleFrequencySet = myCalc.SampleRateMHz * 10 ^ 6
+            sampleIntervalSet = 1 / sampleFrequencySet
+            Changes = ChangeValues.Timing
+            Status = StatusValues.RequestChange
+            IMain.RequestChangeToModel()
+        End If
     End Sub
 
 

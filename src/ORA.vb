@@ -226,4 +226,5 @@ Partial Public Class ORA
     ''' them from the previous one.
     ''' </summary>
     Private WithEvents myTimeSet As TimeSetup
+    Private WithEvents myCalc As TCalculator
 End Class
