@@ -685,7 +685,7 @@ Partial Public Class ORASegmentAnalyzer
             Exit Sub
         Else
             ' Save Start Time of Pulse
-            dStartPulseTime = iBegDetSample(0) * dFVStep
+            dStartPulseTime = iBegDetSample(iPRIIndex) * dFVStep
 
             ' Widens both windows by iPointEdgeValues samples on each side, clamped to index 0 and
             ' to the last index of the channel arrays. A start index of 500 with 50 edge points
@@ -763,7 +763,7 @@ Partial Public Class ORASegmentAnalyzer
                     ' Moves the pulse start to minus dCableDelay (15 ns). With start index 500,
                     ' BegSample 450 and step 1e-9, the shift is 65e-9, so the sample at index 500
                     ' (x = 50e-9) lands at -15e-9.
-                    v14 = v14 - (dCableDelay + (iStartFreqIndex(0) - BegSample) * dIVStep)
+                    v14 = v14 - (dCableDelay + (iStartFreqIndex(iPRIIndex) - BegSample) * dIVStep)
                     dXData = v14.ToArray
 
                 Case Is = 1
@@ -773,8 +773,8 @@ Partial Public Class ORASegmentAnalyzer
 
                     ' Add Shift for Channel Time
                     Dim v14 As New DoubleVector(dXData)
-                    ' Detector data is shifted by dStartPulseTime, which is detector start index 0
-                    ' times dFVStep. No cable delay is applied on this path.
+                    ' Detector data is shifted by dStartPulseTime, which is the pulse's detector start
+                    ' index times dFVStep. No cable delay is applied on this path.
                     v14 = v14 - dStartPulseTime
                     dXData = v14.ToArray
 
@@ -789,7 +789,7 @@ Partial Public Class ORASegmentAnalyzer
 
                     ' Add Shift for Channel Time
                     Dim v14 As New DoubleVector(dXData)
-                    v14 = v14 - (dCableDelay + (iStartFreqIndex(0) - BegSample) * dIVStep)
+                    v14 = v14 - (dCableDelay + (iStartFreqIndex(iPRIIndex) - BegSample) * dIVStep)
                     dXData = v14.ToArray
 
                 Case Is = 3
@@ -803,7 +803,7 @@ Partial Public Class ORASegmentAnalyzer
 
                     ' Add Shift for Channel Time
                     Dim v14 As New DoubleVector(dXData)
-                    v14 = v14 - (dCableDelay + (iStartFreqIndex(0) - BegSample) * dIVStep)
+                    v14 = v14 - (dCableDelay + (iStartFreqIndex(iPRIIndex) - BegSample) * dIVStep)
                     dXData = v14.ToArray
 
             End Select

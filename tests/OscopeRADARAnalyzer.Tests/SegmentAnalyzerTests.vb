@@ -10,34 +10,42 @@ Imports Xunit
 ''' Writes a segmented capture folder as StrAcquireSegmented stores it: per segment RFAData, DETAData,
 ''' RFBData and DETBData files of five doubles (y increment, y origin, x increment, x origin, time
 ''' tag), an Int32 count and that many Int16 samples (volts = count * y increment + y origin).
-''' One pulse per segment, 0.5 us into it; the segments' time tags are 10 us apart. Channel A: 100 MHz,
-''' 0.5 V, 1 us wide in odd segments and 2 us in even ones. Channel B: 200 MHz, 0.25 V, 0.5 us / 0.25 us
-''' wide, its detector sampled at half the rate. The detector rises and falls over ten samples (9 of
-''' them between 10 % and 90 %, 7 between 20 % and 80 %) from a 5 mV floor.
+''' One pulse per segment (or as many as asked, 10 us apart), 0.5 us into it; the segments' time tags
+''' are 10 us apart. Channel A: 100 MHz, 0.5 V, 1 us wide in odd segments and 2 us in even ones.
+''' Channel B: 200 MHz, 0.25 V, 0.5 us / 0.25 us wide, its detector sampled at half the rate. The
+''' detector rises and falls over ten samples (9 of them between 10 % and 90 %, 7 between 20 % and
+''' 80 %) from a 5 mV floor.
 ''' </summary>
 Friend Module SegmentFolder
     Private Const Interval As Double = 0.000000001       ' 1 GSa/s
     Private Const YInc As Double = 0.00002               ' 20 uV per count
 
-    Friend Function Write(count As Integer, withB As Boolean) As String
+    Friend Function Write(count As Integer, withB As Boolean, Optional pulses As Integer = 1) As String
         Dim folder = Signals.TempFolder("segments")
         For n = 1 To count
-            WriteChannel(folder, "A", n, If(n Mod 2 = 1, 1000, 2000), 100000000.0, 0.5, 1)
-            If withB Then WriteChannel(folder, "B", n, If(n Mod 2 = 1, 500, 250), 200000000.0, 0.25, 2)
+            WriteChannel(folder, "A", n, If(n Mod 2 = 1, 1000, 2000), 100000000.0, 0.5, 1, pulses)
+            If withB Then WriteChannel(folder, "B", n, If(n Mod 2 = 1, 500, 250), 200000000.0, 0.25, 2, pulses)
         Next
         Return folder
     End Function
 
-    Private Sub WriteChannel(folder As String, ch As String, n As Integer, width As Integer, carrier As Double, volts As Double, detStep As Integer)
-        Dim rf(3999) As Short, det(4000 \ detStep - 1) As Short
-        For i = 500 To 500 + width - 1
-            ' A phase of pi/10 puts a sample on every crest and none on a zero crossing.
-            rf(i) = CShort(Math.Round(volts * Math.Sin(2 * Math.PI * carrier * (i - 500) * Interval + Math.PI / 10) / YInc))
+    Private Sub WriteChannel(folder As String, ch As String, n As Integer, width As Integer, carrier As Double, volts As Double, detStep As Integer, pulses As Integer)
+        Dim length = 4000 + (pulses - 1) * 10000
+        Dim rf(length - 1) As Short, det(length \ detStep - 1) As Short, level(det.Length - 1) As Double
+        For p = 0 To pulses - 1
+            Dim first = 500 + p * 10000
+            For i = first To first + width - 1
+                ' A phase of pi/10 puts a sample on every crest and none on a zero crossing.
+                rf(i) = CShort(Math.Round(volts * Math.Sin(2 * Math.PI * carrier * (i - first) * Interval + Math.PI / 10) / YInc))
+            Next
+            Dim start = first \ detStep, [stop] = (first + width) \ detStep
+            For j = 0 To det.Length - 1
+                Dim rise = Math.Min(Math.Max((j - start + 5.5) / 10, 0), 1), fall = Math.Min(Math.Max(([stop] - j + 4.5) / 10, 0), 1)
+                level(j) = Math.Max(level(j), Math.Min(rise, fall))
+            Next
         Next
-        Dim start = 500 \ detStep, [stop] = (500 + width) \ detStep
         For j = 0 To det.Length - 1
-            Dim rise = Math.Min(Math.Max((j - start + 5.5) / 10, 0), 1), fall = Math.Min(Math.Max(([stop] - j + 4.5) / 10, 0), 1)
-            det(j) = CShort(Math.Round((0.005 + (volts - 0.005) * Math.Min(rise, fall)) / YInc))
+            det(j) = CShort(Math.Round((0.005 + (volts - 0.005) * level(j)) / YInc))
         Next
         WriteFile(Path.Combine(folder, "RF" & ch & "Data" & n & ".bin"), n, rf, 1)
         WriteFile(Path.Combine(folder, "DET" & ch & "Data" & n & ".bin"), n, det, detStep)
@@ -65,9 +73,9 @@ Public Class SegmentAnalyzerTests
     Private ReadOnly saves As String = Signals.TempFolder("segment-saves")
     Private a As ORASegmentAnalyzer
 
-    ''' <summary>Main window, Launch Segment Analyzer on the folder; waits for the table.</summary>
-    Private Sub Launch()
-        Ui.Answer(Folder.Value)
+    ''' <summary>Main window, Launch Segment Analyzer on the folder (or the captures given); waits for the table.</summary>
+    Private Sub Launch(Optional captures As String = Nothing)
+        Ui.Answer(If(captures, Folder.Value))
         Ui.Run(Sub() main.LaunchSegmentAnalyzerToolStripMenuItem.PerformClick())
         a = Ui.Run(Function() Application.OpenForms.OfType(Of ORASegmentAnalyzer)().Last())
         Processed()
@@ -440,6 +448,22 @@ Public Class SegmentAnalyzerTests
                                       pick.PlotBtn.PerformClick()
                                   End Sub)
         Assert.All(LastPlotData().dYData, Sub(f) Near(100.0, f, 0.05))
+    End Sub
+
+    <Fact>
+    Public Sub SinglePulseLaterInItsSegmentStartsLikeTheFirst()
+        ' Two pulses a segment, 10 us apart: pulse 2 is the second pulse of segment 1.
+        Launch(SegmentFolder.Write(10, False, 2))
+        Ui.Run(Sub() a.PulsePlotBtn.PerformClick())
+        Dim pick = Window(Of PulseSelect)()
+        For Each measurement In {0, 1, 2, 3}
+            Opens(Of PostProcessPlot)(Sub()
+                                          pick.PulseNumber.Value = 2 : pick.EdgePointCtl.Value = 0 : pick.DisplaySelectPlot.SelectedIndex = measurement
+                                          pick.PlotBtn.PerformClick()
+                                      End Sub)
+            ' Volts, power, frequency and phase, no edge points: the trace begins at the pulse, about -0.015 us.
+            Assert.InRange(LastPlotData().dXData.Min(), -0.02, 0)
+        Next
     End Sub
 
     <Fact>
