@@ -10,41 +10,20 @@ Imports Xunit
 Public Class AcquisitionTests
 
     ''' <summary>
-    ''' The scope as a passed licence check leaves it (MainModel.InitializeORA): the session to the
-    ''' stand-in opened and set up by InitialHardwareSetup, HWLicensed, the window's controls that
-    ''' simulation mode turns off turned on, and the acquisition stopped. Afterwards the acquisition
-    ''' is stopped, the session closed, the Globals and the model's fields put back and the window
-    ''' in simulation mode again, as the start left them.
+    ''' Behind the licence check (Licence.Behind). Afterwards the acquisition is stopped and the
+    ''' window back in continuous sweep.
     ''' </summary>
     Private Shared Sub OnScope(test As Action(Of ORA))
-        Dim f = MainWindow.Open()
-        Dim restore = {Keep(GetType(Globals), Nothing), Keep(ORA.IMain.GetType(), ORA.IMain)}
-        Ui.Run(
-            Sub()
-                Globals.rm = New VisaComLib.ResourceManagerClass
-                Globals.oSC = New VisaComLib.FormattedIO488Class
-                ORA.IMain.InitialHardwareSetup(Globals.HardwarePresent, Globals.SerialNumber, Globals.OptionID)
-                Globals.HWLicensed = True
-                f.MainGroup.Enabled = True : f.AcqGroup.Enabled = True : f.TimeGroup.Enabled = True
-                f.SettingsBtn.Visible = True : f.SettingsBtn.Enabled = True : f.UtilitiesToolStripMenuItem.Enabled = True
-                f.StopBtn.PerformClick()
+        Licence.Behind(
+            Sub(f)
+                Try
+                    test(f)
+                Finally
+                    Ui.Run(Sub() f.StopBtn.PerformClick())
+                    Assert.True(Ui.WaitFor(AddressOf Idle), "still acquiring")
+                    Ui.Run(Sub() f.ContDisplay.Checked = True)
+                End Try
             End Sub)
-        Try
-            test(f)
-        Finally
-            Ui.Run(Sub() f.StopBtn.PerformClick())
-            Assert.True(Ui.WaitFor(AddressOf Idle), "still acquiring")
-            Ui.Run(
-                Sub()
-                    f.ContDisplay.Checked = True
-                    Application.DoEvents()
-                    Globals.oSC.IO.Close()
-                    For Each r In restore
-                        r()
-                    Next
-                    f.SetSimulationMode()
-                End Sub)
-        End Try
     End Sub
 
     ''' <summary>Stopped, and none of the window's or the model's background workers busy.</summary>
@@ -312,17 +291,6 @@ Public Class AcquisitionTests
                         Assert.Equal("0.400", Globals.myControls.RangeBox.Text)
                         Globals.myControls.Close()
                     End Sub)
-            End Sub)
-    End Sub
-
-    <Fact>
-    Public Sub ReferenceClockMenuSwitchesTheScope()
-        OnScope(
-            Sub(f)
-                Ui.Run(Sub() f.ExtClkMenu.PerformClick())
-                Assert.Equal("1", Query(":TIM:REFC?"))
-                Ui.Run(Sub() f.InternalToolStripMenuItem.PerformClick())
-                Assert.Equal("0", Query(":TIM:REFC?"))
             End Sub)
     End Sub
 

@@ -359,29 +359,12 @@ Public Class CWTests
 
     <Fact>
     Public Sub IFSubSamplingPanelGivesTheNyquistBandOfTheEnteredFrequencies()
-        Dim f = MainWindow.Open()
-        Dim g = GetType(ORA).Assembly.GetType("Oscope_RADAR_Analyzer.Globals")
-        Dim names = {"samplePoints", "sampleFrequency", "sampleInterval", "TimeDelay", "TimeWindow", "sampleFrequencySet", "sampleIntervalSet",
-                     "TimeWindowSet", "dGlobalMaxValidFrequency", "dGlobalMinValidFrequency", "Status", "Changes"}
-        Dim saved = names.Select(Function(n) g.GetField(n).GetValue(Nothing)).ToArray()
-        Dim model = {ORA.IMain.dMaxValidFrequency, ORA.IMain.dMinValidFrequency, ORA.IMain.dIFSubSamplingMinFrequency, ORA.IMain.dIFSubSamplingMaxFrequency, ORA.IMain.iSmoothingFactor}
-        Dim horizontal As String() = Nothing
         ' A click on the check box (it has no PerformClick) ticks it and raises Click.
-        Dim click = Sub() GetType(CheckBox).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.IfSubSampleBox, {EventArgs.Empty})
+        Dim click = Sub(f As ORA) GetType(CheckBox).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.IfSubSampleBox, {EventArgs.Empty})
+        Licence.Behind(Sub(f)
         Try
-            ' As InitializeORA leaves a passed licence check: a session on the scope stand-in.
             Ui.Run(Sub()
-                Globals.rm = New VisaComLib.ResourceManagerClass
-                Globals.oSC = New VisaComLib.FormattedIO488Class
-                Globals.oSC.IO = Globals.rm.Open(Globals.sScopeVisa, , 2000)
-                Globals.bScopeInitialized = True
-                horizontal = {":ACQ:POIN", ":ACQ:SRAT", ":TIM:POS", ":TIM:RANG"}.Select(Function(q)
-                    Globals.oSC.WriteString(q & "?")
-                    Return q & " " & Globals.oSC.ReadString().Trim()
-                End Function).ToArray()
-            End Sub)
-            Ui.Run(Sub()
-                click()
+                click(f)
                 Dim c = Application.OpenForms.OfType(Of CWControl)().Single()
                 Dim band = Function() {c.NyqMin.Text, c.NyqCenter.Text, c.NyqMax.Text, c.ZoneNumBox.Text, c.ZonePolarityBox.Text, c.AliasSRBox.Text}
                 Assert.True(ORA.IMain.bIFSubSamplingEnabled)
@@ -408,24 +391,12 @@ Public Class CWTests
             Assert.True(Ui.WaitFor(Function() Ui.Messages.Contains("Max Frequency must be greater than Min Frequency"), 5))
         Finally
             Ui.Run(Sub()
-                If f.IfSubSampleBox.Checked Then click()
+                If f.IfSubSampleBox.Checked Then click(f)
                 For Each w In Application.OpenForms.OfType(Of CWControl)().ToList()
                     w.Close()
                 Next
-                For Each h In If(horizontal, {})
-                    Globals.oSC.WriteString(h)
-                Next
-                If Globals.oSC?.IO IsNot Nothing Then Globals.oSC.IO.Close()
-                Globals.oSC = Nothing
-                Globals.rm = Nothing
-                Globals.bScopeInitialized = False
             End Sub)
-            For i = 0 To names.Length - 1
-                g.GetField(names(i)).SetValue(Nothing, saved(i))
-            Next
-            ORA.IMain.dMaxValidFrequency = model(0) : ORA.IMain.dMinValidFrequency = model(1)
-            ORA.IMain.dIFSubSamplingMinFrequency = model(2) : ORA.IMain.dIFSubSamplingMaxFrequency = model(3)
-            ORA.IMain.iSmoothingFactor = CInt(model(4))
         End Try
+        End Sub)
     End Sub
 End Class

@@ -21,38 +21,20 @@ Public Class FileTests
     End Function
 
     ''' <summary>
-    ''' Runs the job with the model as a passed licence check leaves it (the scope session open on the
-    ''' stand-in) and the menus that simulation mode disables enabled, then puts simulation mode back.
+    ''' Runs the job behind the licence check (Licence.Behind); afterwards the markers are off and the
+    ''' display is back on volts.
     ''' </summary>
     Private Shared Sub BehindLicence(f As ORA, job As Action)
-        Dim startEnabled = Ui.Run(Function() f.StartBtn.Enabled)
-        Ui.Run(Sub()
-                   Globals.rm = New VisaComLib.ResourceManagerClass()
-                   Globals.oSC = New VisaComLib.FormattedIO488Class()
-                   Globals.oSC.IO = Globals.rm.Open("TCPIP0::127.0.0.1::" & MainWindow.ScopePort & "::SOCKET", , 2000)
-                   Globals.HWLicensed = True
-                   Globals.bScopeInitialized = True
-                   Globals.DataInput = DataInputSource.Hardware
-                   For Each m In {f.StateToolStripMenuItem, f.StateToolStripMenuItem1, f.SaveSignalToolStripMenuItem, f.SignalRF2ToolStripMenuItem, f.UtilitiesToolStripMenuItem}
-                       m.Enabled = True
-                   Next
-               End Sub)
-        Try
-            job()
-        Finally
-            Ui.Run(Sub()
-                       If f.MkrPanel.Visible Then f.CentMkrBtn.PerformClick()
-                       f.DisplaySelect.SelectedIndex = 0
-                       Globals.oSC.IO.Close()
-                       Globals.oSC = Nothing
-                       Globals.rm = Nothing
-                       Globals.HWLicensed = False
-                       Globals.bScopeInitialized = False
-                       f.EnableHWInput()
-                       f.SetSimulationMode()
-                       f.StartBtn.Enabled = startEnabled
-                   End Sub)
-        End Try
+        Licence.Behind(Sub(w)
+                           Try
+                               job()
+                           Finally
+                               Ui.Run(Sub()
+                                          If f.MkrPanel.Visible Then f.CentMkrBtn.PerformClick()
+                                          f.DisplaySelect.SelectedIndex = 0
+                                      End Sub)
+                           End Try
+                       End Sub)
     End Sub
 
     <Fact>

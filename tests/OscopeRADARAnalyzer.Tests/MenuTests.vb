@@ -1,6 +1,6 @@
 ' Tests of the main window's menu items, scale buttons and per-division links as their Handles
 ' clauses join them, and of the Pulsed RF Settings Calculator that Help > ADC Parameter Calculator
-' opens. Jobs that need the oscilloscope run in the state a passed licence check leaves (Licensed).
+' opens. Jobs that need the oscilloscope run behind the licence check (Licence.Behind).
 Imports System.Diagnostics
 Imports System.Drawing
 Imports System.IO
@@ -11,38 +11,6 @@ Imports Xunit
 
 Public Class MenuTests
     Private Const ExitChild As String = "ORA_TESTS_CONFIRM_EXIT"
-
-    ''' <summary>
-    ''' Runs action as InitializeORA leaves things after a passed licence check: a session open on the
-    ''' scope stand-in, the hardware input, and the menus SetSimulationMode would have disabled left
-    ''' enabled. Afterwards the session is closed and the window put back into simulation mode.
-    ''' </summary>
-    Private Shared Sub Licensed(f As ORA, action As Action)
-        Ui.Run(Sub()
-                   Globals.rm = New VisaComLib.ResourceManagerClass
-                   Globals.oSC = New VisaComLib.FormattedIO488Class
-                   Globals.oSC.IO = Globals.rm.Open(Globals.sScopeVisa, , 2000)
-                   Globals.HWLicensed = True
-                   Globals.bScopeInitialized = True
-                   Globals.DataInput = DataInputSource.Hardware
-                   f.MainGroup.Enabled = True
-                   f.ControlToolStripMenuItem.Enabled = True
-                   f.UtilitiesToolStripMenuItem.Enabled = True
-               End Sub)
-        Try
-            action()
-        Finally
-            Ui.Run(Sub()
-                       Globals.oSC.IO.Close()
-                       Globals.oSC = Nothing
-                       Globals.rm = Nothing
-                       Globals.HWLicensed = False
-                       Globals.bScopeInitialized = False
-                       Globals.DataInput = DataInputSource.Simulated
-                       f.SetSimulationMode()
-                   End Sub)
-        End Try
-    End Sub
 
     Private Shared Function Scope(query As String) As String
         Globals.oSC.WriteString(query)
@@ -87,7 +55,7 @@ Public Class MenuTests
     <Fact>
     Public Sub ControlStartAndStopRunAndIdleTheAcquisition()
         Dim f = MainWindow.Open()
-        Licensed(f, Sub()
+        Licence.Behind(Sub(w)
                         Ui.Run(Sub() f.StartToolStripMenuItem.PerformClick())
                         Try
                             Assert.Equal(StatusValues.Running, Globals.Status)
@@ -107,7 +75,7 @@ Public Class MenuTests
     <Fact>
     Public Sub ControlHWInputSelectAndLocalTakeTheHardwareBack()
         Dim f = MainWindow.Open()
-        Licensed(f, Sub()
+        Licence.Behind(Sub(w)
                         Ui.Run(Sub()
                                    f.DisableHWInput()   ' as a recalled recording leaves it
                                    ORA.IMain.bShowCWControlPanelGUI = False
@@ -124,7 +92,7 @@ Public Class MenuTests
     <Fact>
     Public Sub ReferenceClockItemsSetTheScopesReference()
         Dim f = MainWindow.Open()
-        Licensed(f, Sub()
+        Licence.Behind(Sub(w)
                         Ui.Run(Sub()
                                    f.ExtClkMenu.PerformClick()
                                    Assert.Equal("1", Scope(":TIM:REFC?"))
@@ -290,27 +258,37 @@ Public Class MenuTests
     <Fact>
     Public Sub ADCParameterCalculatorOpensTheCalculatorThatComputesFromItsFields()
         Dim f = MainWindow.Open()
-        Ui.Run(Sub()
-                   ' Simulation mode disables the item; a licensed program leaves it enabled.
-                   f.ADCParameterCalculatorToolStripMenuItem.Enabled = True
-                   f.ADCParameterCalculatorToolStripMenuItem.PerformClick()
-                   f.ADCParameterCalculatorToolStripMenuItem.Enabled = False
-                   Dim calc = Application.OpenForms.OfType(Of TCalculator)().Single()
-                   Try
-                       Assert.Equal("Pulsed RF Settings Calculator", calc.Text)
-                       ' The recording's pulses: every 4 us, five of them, on 100 MHz.
-                       calc.PRIBox.Text = "4" : calc.NumPulsesBox.Text = "5" : calc.SampFreqBox.Text = "100"
-                       calc.CalcButton.PerformClick()
-                       ' 20 us of capture: the 0.5 s least timeout, 2 x 100 MHz -> 200 MSa/s, 4000 points.
-                       Assert.Equal({"0.5", "200", "4000"}, {calc.TimeOutResult.Text, calc.SRateValResult.Text, calc.MemValResult.Text})
-                       ' Empty fields: the PRI falls back to 10 us x 100 pulses, the RF to 1000 MHz.
-                       calc.PRIBox.Text = "" : calc.SampFreqBox.Text = ""
-                       calc.CalcButton.PerformClick()
-                       Assert.Equal({"10.0", "100", "1000"}, {calc.PRIBox.Text, calc.NumPulsesBox.Text, calc.SampFreqBox.Text})
-                       Assert.Equal({"0.5", "2000", "2000000"}, {calc.TimeOutResult.Text, calc.SRateValResult.Text, calc.MemValResult.Text})
-                   Finally
-                       calc.Close()
-                   End Try
-               End Sub)
+        ' Simulation mode disables the item; a licensed program leaves it enabled.
+        Licence.Behind(Sub(w)
+                           ORA.IMain.dTimeOut = 7
+                           Dim horizontal = Function() {Scope(":ACQ:POIN?"), Scope(":ACQ:SRAT?"), CStr(ORA.IMain.dTimeOut)}
+                           Ui.Run(Sub()
+                                      Dim before = horizontal()
+                                      f.ADCParameterCalculatorToolStripMenuItem.PerformClick()
+                                      Dim calc = Application.OpenForms.OfType(Of TCalculator)().Single()
+                                      Try
+                                          Assert.Equal("Pulsed RF Settings Calculator", calc.Text)
+                                          ' Empty fields: the PRI falls back to 10 us x 100 pulses, the RF to 1000 MHz.
+                                          calc.PRIBox.Text = "" : calc.SampFreqBox.Text = ""
+                                          calc.CalcButton.PerformClick()
+                                          Assert.Equal({"10.0", "100", "1000"}, {calc.PRIBox.Text, calc.NumPulsesBox.Text, calc.SampFreqBox.Text})
+                                          Assert.Equal({"0.5", "2000", "2000000"}, {calc.TimeOutResult.Text, calc.SRateValResult.Text, calc.MemValResult.Text})
+                                      Finally
+                                          calc.Close()
+                                      End Try
+                                      ' Closed without Apply: the scope and the timeout stay as they were.
+                                      Assert.Equal(before, horizontal())
+                                      f.ADCParameterCalculatorToolStripMenuItem.PerformClick()
+                                      calc = Application.OpenForms.OfType(Of TCalculator)().Single()
+                                      ' The recording's pulses: every 4 us, five of them, on 100 MHz.
+                                      calc.PRIBox.Text = "4" : calc.NumPulsesBox.Text = "5" : calc.SampFreqBox.Text = "100"
+                                      calc.CalcButton.PerformClick()
+                                      ' 20 us of capture: the 0.5 s least timeout, 2 x 100 MHz -> 200 MSa/s, 4000 points.
+                                      Assert.Equal({"0.5", "200", "4000"}, {calc.TimeOutResult.Text, calc.SRateValResult.Text, calc.MemValResult.Text})
+                                      ' Apply: the points and rate go to the scope, the timeout to the model.
+                                      calc.ApplyButton.PerformClick()
+                                      Assert.Equal({"4000", "200000000", "0.5"}, horizontal())
+                                  End Sub)
+                       End Sub)
     End Sub
 End Class

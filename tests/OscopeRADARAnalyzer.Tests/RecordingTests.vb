@@ -39,7 +39,7 @@ Public Class RecordingTests
     ''' </summary>
     Private Shared Sub OnRecording(measurement As Integer, test As Action(Of ORA), Optional path As String = Nothing, Optional licensed As Boolean = False)
         If licensed Then
-            BehindLicence(Sub(w) OnRecording(measurement, test, path))
+            Licence.Behind(Sub(w) OnRecording(measurement, test, path))
             Return
         End If
         Dim f = Recall(If(path, Recording()))
@@ -49,40 +49,6 @@ Public Class RecordingTests
             test(f)
         Finally
             Ui.Run(Sub() f.DisplaySelect.SelectedIndex = 0)
-        End Try
-    End Sub
-
-    ''' <summary>
-    ''' The scope as a passed licence check leaves it (MainModel.InitializeORA): the session to the
-    ''' stand-in set up by InitialHardwareSetup, HWLicensed, and the window's controls that
-    ''' simulation mode turns off turned on. Afterwards the session is closed, the Globals and the
-    ''' model's fields are put back and the window back in simulation mode, as the start left them.
-    ''' </summary>
-    Private Shared Sub BehindLicence(test As Action(Of ORA))
-        Dim f = MainWindow.Open()
-        Dim restore = {Keep(GetType(Globals), Nothing), Keep(ORA.IMain.GetType(), ORA.IMain)}
-        Ui.Run(
-            Sub()
-                Globals.rm = New VisaComLib.ResourceManagerClass
-                Globals.oSC = New VisaComLib.FormattedIO488Class
-                ORA.IMain.InitialHardwareSetup(Globals.HardwarePresent, Globals.SerialNumber, Globals.OptionID)
-                Globals.HWLicensed = True
-                f.MainGroup.Enabled = True : f.AcqGroup.Enabled = True : f.UtilitiesToolStripMenuItem.Enabled = True
-                f.SettingsBtn.Visible = True : f.SettingsBtn.Enabled = True
-                f.CH1FreqPhaseBtn.Visible = True : f.CH2FreqPhaseBtn.Visible = True
-            End Sub)
-        Try
-            test(f)
-        Finally
-            Ui.Run(
-                Sub()
-                    Application.DoEvents()
-                    Globals.oSC.IO.Close()
-                    For Each r In restore
-                        r()
-                    Next
-                    f.SetSimulationMode()
-                End Sub)
         End Try
     End Sub
 
@@ -274,7 +240,7 @@ Public Class RecordingTests
                     f.MarkerAdvancebtn.PerformClick()
                     f.CursorXSet.Value = f.CursorXSet.Maximum * 3 \ 4
                 End Sub)
-            ' The readouts stay what the markers read (the CursorTimer ticks every 250 ms).
+            ' The readouts stay what the markers read (nothing starts CursorTimer; the sliders' handlers set them).
             Threading.Thread.Sleep(700)
             Ui.Run(
                 Sub()
@@ -349,7 +315,7 @@ Public Class RecordingTests
     <Fact>
     Public Sub TimeUnitsScaleTheTimeAxis()
         Dim path = Recording()
-        BehindLicence(
+        Licence.Behind(
             Sub(f)
                 ' The first recall stops the scope's continuous sweep, which would take the change.
                 Recall(path)
@@ -370,7 +336,7 @@ Public Class RecordingTests
 
     <Fact>
     Public Sub CloseAllOpenPlotWindows()
-        BehindLicence(
+        Licence.Behind(
             Sub(f)
                 ' A plot window as the analyzers hand it to the main window's PlotTimer.
                 Ui.Run(
@@ -394,7 +360,7 @@ Public Class RecordingTests
     Public Sub DifferentialFrequencyAndPhaseOfTwoChannels()
         ' A recording holds one channel: the two come from the stand-in, which serves the recording
         ' on every channel, so both the frequency and the phase differences are 0.
-        BehindLicence(
+        Licence.Behind(
             Sub(f)
                 Ui.Run(
                     Sub()

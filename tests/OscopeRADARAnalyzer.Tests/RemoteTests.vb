@@ -31,50 +31,29 @@ Public Class RemoteTests
         End Try
     End Sub
 
-    ''' <summary>Behind the licence check: the session to the stand-in and the state InitializeORA sets after a passed check.</summary>
-    Private Shared Sub Hardware(present As Boolean)
-        If present Then
-            Globals.rm = New VisaComLib.ResourceManagerClass
-            Globals.oSC = New VisaComLib.FormattedIO488Class
-            Globals.oSC.IO = Globals.rm.Open("TCPIP0::127.0.0.1::" & MainWindow.ScopePort & "::SOCKET")
-        Else
-            Globals.oSC.IO.Close()
-            Globals.oSC = Nothing
-            Globals.rm = Nothing
-        End If
-        Globals.bScopeInitialized = present
-        Globals.DataInput = If(present, DataInputSource.Hardware, DataInputSource.Simulated)
-    End Sub
-
     <Fact>
     Public Sub SetsModeAndMeasurementAndTheMainWindowFollows()
         Dim app = Remote()
-        Dim f = MainWindow.Open()
-        Dim sweep = Globals.bContinuousSweep, segments = Globals.nbrSegments, measurement = Globals.Measurement
-        Dim status = Globals.Status, smoothing = ORA.IMain.iSmoothingFactor
-        Hardware(True)
-        Try
-            Ui.Run(Sub()
-                       app.ModeSet(0, 1)
-                       Assert.Equal("SingleSweep", app.ModeRead())
-                       Assert.True(f.SingDisplay.Checked)
-                       app.MeasurementSet(2)
-                       Assert.Equal("FrequencyVersusTime", app.MeasurementRead())
-                       Assert.Equal(2, f.DisplaySelect.SelectedIndex)
-                       Assert.True(f.FreqTimeBox.Visible)
-                   End Sub)
-        Finally
-            Ui.Run(Sub()
-                       app.ModeSet(1, segments)
-                       app.MeasurementSet(measurement)
-                   End Sub)
-            Hardware(False)
-            Globals.bContinuousSweep = sweep
-            Globals.Status = status
-            ORA.IMain.iSmoothingFactor = smoothing
-            Globals.bRemoteSegmentAnalysis = False
-        End Try
-        Assert.True(Ui.Run(Function() f.ContDisplay.Checked))
+        Dim segments = Globals.nbrSegments, measurement = Globals.Measurement
+        Licence.Behind(Sub(f)
+                           Try
+                               Ui.Run(Sub()
+                                          app.ModeSet(0, 1)
+                                          Assert.Equal("SingleSweep", app.ModeRead())
+                                          Assert.True(f.SingDisplay.Checked)
+                                          app.MeasurementSet(2)
+                                          Assert.Equal("FrequencyVersusTime", app.MeasurementRead())
+                                          Assert.Equal(2, f.DisplaySelect.SelectedIndex)
+                                          Assert.True(f.FreqTimeBox.Visible)
+                                      End Sub)
+                           Finally
+                               Ui.Run(Sub()
+                                          app.ModeSet(1, segments)
+                                          app.MeasurementSet(measurement)
+                                      End Sub)
+                           End Try
+                       End Sub)
+        Assert.True(Ui.Run(Function() MainWindow.Open().ContDisplay.Checked))
     End Sub
 
     <Fact>

@@ -9,52 +9,32 @@ Imports Xunit
 Public Class StreamingTests
 
     ''' <summary>
-    ''' The scope as a passed licence check leaves it (the session to the stand-in set up by
-    ''' InitialHardwareSetup, HWLicensed, the controls simulation mode turns off turned on, the
-    ''' sweep stopped), then Stream: the test gets the capture window, storing under a folder of its
-    ''' own (Select Storage Directory). Afterwards the window is left and disposed, the stand-in reset,
-    ''' the session closed, the Globals and the model's fields put back and the main window in
-    ''' simulation mode again, as the start left them.
+    ''' Behind the licence check (Licence.Behind), then Stream: the test gets the capture window,
+    ''' storing under a folder of its own (Select Storage Directory). Afterwards the window is left and
+    ''' disposed.
     ''' </summary>
     Private Shared Sub Streaming(test As Action(Of StreamingADC, String))
-        Dim f = MainWindow.Open()
-        Dim restore = {Keep(GetType(Globals), Nothing), Keep(ORA.IMain.GetType(), ORA.IMain)}
         Dim cwd = Environment.CurrentDirectory
         Dim store = Signals.TempFolder("captures")
-        Try
-            Ui.Run(Sub()
-                       Globals.rm = New VisaComLib.ResourceManagerClass
-                       Globals.oSC = New VisaComLib.FormattedIO488Class
-                       ORA.IMain.InitialHardwareSetup(Globals.HardwarePresent, Globals.SerialNumber, Globals.OptionID)
-                       Globals.HWLicensed = True
-                       f.MainGroup.Enabled = True : f.AcqGroup.Enabled = True : f.TimeGroup.Enabled = True
-                       f.StopBtn.PerformClick()
-                       f.StreamBtn.PerformClick()
-                   End Sub)
-            Ui.Answer(store)
-            Ui.Run(Sub() f.oStream.ChoosePathBtn.PerformClick())
-            test(f.oStream, store)
-        Finally
-            SyncLock Ui.Drivers
-                Ui.Drivers.Remove(GetType(ORASegmentAnalyzer))
-            End SyncLock
-            Ui.Run(Sub()
-                       Try
-                           Globals.myControls.Hide()
-                           If f.oStream IsNot Nothing AndAlso f.oStream.Visible Then f.oStream.ExitStreamBtn.PerformClick()
-                           f.oStream?.Dispose()
-                           f.ContDisplay.Checked = True
-                           Globals.oSC.WriteString("*RST")
-                       Finally
-                           Globals.oSC.IO?.Close()
-                           For Each r In restore
-                               r()
-                           Next
-                           f.SetSimulationMode()
-                       End Try
-                   End Sub)
-            Environment.CurrentDirectory = cwd
-        End Try
+        Licence.Behind(Sub(f)
+                           Try
+                               Ui.Run(Sub() f.StreamBtn.PerformClick())
+                               Ui.Answer(store)
+                               Ui.Run(Sub() f.oStream.ChoosePathBtn.PerformClick())
+                               test(f.oStream, store)
+                           Finally
+                               SyncLock Ui.Drivers
+                                   Ui.Drivers.Remove(GetType(ORASegmentAnalyzer))
+                               End SyncLock
+                               Ui.Run(Sub()
+                                          Globals.myControls.Hide()
+                                          If f.oStream IsNot Nothing AndAlso f.oStream.Visible Then f.oStream.ExitStreamBtn.PerformClick()
+                                          f.oStream?.Dispose()
+                                          f.ContDisplay.Checked = True
+                                      End Sub)
+                               Environment.CurrentDirectory = cwd
+                           End Try
+                       End Sub)
     End Sub
 
     Private Shared Function Query(q As String) As String

@@ -7,6 +7,7 @@ Imports System.Diagnostics
 Imports System.IO
 Imports System.Net
 Imports System.Net.Sockets
+Imports System.Windows.Forms
 
 Friend Module MainWindow
     Private window As ORA
@@ -74,4 +75,47 @@ Friend Module State
                    Next
                End Sub
     End Function
+End Module
+
+Friend Module Licence
+    ''' <summary>
+    ''' Runs test as a passed licence check leaves the program (MainModel.InitializeORA): the session to
+    ''' the stand-in opened and set up (reset) by InitialHardwareSetup, HWLicensed, the hardware input
+    ''' (EnableHWInput, as ORA_Load), the window's controls that simulation mode turns off turned on, and
+    ''' the acquisition stopped. Afterwards the session is closed, the Globals and the model's fields put
+    ''' back, and the window in simulation mode again with Start as it was, as the start left them.
+    ''' </summary>
+    Friend Sub Behind(test As Action(Of ORA))
+        Dim f = MainWindow.Open()
+        Dim restore = {Keep(GetType(Globals), Nothing), Keep(ORA.IMain.GetType(), ORA.IMain)}
+        Dim startEnabled = Ui.Run(Function() f.StartBtn.Enabled)
+        Ui.Run(Sub()
+                   Globals.rm = New VisaComLib.ResourceManagerClass
+                   Globals.oSC = New VisaComLib.FormattedIO488Class
+                   ORA.IMain.InitialHardwareSetup(Globals.HardwarePresent, Globals.SerialNumber, Globals.OptionID)
+                   Globals.HWLicensed = True
+                   f.EnableHWInput()
+                   f.MainGroup.Enabled = True : f.AcqGroup.Enabled = True : f.TimeGroup.Enabled = True
+                   f.SettingsBtn.Visible = True : f.SettingsBtn.Enabled = True
+                   f.CH1FreqPhaseBtn.Visible = True : f.CH2FreqPhaseBtn.Visible = True
+                   For Each m In {f.PresetToolStripMenuItem, f.StateToolStripMenuItem, f.StateToolStripMenuItem1, f.SaveSignalToolStripMenuItem, f.SignalRF2ToolStripMenuItem,
+                                  f.SignalRF3ToolStripMenuItem, f.SignalRF4ToolStripMenuItem, f.ControlToolStripMenuItem, f.UtilitiesToolStripMenuItem, f.ADCParameterCalculatorToolStripMenuItem}
+                       m.Enabled = True
+                   Next
+                   f.StopBtn.PerformClick()
+               End Sub)
+        Try
+            test(f)
+        Finally
+            Ui.Run(Sub()
+                       Application.DoEvents()
+                       Globals.oSC.IO.Close()
+                       For Each r In restore
+                           r()
+                       Next
+                       f.SetSimulationMode()
+                       f.StartBtn.Enabled = startEnabled
+                   End Sub)
+        End Try
+    End Sub
 End Module
