@@ -39,14 +39,6 @@ Public Class AcquisitionTests
         Assert.True(Ui.WaitFor(Function() f.StatusDisplay.Text = statusText AndAlso Globals.Status = StatusValues.Idle), f.StatusDisplay.Text)
     End Sub
 
-    ''' <summary>Asks the stand-in over the program's own session.</summary>
-    Private Shared Function Query(q As String) As String
-        Return Ui.Run(Function()
-                          Globals.oSC.WriteString(q)
-                          Return Globals.oSC.ReadString().Trim()
-                      End Function)
-    End Function
-
     ''' <summary>The recording's volts at sample i (1 ns each).</summary>
     Private Shared Function Volts(i As Integer) As Double
         Dim t = i * Signals.SampleInterval

@@ -37,13 +37,6 @@ Public Class StreamingTests
                        End Sub)
     End Sub
 
-    Private Shared Function Query(q As String) As String
-        Return Ui.Run(Function()
-                          Globals.oSC.WriteString(q)
-                          Return Globals.oSC.ReadString().Trim()
-                      End Function)
-    End Function
-
     ''' <summary>Types a time window per segment (unit index: 0 s, 1 ms, 2 us, 3 ns) and applies it.</summary>
     Private Shared Sub SetWindow(s As StreamingADC, value As Decimal, unit As Integer)
         Ui.Run(Sub()

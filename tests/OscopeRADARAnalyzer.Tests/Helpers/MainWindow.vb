@@ -118,4 +118,12 @@ Friend Module Licence
                    End Sub)
         End Try
     End Sub
+
+    ''' <summary>Asks the stand-in over the program's own session, from the test thread.</summary>
+    Friend Function Query(q As String) As String
+        Return Ui.Run(Function()
+                          Globals.oSC.WriteString(q)
+                          Return Globals.oSC.ReadString().Trim()
+                      End Function)
+    End Function
 End Module
