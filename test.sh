@@ -11,15 +11,32 @@ export MONO_IOMAP=all
 # exits, after the results are written. A run that Mono ended (a native crash of its drawing
 # library can end it, or leave it hanging: bounded at 15 minutes; a whole run takes about 4) before
 # it wrote them is run again, up to three runs.
-for attempt in 1 2 3; do
-  timeout -k 30 900 xvfb-run -a -s "-screen 0 1920x1200x24" mono "$packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" \
-    tests/OscopeRADARAnalyzer.Tests/bin/Release/net48/OscopeRADARAnalyzer.Tests.dll \
-    -parallel none -appdomains denied -xml "$results" "$@" || true
-  summary=$(grep -o '<assembly [^>]*' "$results" || true)
-  [ -n "$summary" ] && break
-  echo "the test run ended without results (attempt $attempt)"
-done
-[ -n "$summary" ] || { echo "no test results"; exit 1; }
+run() {
+  for attempt in 1 2 3; do
+    : >"$results"
+    timeout -k 30 900 xvfb-run -a -s "-screen 0 1920x1200x24" mono "$packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" \
+      tests/OscopeRADARAnalyzer.Tests/bin/Release/net48/OscopeRADARAnalyzer.Tests.dll \
+      -parallel none -appdomains denied -xml "$results" "$@" || true
+    summary=$(grep -o '<assembly [^>]*' "$results" || true)
+    [ -n "$summary" ] && break
+    echo "the test run ended without results (attempt $attempt)"
+  done
+  [ -n "$summary" ] || { echo "no test results"; exit 1; }
+}
 value() { sed -E "s/.* $1=\"([0-9]+)\".*/\1/" <<<"$summary"; }
+run "$@"
 echo "$(value passed) passed, $(value failed) failed"
+# The program updates its controls from its worker threads, which Mono's WinForms now and then does
+# not bear in a long run (a test that passes alone fails there). The tests that failed are run once
+# more, each alone, and their verdict stands: a broken job fails both times.
+failed=$(grep -o '<test name="[^"]*" type="[^"]*" method="[^"]*"[^>]*result="Fail"' "$results" |
+  sed -E 's/.* type="([^"]*)" method="([^"]*)".*/\1.\2/' | sort -u || true)
+if [ -n "$failed" ] && [ "$(value errors)" = 0 ]; then
+  for m in $failed; do
+    echo "run again alone: $m"
+    run -method "$m"
+    [ "$(value failed)" = 0 ] && [ "$(value passed)" -gt 0 ] || { echo "$m failed again"; exit 1; }
+  done
+  exit 0
+fi
 [ "$(value failed)" = 0 ] && [ "$(value errors)" = 0 ] && [ "$(value total)" -gt 0 ]

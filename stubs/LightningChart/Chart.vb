@@ -43,8 +43,13 @@ Namespace Arction.LightningChartUltimate
             Repaint()
         End Sub
 
+        ''' <summary>
+        ''' Asked on the chart's own thread: the program updates its charts from its worker threads
+        ''' too, and Mono's WinForms does not bear a repaint asked from another thread.
+        ''' </summary>
         Friend Sub Repaint()
-            If updateDepth = 0 Then Invalidate()
+            If updateDepth > 0 Then Return
+            If InvokeRequired Then BeginInvoke(New MethodInvoker(AddressOf Invalidate)) Else Invalidate()
         End Sub
 
         Protected Overrides Sub OnPaint(e As PaintEventArgs)

@@ -38,7 +38,7 @@ Namespace NineRays.Win.Widgets
                 value = Math.Max(minimumField, Math.Min(maximumField, value))
                 If value = valueField Then Return
                 valueField = value
-                Invalidate()
+                Repaint(Me)
                 RaiseEvent ValueChanged(Me, EventArgs.Empty)
             End Set
         End Property
@@ -51,7 +51,7 @@ Namespace NineRays.Win.Widgets
             Set(ByVal value As Integer)
                 minimumField = value
                 If maximumField < value Then maximumField = value
-                Invalidate()
+                Repaint(Me)
                 Me.Value = valueField
             End Set
         End Property
@@ -64,7 +64,7 @@ Namespace NineRays.Win.Widgets
             Set(ByVal value As Integer)
                 maximumField = value
                 If minimumField > value Then minimumField = value
-                Invalidate()
+                Repaint(Me)
                 Me.Value = valueField
             End Set
         End Property
@@ -76,7 +76,7 @@ Namespace NineRays.Win.Widgets
             End Get
             Set(ByVal value As Orientation)
                 orientationField = value
-                Invalidate()
+                Repaint(Me)
             End Set
         End Property
 
@@ -87,7 +87,7 @@ Namespace NineRays.Win.Widgets
             End Get
             Set(ByVal value As Color)
                 barColor = value
-                Invalidate()
+                Repaint(Me)
             End Set
         End Property
 
@@ -98,7 +98,7 @@ Namespace NineRays.Win.Widgets
             End Get
             Set(ByVal value As Color)
                 thumbColor = value
-                Invalidate()
+                Repaint(Me)
             End Set
         End Property
 
@@ -109,7 +109,7 @@ Namespace NineRays.Win.Widgets
             End Get
             Set(ByVal value As Integer)
                 barIndentField = value
-                Invalidate()
+                Repaint(Me)
             End Set
         End Property
 
@@ -120,7 +120,7 @@ Namespace NineRays.Win.Widgets
             End Get
             Set(ByVal value As Integer)
                 indicatorWidthField = value
-                Invalidate()
+                Repaint(Me)
             End Set
         End Property
 
@@ -131,7 +131,7 @@ Namespace NineRays.Win.Widgets
             End Get
             Set(ByVal value As Size)
                 sliderSizeField = value
-                Invalidate()
+                Repaint(Me)
             End Set
         End Property
 

@@ -46,6 +46,16 @@ Namespace NineRays.Win.Widgets
         Left
     End Enum
 
+    Friend Module Painting
+        ''' <summary>
+        ''' Asks for the widget's repaint on its own thread: the program sets the widgets from its worker
+        ''' threads too, and Mono's WinForms does not bear a repaint asked from another thread.
+        ''' </summary>
+        Friend Sub Repaint(ByVal widget As Control)
+            If widget.InvokeRequired Then widget.BeginInvoke(New MethodInvoker(AddressOf widget.Invalidate)) Else widget.Invalidate()
+        End Sub
+    End Module
+
     ''' <summary>A widget's border settings; changing them repaints the widget.</summary>
     Public Class Bevel
         Private ReadOnly owner As Control
@@ -61,7 +71,7 @@ Namespace NineRays.Win.Widgets
             End Get
             Set(ByVal value As BevelStyle)
                 styleValue = value
-                owner.Invalidate()
+                Repaint(owner)
             End Set
         End Property
 

@@ -35,7 +35,7 @@ Namespace NineRays.Win.Widgets
             End Get
             Set(ByVal value As Boolean)
                 checkedValue = value
-                Invalidate()
+                Repaint(Me)
             End Set
         End Property
 
@@ -45,7 +45,7 @@ Namespace NineRays.Win.Widgets
             End Get
             Set(ByVal value As Color)
                 activeColor = value
-                Invalidate()
+                Repaint(Me)
             End Set
         End Property
 
@@ -55,7 +55,7 @@ Namespace NineRays.Win.Widgets
             End Get
             Set(ByVal value As Color)
                 inactiveColor = value
-                Invalidate()
+                Repaint(Me)
             End Set
         End Property
 
@@ -65,7 +65,7 @@ Namespace NineRays.Win.Widgets
             End Get
             Set(ByVal value As ShapeKinds)
                 shapeValue = value
-                Invalidate()
+                Repaint(Me)
             End Set
         End Property
 

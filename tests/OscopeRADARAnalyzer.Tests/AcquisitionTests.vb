@@ -270,6 +270,9 @@ Public Class AcquisitionTests
     Public Sub AutoRangeSetsTheRangeFromTheScopesAutoscale()
         OnScope(
             Sub(f)
+                ' The settings offer Auto Range on the Volts display only.
+                Ui.Run(Sub() f.DisplaySelect.SelectedIndex = 0)
+                Assert.True(Ui.WaitFor(Function() Globals.Measurement = Measurements.VoltsVersusTime))
                 Ui.Run(Sub() f.SettingsBtn.PerformClick())
                 Ui.Run(Sub() Globals.myControls.AutoRangeBtn.PerformClick())
                 ' Then the continuous sweep goes on.
