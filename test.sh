@@ -9,8 +9,8 @@ results=$(mktemp)
 export MONO_IOMAP=all
 # The verdict is the runner's results file: Mono may end the tests' UI thread roughly as the runner
 # exits, after the results are written. A run that Mono ended (a native crash of its drawing
-# library can end it, or leave it hanging: bounded at 15 minutes; a whole run takes about 4) before
-# it wrote them is run again, up to three runs.
+# library can end it, or leave it hanging: bounded at 15 minutes) before it wrote them is run
+# again, up to three runs.
 run() {
   for attempt in 1 2 3; do
     : >"$results"
@@ -24,19 +24,28 @@ run() {
   [ -n "$summary" ] || { echo "no test results"; exit 1; }
 }
 value() { sed -E "s/.* $1=\"([0-9]+)\".*/\1/" <<<"$summary"; }
-run "$@"
-echo "$(value passed) passed, $(value failed) failed"
 # The program updates its controls from its worker threads, which Mono's WinForms now and then does
-# not bear in a long run (a test that passes alone fails there). The tests that failed are run once
-# more, each alone, and their verdict stands: a broken job fails both times.
-failed=$(grep -o '<test name="[^"]*" type="[^"]*" method="[^"]*"[^>]*result="Fail"' "$results" |
-  sed -E 's/.* type="([^"]*)" method="([^"]*)".*/\1.\2/' | sort -u || true)
-if [ -n "$failed" ] && [ "$(value errors)" = 0 ]; then
+# not bear in a long run (a test that passes alone fails there, or the drawing library crashes). So
+# each test class runs in a runner of its own, and a test that failed is run once more alone: its
+# second verdict stands, and a broken job fails both times.
+check() {
+  run "$@"
+  echo "$* : $(value passed) passed, $(value failed) failed"
+  [ "$(value errors)" = 0 ] && [ "$(value total)" -gt 0 ] || exit 1
+  local failed m
+  failed=$(grep -o '<test name="[^"]*" type="[^"]*" method="[^"]*"[^>]*result="Fail"' "$results" |
+    sed -E 's/.* type="([^"]*)" method="([^"]*)".*/\1.\2/' | sort -u || true)
   for m in $failed; do
     echo "run again alone: $m"
     run -method "$m"
     [ "$(value failed)" = 0 ] && [ "$(value passed)" -gt 0 ] || { echo "$m failed again"; exit 1; }
   done
-  exit 0
+}
+if [ $# -gt 0 ]; then
+  check "$@"
+else
+  for f in tests/OscopeRADARAnalyzer.Tests/*Tests.vb; do
+    check -class "Oscope_RADAR_Analyzer.Tests.$(basename "$f" .vb)"
+  done
 fi
-[ "$(value failed)" = 0 ] && [ "$(value errors)" = 0 ] && [ "$(value total)" -gt 0 ]
+echo "all passed"
