@@ -30,6 +30,8 @@ Public Class AcquireContinuousStream
     ''' </summary>
     Private BreakTime As Double = 0             'Time span of one data segment
     Private BreakCount As Integer = 0           'Number of sample points of the Break Time
+    Private SegmentTime As Double = 0           'Time span of one full data segment
+    Private bReadError As Boolean = False       'Segment file read failed during the current SDF write
     Private bRetrievedAParams As Boolean = False   'Retrieved Channel A -> D params from the A Det
     Private bRetrievedBParams As Boolean = False   'Retrieved Channel A -> D params from the B Det
     Private Xaxis(1) As Double                  'X Axis for Time of Flight RFData0 Graph
@@ -305,6 +307,11 @@ Public Class AcquireContinuousStream
                         ConvertFilesToSDF(4)
                     End If
                 End If
+                If ErrorFlag Then
+                    dataValid = False
+                    RaiseEvent ADCErrorCont()
+                    Exit Sub
+                End If
                 If bAutoConvert Then
                     RaiseEvent VSAConverted()
                 End If
@@ -426,6 +433,7 @@ Public Class AcquireContinuousStream
             ' 1000 points. An exact multiple keeps the full 1500 on the last pass.
             If RFPoints > iMAXSAMPLESCONTSTREAM Then
                 ReadCount = iMAXSAMPLESCONTSTREAM
+                SegmentTime = ReadCount * XInc
                 If SegNum < LastSegment Then
                     StartLoc = (SegNum - 1) * ReadCount + 1
                     ' BreakTime is the span of this segment, e.g. 1500 x 1e-9 s = 1.5e-6 s.
@@ -455,7 +463,7 @@ Public Class AcquireContinuousStream
                 ' depends on an RF channel being read earlier in the same pass, and on the final
                 ' pass that span is the shorter remainder.
                 BreakCountLocal = System.Math.Round(BreakTime / XInc)
-                StartLoc = (SegNum - 1) * BreakCountLocal + 1
+                StartLoc = (SegNum - 1) * System.Math.Round(SegmentTime / XInc) + 1
                 ReadCount = BreakCountLocal
                 ' A BreakTime of zero, as when no RF channel has been read yet, rounds to zero
                 ' points and the whole record is read instead.
@@ -528,8 +536,9 @@ Public Class AcquireContinuousStream
         Dim PointSize As Integer = 16                                           'Assume "I2" to begin with
         Dim T_time As Date                                                      'Temp Now Time Variable
         T_time = Now
+        Dim fs As System.IO.FileStream = Nothing
         Try
-            Dim fs As New System.IO.FileStream(FileName, System.IO.FileMode.Create, IO.FileAccess.Write)
+            fs = New System.IO.FileStream(FileName, System.IO.FileMode.Create, IO.FileAccess.Write)
             Dim bw As New System.IO.BinaryWriter(fs)
             bw.Write(Me.YInc)
             bw.Write(Me.YOrg)
@@ -559,10 +568,14 @@ Public Class AcquireContinuousStream
             fs = Nothing
             bFileError = False
         Catch ex As Exception
-            ' A write failure shows a message and sets bFileError; the capture continues with the
-            ' next segment.
+            ' A write failure shows a message, sets bFileError and ends the capture through the
+            ' caller's error handling.
             MsgBox("File Storage Error", MsgBoxStyle.Critical, "File Error")
             bFileError = True
+            If fs IsNot Nothing Then
+                fs.Dispose()
+            End If
+            Throw
         End Try
     End Sub
     Private Sub ConvertFilesToSDF(ByVal Chan As Integer)
@@ -596,7 +609,7 @@ Public Class AcquireContinuousStream
             ReDim FilePathArray(dirFileCount - 1)    'Array to contain the file paths
             ReDim ChanFiles(dirFileCount - 1)    'Array to contain the file paths
             Dim di As IO.DirectoryInfo = New IO.DirectoryInfo(MyPath)
-            objCollection = di.GetFileSystemInfos()
+            objCollection = di.GetFiles()
             MyDir = di.GetFiles()
             ' Scans follow file creation time, not the number in the name; a name sort would place
             ' RF1Data10 before RF1Data2.
@@ -658,6 +671,9 @@ Public Class AcquireContinuousStream
             DReader = Nothing
             inputFile = Nothing
         Catch ex As Exception
+            If inputFile IsNot Nothing Then
+                inputFile.Close()
+            End If
             DReader = Nothing
             inputFile = Nothing
             ErrorMsg = "File IO Error"
@@ -688,6 +704,7 @@ Public Class AcquireContinuousStream
         ReDim yValue1(1)                                                    'Resize the array by one
         Dim PointsCount As Integer = 0
         Dim currentfile As String
+        bReadError = False
         BarMaxConvOut = FileList.Length
         BarValConvOut = 1
         RaiseEvent UpdateProgressBarFile()
@@ -721,6 +738,9 @@ Public Class AcquireContinuousStream
             oVectHdr = CType(New SdfVectHdr, SdfVectHdr)                'Create a new SDF VectorHeader object variable
             oChanHdr = CType(New SdfChanHdr, SdfChanHdr)                'Create a new SDF ChannelRange object variable
             oFile.Open(fileName, Access_type.access_replace)            'Open the SDF File. We want WRITE access
+            If bReadError Then
+                Throw New System.IO.IOException(ErrorMsg)
+            End If
             'Set the Measurement Header Fields
 
             oMeasHdr.blockSize = BlockSize                              'Max number of points per scan
@@ -789,6 +809,9 @@ Public Class AcquireContinuousStream
                 BarValConvOut = i
                 RaiseEvent UpdateProgressBarFile()
                 ReadRawFileData(FileList(i), 1, delXabscissa, abscissa_firstX, PointCount, fullscale, yValue1)            'Read a data file
+                If bReadError Then
+                    Throw New System.IO.IOException(ErrorMsg)
+                End If
                 oFile.SdfYData.Scan = i                                 'Set the scan number
                 ' Each later scan writes its own length, so the shorter last segment matches
                 ' lastScanPoints.
@@ -810,6 +833,8 @@ Public Class AcquireContinuousStream
             RaiseEvent UpdateProgressBarFile()
         Catch ex As Exception
             MsgBox("Error Writing VSA  File", MsgBoxStyle.Critical, "File Error")
+            ErrorMsg = "Error Writing VSA File"
+            ErrorFlag = True
             oFile.Close()                                                                   'Close the SDF File
         End Try
     End Sub
@@ -846,18 +871,22 @@ Public Class AcquireContinuousStream
             ReDim DataV(PointCount - 1)                             'Reset the read voltage sample values
             For i As Integer = 0 To (PointCount - 1)                'Cycles through the values
                 SampleX = DReader.ReadInt16
-                ' Raw codes become volts, then a fraction of FsV scaled to 32768. Example: raw
-                ' 1000 x 1e-4 + 0 = 0.1 V, and with FsV 0.8 that is 0.1 / 0.8 x 32768 = 4096. A
-                ' value at or above +FsV gives 32768 or more, which does not fit Int16, so CShort
+                ' Raw codes become volts, then a fraction of FsV scaled to 32767. Example: raw
+                ' 1000 x 1e-4 + 0 = 0.1 V, and with FsV 0.8 that is 0.1 / 0.8 x 32767, stored as 4096. A
+                ' value above +FsV gives more than 32767, which does not fit Int16, so CShort
                 ' throws and the read is reported as "File IO Error". An FsV of zero also throws.
                 SampleY = SampleX * yinc + yorg
-                DataV(i) = (CShort(SampleY / FsV * 32768)) 'Scale to Maximum value converter 214 or 16383 AKA fullscale
+                DataV(i) = (CShort(SampleY / FsV * 32767)) 'Scale to Maximum value converter 214 or 16383 AKA fullscale
             Next
             DReader.Close()
             inputFile.Close()
             DReader = Nothing
             inputFile = Nothing
         Catch ex As Exception
+            If inputFile IsNot Nothing Then
+                inputFile.Close()
+            End If
+            bReadError = True
             DReader = Nothing
             inputFile = Nothing
             ErrorMsg = "File IO Error"
