@@ -171,9 +171,9 @@ Public Class AcquireNormal
                 Do While ADERCount <> 1
                     Globals.oSC.WriteString(":ADER?")
                     ADERCount = CInt(Globals.oSC.ReadString())
-                    ' This loop leaves early on RequestChange, sending :STOP and marking the data
-                    ' invalid.
-                    If Globals.Status = StatusValues.RequestChange Then
+                    ' This loop leaves early on RequestChange or a stop (Stopping, or ExitFlag that
+                    ' StopAcquisition sets), sending :STOP and marking the data invalid.
+                    If Globals.Status = StatusValues.RequestChange OrElse Globals.Status = StatusValues.Stopping OrElse ExitFlag Then
                         Globals.oSC.WriteString(":STOP")
                         Globals.dataValid = False       'Let the acquiring thread know that something changed
                         Exit Sub
@@ -540,6 +540,7 @@ Public Class AcquireNormal
         Catch ex As Exception
             Globals.dataValid = False
             Globals.NewDataVolt = False
+            Throw
         End Try
 
         ' Built once per Acquire from the first channel read. Later channels reuse it, so all
@@ -664,6 +665,7 @@ Public Class AcquireNormal
         Catch ex As Exception
             Globals.dataValid = False
             Globals.NewDataVolt = False
+            Throw
         End Try
 
         ' The detector axis has its own flag. It is built once per Acquire from the first detector
@@ -763,6 +765,7 @@ Public Class AcquireNormal
         Catch ex As Exception
             Globals.dataValid = False
             Globals.NewDataVolt = False
+            Throw
         End Try
         ReDim EdgeTimeArrayS(0)
         ReDim EdgeTimeArrayQ(0)
