@@ -224,9 +224,8 @@ Public Class AcquireSegmented
                     If XaxisBuiltFlag = False Then BuildXAxisSegmentedChannel("CHAN4", LocalSamplePoints)
                 End If
 
-                ' The detected axis takes its per-segment offsets from TimeTagList. Only
-                ' BuildXAxisSegmentedChannel fills that list, so it must run first in the same
-                ' pass.
+                ' The detected axis takes its per-segment offsets from TimeTagList. When no RF
+                ' axis was built in this pass, the detected build reads that list itself.
                 If Globals.ShowDT1 Then BuildXaxisSegmentedDetected("FUNC2")
                 If Globals.ShowDT2 Then
                     If XaxisDetBuiltFlag = False Then BuildXaxisSegmentedDetected("FUNC4")
@@ -367,6 +366,7 @@ Public Class AcquireSegmented
         Catch ex As Exception
             Globals.dataValid = False
             Globals.NewDataVolt = False
+            Throw
         End Try
         'clear data
         ReDim DataArr(0)
@@ -460,6 +460,7 @@ Public Class AcquireSegmented
         Catch ex As Exception
             Globals.dataValid = False
             Globals.NewDataVolt = False
+            Throw
         End Try
         'clear data
         ReDim DataArr(1)
@@ -560,6 +561,12 @@ Public Class AcquireSegmented
         Dim xInitial As Double = 0
         'query x increment:
         DirectCast(Globals.oSC, VisaComLib.IFormattedIO488).WriteString(":WAV:SOUR " & sChanNumber, True)
+        If XaxisBuiltFlag = False Then
+            DirectCast(Globals.oSC, VisaComLib.IFormattedIO488).WriteString(":WAV:FORM ASC", True)
+            DirectCast(Globals.oSC, VisaComLib.IFormattedIO488).WriteString(":WAV:SEGM:XLIST? TTAG", True)
+            TimeTagList = DirectCast(Globals.oSC, VisaComLib.IFormattedIO488).ReadString().Split(","c)
+            ReDim Preserve TimeTagList(Globals.nbrSegments - 1)
+        End If
 
         DirectCast(Globals.oSC, VisaComLib.IFormattedIO488).WriteString(":WAV:XINC?", True)
         strScratch = DirectCast(Globals.oSC, VisaComLib.IFormattedIO488).ReadString
