@@ -87,6 +87,12 @@ Public Class CWControl
 
   End Sub
 
+  Private Sub CWControl_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
+    If ICWMain IsNot Nothing Then
+      RemoveHandler ICWMain.CWNyquistBandUpdated, AddressOf UpdateNyquistBandData
+    End If
+  End Sub
+
   Private Sub CalcNyquist_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CalcNyquist.Click
 
     Dim NyqMin As Double
