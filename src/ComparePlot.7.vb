@@ -91,6 +91,7 @@ Partial Public Class ComparePlot
 
                 fileOK = True
                 LocWriteCSVFormattedFileData(signalFile, ParentName, fileOK)
+                If Not fileOK Then MsgBox("Error creating file", MsgBoxStyle.Critical, "File Error")
             Else
 
                 Exit Sub
@@ -105,8 +106,8 @@ Partial Public Class ComparePlot
     End Sub 'FormattedSave
 
     Private Sub LocWriteCSVFormattedFileData(ByVal signalFile1 As String, ByVal Name As String, ByRef FileOK As Boolean)
+        Dim outputFile As StreamWriter = Nothing
         Try
-            Dim outputFile As StreamWriter
             Dim myXAxisData(0) As Double
             Dim myYAxisData(0) As Double
 
@@ -164,6 +165,7 @@ Partial Public Class ComparePlot
             FileOK = True
         Catch ex As Exception
             FileOK = False
+            If outputFile IsNot Nothing Then outputFile.Dispose()
         End Try
     End Sub 'LocWriteCSVFormattedFileData
 
