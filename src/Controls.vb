@@ -188,9 +188,9 @@ Public Class Controls
             If DT2Map = 1 Then ICMain.bEnableDT2 = False
         Else
             ICMain.bEnableRF1 = True
-            ' Enabling the channel turns DT1 back on when DT1 is mapped to it.
+            ' Enabling the channel turns a detector mapped to it back on.
             If DT1Map = 1 Then ICMain.bEnableDT1 = True
-            If DT2Map = 1 Then ICMain.bEnableDT2 = False
+            If DT2Map = 1 Then ICMain.bEnableDT2 = True
         End If
         Me.Update()
         Changes = ChangeValues.Channel
@@ -216,7 +216,7 @@ Public Class Controls
         Else
             ICMain.bEnableRF2 = True
             If DT1Map = 2 Then ICMain.bEnableDT1 = True
-            If DT2Map = 2 Then ICMain.bEnableDT2 = False
+            If DT2Map = 2 Then ICMain.bEnableDT2 = True
         End If
         Me.Update()
         Changes = ChangeValues.Channel
@@ -240,7 +240,7 @@ Public Class Controls
         Else
             ICMain.bEnableRF3 = True
             If DT1Map = 3 Then ICMain.bEnableDT1 = True
-            If DT2Map = 3 Then ICMain.bEnableDT2 = False
+            If DT2Map = 3 Then ICMain.bEnableDT2 = True
         End If
         Me.Update()
         Changes = ChangeValues.Channel
@@ -264,7 +264,7 @@ Public Class Controls
         Else
             ICMain.bEnableRF4 = True
             If DT1Map = 4 Then ICMain.bEnableDT1 = True
-            If DT2Map = 4 Then ICMain.bEnableDT2 = False
+            If DT2Map = 4 Then ICMain.bEnableDT2 = True
         End If
         Me.Update()
         Changes = ChangeValues.Channel
@@ -645,6 +645,14 @@ Public Class Controls
     End Sub
 
     Private Sub Controls_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    End Sub
+
+    Private Sub Controls_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
+        If ICMain Is Nothing Then Return
+        RemoveHandler ICMain.ModelUpdated, AddressOf GetCurrentStatus
+        RemoveHandler ICMain.ChannelsUpdated, AddressOf UpdateControlChannelInformation
+        RemoveHandler ICMain.TimingUpdated, AddressOf UpdateControlTimingInformation
+        RemoveHandler ICMain.TriggerUpdated, AddressOf UpdateDisplayTriggerInformation
     End Sub
 
     ' ========================================================================
