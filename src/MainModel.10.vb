@@ -290,8 +290,8 @@ Partial Public Class MainModel
             ReDim Preserve fringeAmplArr(defaultPoints - 1)
         Else
             ReDim Preserve fringeAmplArr(defaultPoints - 1)
-            For selected = 0 To Abs(fringeAmplArr.Length - defaultPoints)
-                fringeAmplArr(defaultPoints + selected - 1) = fringeAmplArr(defaultPoints - 2)
+            For selected = val.Length To defaultPoints - 1
+                fringeAmplArr(selected) = fringeAmplArr(Math.Max(val.Length - 1, 0))
             Next selected
         End If
         wfmInOut = New DoubleVector(fringeAmplArr)
@@ -798,6 +798,9 @@ Partial Public Class MainModel
             myXmlFile.Close()
         Catch ex As Exception
         Finally
+            If myXmlFile IsNot Nothing Then
+                myXmlFile.Close()
+            End If
             myXmlFile = Nothing
         End Try
 
