@@ -71,10 +71,9 @@ Partial Public Class MainModel
             yVALOrig = yDataVY(i)
             ' Each sample is scaled to signed 16-bit counts relative to the channel's full-scale
             ' voltage. For example, 0.5 V on a 2.0 V full scale gives 0.5 / 2.0 * 32768 = 8192.
-            ' The result goes into a Short, so every sample must stay below +full scale and at or
-            ' above -full scale. This loop runs before the Try, so nothing here catches a
-            ' conversion error.
-            yDataScaled(i) = CInt(yVALOrig / maxyScaled * 32768)
+            ' The result goes into a Short, so counts outside its range are held at its limits.
+            ' This loop runs before the Try, so nothing here catches a conversion error.
+            yDataScaled(i) = CShort(Math.Max(-32768, Math.Min(32767, CInt(yVALOrig / maxyScaled * 32768))))
         Next i
 
         pts = yDataVY.Length
@@ -241,8 +240,9 @@ Partial Public Class MainModel
 
         Dim i As Integer
 
+        Dim newFile As StreamWriter = Nothing
         Try
-            Dim newFile As StreamWriter = File.CreateText(RFFileName)
+            newFile = File.CreateText(RFFileName)
 
             i = 0
             newFile.WriteLine("File for Channel: " + CStr(RFChan) + ",")
@@ -260,6 +260,12 @@ Partial Public Class MainModel
             newFile.Close()
         Catch ex As Exception
             UpdateErrorStatus("Error writing CSV File: " + ex.Message)
+            If newFile IsNot Nothing Then
+                Try
+                    newFile.Close()
+                Catch
+                End Try
+            End If
 
         End Try
 
@@ -273,7 +279,7 @@ Partial Public Class MainModel
     Private Function WriteCSVFormattedFileData(ByVal Channel As Integer, ByVal signalFile1 As String, ByVal oDataSet As FormattedResults, ByVal Name As String, ByRef FileOK As Boolean)
         Dim loopVar As Integer
         Dim primeLoopVar As Integer
-        Dim f As IO.StreamWriter
+        Dim f As IO.StreamWriter = Nothing
         Dim XData() As Double
         Dim YData() As Double
         Try
@@ -287,7 +293,7 @@ Partial Public Class MainModel
             f = File.CreateText(signalFile1)
             AcqAbsoluteTime = Now
 
-            f.WriteLine(Name & " :   " & AcqAbsoluteTime.ToString("MM/dd/yyyy hh:mm:ss.fff") & ",")
+            f.WriteLine(Name & " :   " & AcqAbsoluteTime.ToString("MM/dd/yyyy HH:mm:ss.fff") & ",")
             ' The second row holds only the number of XY points that follow.
             f.WriteLine(YData.Length() & ",")
             f.WriteLine("XY Data ,")
@@ -301,6 +307,13 @@ Partial Public Class MainModel
         Catch ex As Exception
             FileOK = False
             UpdateErrorStatus("Error writing text file. " + ex.Message)
+            If f IsNot Nothing Then
+                Try
+                    f.Close()
+                Catch
+                End Try
+            End If
+            Return FileOK
         End Try
         FileOK = True
         Return FileOK
@@ -512,7 +525,7 @@ Partial Public Class MainModel
         Dim startTime As Double = 0
         Dim maxVoltage As Double = 0
         Dim numberSamples As Integer = 0
-        Dim streamRead As FileStream
+        Dim streamRead As FileStream = Nothing
         Try
             streamRead = New FileStream(FileName, FileMode.Open, FileAccess.Read)
             loopVar = 0
@@ -522,6 +535,7 @@ Partial Public Class MainModel
             maxVoltage = 0.0
             numberSamples = 0
 
+            streamRead.Close()
             streamRead = New FileStream(FileName, FileMode.Open, FileAccess.Read)
             Dim binStreamReader As BinaryReader = New BinaryReader(streamRead)
             ' Record layout: two doubles, of which only the second is kept, then start time,
@@ -553,6 +567,7 @@ Partial Public Class MainModel
             FileOK = False
             Return FileOK
         Finally
+            If streamRead IsNot Nothing Then streamRead.Close()
             If (FileOK) Then
                 FileClose(1)
             End If
@@ -570,7 +585,7 @@ Partial Public Class MainModel
         Dim startTime As Double = 0
         Dim maxVoltage As Double = 0
         Dim numberSamples As Integer = 0
-        Dim streamRead As FileStream
+        Dim streamRead As FileStream = Nothing
         Try
             streamRead = New FileStream(FileName, FileMode.Open, FileAccess.Read)
             loopVar = 0
@@ -580,6 +595,7 @@ Partial Public Class MainModel
             maxVoltage = 0.0
             numberSamples = 0
 
+            streamRead.Close()
             streamRead = New FileStream(FileName, FileMode.Open, FileAccess.Read)
             Dim binStreamReader As BinaryReader = New BinaryReader(streamRead)
             ' This uses the same layout as the RF recording, but fills the detector arrays DT1Data
@@ -606,6 +622,7 @@ Partial Public Class MainModel
             FileOK = False
             Return FileOK
         Finally
+            If streamRead IsNot Nothing Then streamRead.Close()
             If (FileOK) Then
                 FileClose(1)
             End If
