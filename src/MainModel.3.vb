@@ -84,10 +84,10 @@ Partial Public Class MainModel
         ' any Try, so the exception leaves this method.
         iRevMain = Convert.ToInt32(sRevMem(0))
         iRevSub = Convert.ToInt32(sRevMem(1))
-        ' Exits only when the main revision is at or below iRevMainMin and the sub revision is
+        ' Exits when the main revision is below iRevMainMin, or equal to it with the sub revision
         ' below iRevSubMin. End stops the whole application at once.
         If iRevMain <= iRevMainMin Then
-            If iRevSub < iRevSubMin Then
+            If iRevMain < iRevMainMin OrElse iRevSub < iRevSubMin Then
                 MsgBox("Oscilloscope Firmware needs to be: " & sRevMin & " or newer.  Update Scope Firmware.  Program will exit.", MsgBoxStyle.Critical, "Firmware Check Error")
                 End
             End If
