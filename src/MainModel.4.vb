@@ -326,12 +326,12 @@ Partial Public Class MainModel
             Else
                 oSC.WriteString(":TRIG:SWE TRIG", True)
             End If
+            If TriggerSourceSet = "" Then TriggerSourceSet = TriggerSource	'Default (if not set) to previous Trig Source
             oSC.WriteString(":TRIG:EDGE:SOUR " & TriggerSourceSet, True)
             ' An empty slope is replaced before it is written, and the replacement stays in
             ' TriggerSlopeSet.
             If TriggerSlopeSet = "" Then TriggerSlopeSet = "POS"        'Default (if not set) to POSITVE slope
             oSC.WriteString(":TRIG:EDGE:SLOP " & TriggerSlopeSet, True)
-            If TriggerSourceSet = "" Then TriggerSourceSet = TriggerSource	'Default (if not set) to previous Trig Source
             ' The level command carries both the source and the level, for example ":TRIG:LEV
             ' CHAN1,0.1".
             oSC.WriteString(":TRIG:LEV " & TriggerSourceSet & "," & TriggerLevelSet, True)
