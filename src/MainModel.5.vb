@@ -490,9 +490,6 @@ Partial Public Class MainModel
             Globals.SingleAcqComplete = False
             Globals.nbrSegments = 1
             Globals.bContinuousSweep = False
-            Globals.oSC.WriteString("*CLS")
-            Globals.oSC.IO.Clear()
-            Globals.oSC.WriteString(":ACQ:MODE RTIM")
 
             Globals.AcqBegun = False
 
@@ -504,6 +501,9 @@ Partial Public Class MainModel
                 MsgBox("No Hardware Found", MsgBoxStyle.Critical, "Hardware Error")
                 Exit Sub
             End If
+            Globals.oSC.WriteString("*CLS")
+            Globals.oSC.IO.Clear()
+            Globals.oSC.WriteString(":ACQ:MODE RTIM")
             UpdateStatus("")
 
             b_TriggerActive = True
@@ -534,12 +534,6 @@ Partial Public Class MainModel
         Globals.SingleAcqComplete = False
         Globals.nbrSegments = 1
         Globals.bContinuousSweep = False
-        Globals.oSC.WriteString("*CLS")
-        Globals.oSC.IO.Clear()
-
-
-        Globals.oSC.WriteString(":ACQ:MODE RTIM")
-
         Globals.AcqBegun = False
 
 
@@ -550,6 +544,12 @@ Partial Public Class MainModel
             MsgBox("No Hardware Found", MsgBoxStyle.Critical, "Hardware Error")
             Exit Sub
         End If
+
+        Globals.oSC.WriteString("*CLS")
+        Globals.oSC.IO.Clear()
+
+
+        Globals.oSC.WriteString(":ACQ:MODE RTIM")
 
 
         UpdateStatus("")
