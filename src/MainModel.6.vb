@@ -367,7 +367,7 @@ Partial Public Class MainModel
         If DataInput = DataInputSource.Hardware Then
             Try
                 Globals.TrigLoop = False
-                If Status = StatusValues.Stopping Then Exit Sub
+                If Status = StatusValues.Stopping Then Exit Try
                 bMainAcq = True
                 ' The loop is restarted only if neither worker is still running, since
                 ' RunWorkerAsync fails on a busy worker.
@@ -725,7 +725,7 @@ Partial Public Class MainModel
                     Exit Do
                 End If
             Loop
-            oBWContinuousLoop.RunWorkerAsync()
+            If Not oBWContinuousLoop.IsBusy Then oBWContinuousLoop.RunWorkerAsync()
         End If
         oSC.WriteString(":TIM:REF LEFT")
         oSC.IO.Timeout = (d_IOTimeout * 1000)
