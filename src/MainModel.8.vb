@@ -304,7 +304,7 @@ Partial Public Class MainModel
                         CalcFreqPhaseWithRunningAvg(DetDataMap, TOIFreqArrayList2, PTXData, DetDataX, FTYData, PTYData)
 
                         If bAverageOn Then
-                            If i_CurrentAverageCount >= FTAverages Then            ' Start with one average data...(Remove if Count = max count)
+                            If Globals.FTAverageData2.Count >= FTAverages Then            ' Start with one average data...(Remove if Count = max count)
                                 Globals.FTAverageData2.RemoveAt(0)
                                 Globals.PTAverageData2.RemoveAt(0)
                             End If
