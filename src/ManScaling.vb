@@ -267,8 +267,11 @@ Public Class ManScaling
         End If
 
         Dim sXmin, sXmax, sYmin, sYmax As String
-        ' Text is converted to Double implicitly, so each box must hold a complete number when
-        ' Apply is clicked.
+        ' Text is converted to Double implicitly, so Apply does nothing until each box holds a
+        ' complete number.
+        If Not (IsNumeric(XMinBox.Text) And IsNumeric(XMaxBox.Text) And IsNumeric(YMinBox.Text) And IsNumeric(YMaxBox.Text)) Then
+            Exit Sub
+        End If
         Dim dXmin As Double = XMinBox.Text * dT
         Dim dXmax As Double = XMaxBox.Text * dF
         Dim dYmin As Double = YMinBox.Text
