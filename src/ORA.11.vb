@@ -645,9 +645,9 @@ Partial Public Class ORA
                     Update()
                     Beep()
                     Thread.Sleep(1500)
-                    ' Instead of the doubled count, the request is clamped to
-                    ' iNumberOfDisplayPointsLimit points at the same interval.
-                    samplePointsSet = iNumberOfDisplayPointsLimit
+                    ' Instead of the doubled count, the request is clamped to the segmented
+                    ' display limit shared across all data streams, at the same interval.
+                    samplePointsSet = iNumberOfDisplayPointsLimitSegmented \ iNbrDataStreams
                     sampleIntervalSet = sampleInterval
                     sampleFrequencySet = sampleFrequency
                     TimeWindowSet = samplePointsSet * sampleIntervalSet
