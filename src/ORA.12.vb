@@ -77,7 +77,7 @@ Partial Public Class ORA
           samplePointsSet = samplePoints 'force number back to original setting to prevent time window limit violation
         Else
           oStream.StrStatusDisplay.Text = "Time Window Must be >= 30 ns."
-          Me.Update()
+          oStream.Update()
           System.Threading.Thread.Sleep(1500)
           samplePointsSet = samplePoints 'force number back to original setting to prevent time window limit violation
           oStream.Update()
@@ -430,6 +430,7 @@ Partial Public Class ORA
           ' The original point count is restored and no change is requested.
           samplePointsSet = samplePoints
           StatusDisplay.Text = "Time Window Must Exceed 30ns."
+          Me.Update()
           System.Threading.Thread.Sleep(1500)
         End If
         If bStreamPanelEnabled = True Then
@@ -528,7 +529,7 @@ Partial Public Class ORA
     XperDiv = (chart.ViewXY.XAxis.Maximum - chart.ViewXY.XAxis.Minimum) / 10
 
 
-    ResponseVal = Format(XperDiv, "#0.000")
+    ResponseVal = Format(XperDiv * DataDivBy, "#0.000")
     Try
       XperDiv = CDbl(InputBox("Set Time per Division (in uSec)", "Manual Time Scale Set", ResponseVal))
       XperDiv = XperDiv / DataDivBy
