@@ -182,6 +182,7 @@ Partial Public Class ORA
             ' EnableHWInput is called.
             DisableHWInput()
             Analyzer.ShowDialog()
+            Analyzer.Dispose()
 
 
 
@@ -392,6 +393,7 @@ Partial Public Class ORA
         Dim AboutForm As New HelpAboutForm
         AboutForm.myVer = "02.01.0058"
         AboutForm.ShowDialog()
+        AboutForm.Dispose()
     End Sub
     Private Sub HelpOnRFPulseAnalyzerToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HelpOnRFPulseAnalyzerToolStripMenuItem.Click
         Try
