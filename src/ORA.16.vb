@@ -151,11 +151,11 @@ Partial Public Class ORA
 
             Select Case iPlotNumber
                 Case 1
-                    ' The chart already in this slot is only hidden before its reference is
-                    ' replaced. Every Case below follows the same hide, replace, show and
+                    ' The chart already in this slot is disposed before its reference is
+                    ' replaced. Every Case below follows the same dispose, replace, show and
                     ' bring-to-front steps for its own slot.
                     If Not oPlot1C Is Nothing Then
-                        oPlot1C.Hide()
+                        oPlot1C.Dispose()
                         oPlot1C = Nothing
                     End If
                     ' The slot field becomes the reference that keeps this chart reachable once
@@ -167,7 +167,7 @@ Partial Public Class ORA
                     oPlot1C.BringToFront()
                 Case 2
                     If Not oPlot2C Is Nothing Then
-                        oPlot2C.Hide()
+                        oPlot2C.Dispose()
                         oPlot2C = Nothing
                     End If
                     oPlot2C = myoPlotC
@@ -177,7 +177,7 @@ Partial Public Class ORA
                     oPlot2C.BringToFront()
                 Case 3
                     If Not oPlot3C Is Nothing Then
-                        oPlot3C.Hide()
+                        oPlot3C.Dispose()
                         oPlot3C = Nothing
                     End If
                     oPlot3C = myoPlotC
@@ -187,7 +187,7 @@ Partial Public Class ORA
                     oPlot3C.BringToFront()
                 Case 4
                     If Not oPlot4C Is Nothing Then
-                        oPlot4C.Hide()
+                        oPlot4C.Dispose()
                         oPlot4C = Nothing
                     End If
                     oPlot4C = myoPlotC
@@ -197,7 +197,7 @@ Partial Public Class ORA
                     oPlot4C.BringToFront()
                 Case 5
                     If Not oPlot5C Is Nothing Then
-                        oPlot5C.Hide()
+                        oPlot5C.Dispose()
                         oPlot5C = Nothing
                     End If
                     oPlot5C = myoPlotC
@@ -207,7 +207,7 @@ Partial Public Class ORA
                     oPlot5C.BringToFront()
                 Case 6
                     If Not oPlot6C Is Nothing Then
-                        oPlot6C.Hide()
+                        oPlot6C.Dispose()
                         oPlot6C = Nothing
                     End If
                     oPlot6C = myoPlotC
@@ -217,7 +217,7 @@ Partial Public Class ORA
                     oPlot6C.BringToFront()
                 Case 7
                     If Not oPlot7C Is Nothing Then
-                        oPlot7C.Hide()
+                        oPlot7C.Dispose()
                         oPlot7C = Nothing
                     End If
                     oPlot7C = myoPlotC
@@ -227,7 +227,7 @@ Partial Public Class ORA
                     oPlot7C.BringToFront()
                 Case 8
                     If Not oPlot8C Is Nothing Then
-                        oPlot8C.Hide()
+                        oPlot8C.Dispose()
                         oPlot8C = Nothing
                     End If
                     oPlot8C = myoPlotC
@@ -237,7 +237,7 @@ Partial Public Class ORA
                     oPlot8C.BringToFront()
                 Case 9
                     If Not oPlot9C Is Nothing Then
-                        oPlot9C.Hide()
+                        oPlot9C.Dispose()
                         oPlot9C = Nothing
                     End If
                     oPlot9C = myoPlotC
@@ -247,7 +247,7 @@ Partial Public Class ORA
                     oPlot9C.BringToFront()
                 Case 10
                     If Not oPlot10C Is Nothing Then
-                        oPlot10C.Hide()
+                        oPlot10C.Dispose()
                         oPlot10C = Nothing
                     End If
                     oPlot10C = myoPlotC
@@ -257,7 +257,7 @@ Partial Public Class ORA
                     oPlot10C.BringToFront()
                 Case 11
                     If Not oPlot11C Is Nothing Then
-                        oPlot11C.Hide()
+                        oPlot11C.Dispose()
                         oPlot11C = Nothing
                     End If
                     oPlot11C = myoPlotC
@@ -267,7 +267,7 @@ Partial Public Class ORA
                     oPlot11C.BringToFront()
                 Case 12
                     If Not oPlot12C Is Nothing Then
-                        oPlot12C.Hide()
+                        oPlot12C.Dispose()
                         oPlot12C = Nothing
                     End If
                     oPlot12C = myoPlotC
@@ -277,7 +277,7 @@ Partial Public Class ORA
                     oPlot12C.BringToFront()
                 Case 13
                     If Not oPlot13C Is Nothing Then
-                        oPlot13C.Hide()
+                        oPlot13C.Dispose()
                         oPlot13C = Nothing
                     End If
                     oPlot13C = myoPlotC
@@ -287,7 +287,7 @@ Partial Public Class ORA
                     oPlot13C.BringToFront()
                 Case 14
                     If Not oPlot14C Is Nothing Then
-                        oPlot14C.Hide()
+                        oPlot14C.Dispose()
                         oPlot14C = Nothing
                     End If
                     oPlot14C = myoPlotC
@@ -297,7 +297,7 @@ Partial Public Class ORA
                     oPlot14C.BringToFront()
                 Case 15
                     If Not oPlot15C Is Nothing Then
-                        oPlot15C.Hide()
+                        oPlot15C.Dispose()
                         oPlot15C = Nothing
                     End If
                     oPlot15C = myoPlotC
@@ -307,7 +307,7 @@ Partial Public Class ORA
                     oPlot15C.BringToFront()
                 Case 16
                     If Not oPlot16C Is Nothing Then
-                        oPlot16C.Hide()
+                        oPlot16C.Dispose()
                         oPlot16C = Nothing
                     End If
                     oPlot16C = myoPlotC
@@ -317,7 +317,7 @@ Partial Public Class ORA
                     oPlot16C.BringToFront()
                 Case 17
                     If Not oPlot17C Is Nothing Then
-                        oPlot17C.Hide()
+                        oPlot17C.Dispose()
                         oPlot17C = Nothing
                     End If
                     oPlot17C = myoPlotC
@@ -327,7 +327,7 @@ Partial Public Class ORA
                     oPlot17C.BringToFront()
                 Case 18
                     If Not oPlot18C Is Nothing Then
-                        oPlot18C.Hide()
+                        oPlot18C.Dispose()
                         oPlot18C = Nothing
                     End If
                     oPlot18C = myoPlotC
@@ -337,7 +337,7 @@ Partial Public Class ORA
                     oPlot18C.BringToFront()
                 Case 19
                     If Not oPlot19C Is Nothing Then
-                        oPlot19C.Hide()
+                        oPlot19C.Dispose()
                         oPlot19C = Nothing
                     End If
                     oPlot19C = myoPlotC
@@ -347,7 +347,7 @@ Partial Public Class ORA
                     oPlot19C.BringToFront()
                 Case 20
                     If Not oPlot20C Is Nothing Then
-                        oPlot20C.Hide()
+                        oPlot20C.Dispose()
                         oPlot20C = Nothing
                     End If
                     oPlot20C = myoPlotC
@@ -364,7 +364,7 @@ Partial Public Class ORA
         Catch ex As Exception
 
             ' Any failure lands here, including one from the data retrieval, the min and max
-            ' calls, or the display steps. The slot may be left with the old chart hidden or the
+            ' calls, or the display steps. The slot may be left with the old chart disposed or the
             ' new one partly shown.
             StatusDisplay.Text = "Data Plot Error: " & ex.Message
 
