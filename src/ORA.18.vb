@@ -83,12 +83,13 @@ Partial Public Class ORA
 
 
             ' Each case follows the same steps for its own slot. Any window already in the slot is
-            ' hidden and its reference dropped before the new window takes it, so a slot holds at
+            ' hidden, disposed and its reference dropped before the new window takes it, so a slot holds at
             ' most one plot from here.
             Select Case PlotIndexNumber
                 Case 1
                     If oPlot1 IsNot Nothing Then
                         oPlot1.Hide()
+                        oPlot1.Dispose()
                         oPlot1 = Nothing
                     End If
                     oPlot1 = myoPlot
@@ -101,6 +102,7 @@ Partial Public Class ORA
                 Case 2
                     If oPlot2 IsNot Nothing Then
                         oPlot2.Hide()
+                        oPlot2.Dispose()
                         oPlot2 = Nothing
                     End If
                     oPlot2 = myoPlot
@@ -111,6 +113,7 @@ Partial Public Class ORA
                 Case 3
                     If oPlot3 IsNot Nothing Then
                         oPlot3.Hide()
+                        oPlot3.Dispose()
                         oPlot3 = Nothing
                     End If
                     oPlot3 = myoPlot
@@ -121,6 +124,7 @@ Partial Public Class ORA
                 Case 4
                     If oPlot4 IsNot Nothing Then
                         oPlot4.Hide()
+                        oPlot4.Dispose()
                         oPlot4 = Nothing
                     End If
                     oPlot4 = myoPlot
@@ -131,6 +135,7 @@ Partial Public Class ORA
                 Case 5
                     If oPlot5 IsNot Nothing Then
                         oPlot5.Hide()
+                        oPlot5.Dispose()
                         oPlot5 = Nothing
                     End If
                     oPlot5 = myoPlot
@@ -141,6 +146,7 @@ Partial Public Class ORA
                 Case 6
                     If oPlot6 IsNot Nothing Then
                         oPlot6.Hide()
+                        oPlot6.Dispose()
                         oPlot6 = Nothing
                     End If
                     oPlot6 = myoPlot
@@ -151,6 +157,7 @@ Partial Public Class ORA
                 Case 7
                     If oPlot7 IsNot Nothing Then
                         oPlot7.Hide()
+                        oPlot7.Dispose()
                         oPlot7 = Nothing
                     End If
                     oPlot7 = myoPlot
@@ -161,6 +168,7 @@ Partial Public Class ORA
                 Case 8
                     If oPlot8 IsNot Nothing Then
                         oPlot8.Hide()
+                        oPlot8.Dispose()
                         oPlot8 = Nothing
                     End If
                     oPlot8 = myoPlot
@@ -171,6 +179,7 @@ Partial Public Class ORA
                 Case 9
                     If oPlot9 IsNot Nothing Then
                         oPlot9.Hide()
+                        oPlot9.Dispose()
                         oPlot9 = Nothing
                     End If
                     oPlot9 = myoPlot
@@ -181,6 +190,7 @@ Partial Public Class ORA
                 Case 10
                     If oPlot10 IsNot Nothing Then
                         oPlot10.Hide()
+                        oPlot10.Dispose()
                         oPlot10 = Nothing
                     End If
                     oPlot10 = myoPlot
@@ -191,6 +201,7 @@ Partial Public Class ORA
                 Case 11
                     If oPlot11 IsNot Nothing Then
                         oPlot11.Hide()
+                        oPlot11.Dispose()
                         oPlot11 = Nothing
                     End If
                     oPlot11 = myoPlot
@@ -201,6 +212,7 @@ Partial Public Class ORA
                 Case 12
                     If oPlot12 IsNot Nothing Then
                         oPlot12.Hide()
+                        oPlot12.Dispose()
                         oPlot12 = Nothing
                     End If
                     oPlot12 = myoPlot
@@ -211,6 +223,7 @@ Partial Public Class ORA
                 Case 13
                     If oPlot13 IsNot Nothing Then
                         oPlot13.Hide()
+                        oPlot13.Dispose()
                         oPlot13 = Nothing
                     End If
                     oPlot13 = myoPlot
@@ -221,6 +234,7 @@ Partial Public Class ORA
                 Case 14
                     If oPlot14 IsNot Nothing Then
                         oPlot14.Hide()
+                        oPlot14.Dispose()
                         oPlot14 = Nothing
                     End If
                     oPlot14 = myoPlot
@@ -231,6 +245,7 @@ Partial Public Class ORA
                 Case 15
                     If oPlot15 IsNot Nothing Then
                         oPlot15.Hide()
+                        oPlot15.Dispose()
                         oPlot15 = Nothing
                     End If
                     oPlot15 = myoPlot
@@ -241,6 +256,7 @@ Partial Public Class ORA
                 Case 16
                     If oPlot16 IsNot Nothing Then
                         oPlot16.Hide()
+                        oPlot16.Dispose()
                         oPlot16 = Nothing
                     End If
                     oPlot16 = myoPlot
@@ -251,6 +267,7 @@ Partial Public Class ORA
                 Case 17
                     If oPlot17 IsNot Nothing Then
                         oPlot17.Hide()
+                        oPlot17.Dispose()
                         oPlot17 = Nothing
                     End If
                     oPlot17 = myoPlot
@@ -261,6 +278,7 @@ Partial Public Class ORA
                 Case 18
                     If oPlot18 IsNot Nothing Then
                         oPlot18.Hide()
+                        oPlot18.Dispose()
                         oPlot18 = Nothing
                     End If
                     oPlot18 = myoPlot
@@ -271,6 +289,7 @@ Partial Public Class ORA
                 Case 19
                     If oPlot19 IsNot Nothing Then
                         oPlot19.Hide()
+                        oPlot19.Dispose()
                         oPlot19 = Nothing
                     End If
                     oPlot19 = myoPlot
@@ -282,6 +301,7 @@ Partial Public Class ORA
                 Case 20
                     If oPlot20 IsNot Nothing Then
                         oPlot20.Hide()
+                        oPlot20.Dispose()
                         oPlot20 = Nothing
                     End If
                     oPlot20 = myoPlot
