@@ -456,8 +456,10 @@ Partial Public Class ORA
         End If
 
         If IfSubSampleBox.Checked = True Then
-            ' A new control panel is created on every check while the GUI flag is set.
+            ' Any earlier panel is disposed before a new one is created on each check while the
+            ' GUI flag is set.
             If IMain.bShowCWControlPanelGUI = True Then
+                If myCWControl IsNot Nothing Then myCWControl.Dispose()
                 myCWControl = New CWControl
                 myCWControl.Show()
             End If
@@ -558,10 +560,12 @@ Partial Public Class ORA
         End If
 
         ' Checked already holds the new state when Click fires. Checking lines while points are
-        ' off leaves iPointLineMode as it was; only unchecking sets a mode here.
+        ' off sets lines-only mode 2.
         If LineBox.Checked = True Then
             If PointBox.Checked = True Then
                 IMain.iPointLineMode = 3
+            Else
+                IMain.iPointLineMode = 2
             End If
             ShowLines()
         Else
@@ -590,10 +594,9 @@ Partial Public Class ORA
             IMain.iPointLineMode = 2
         End If
 
-        ' This check runs after the branch above, so any click while lines are checked ends with
-        ' mode 3. For example, unchecking points with lines still on sets 2 and then overwrites it
-        ' with 3.
-        If LineBox.Checked = True Then
+        ' This check runs after the branch above, so any click that leaves both points and lines
+        ' checked ends with mode 3.
+        If LineBox.Checked = True AndAlso PointBox.Checked = True Then
             IMain.iPointLineMode = 3
         End If
     End Sub
