@@ -106,9 +106,9 @@ Partial Public Class ORA
                         d_ConvUnit_SI_Conv = d_BaseUnit_SI_Conv / d_FemtoTrigger
                         ' Rounding can reach 1000 at the top of a band. For example, 9.996E-10
                         ' gives 999.6 p, which rounds to 1000, so it is shown as 0.9996 n instead.
-                        ' Negative inputs always round below 1000 and never roll over to the next
-                        ' prefix.
-                        If System.Math.Round(d_ConvUnit_SI_Conv) < d_ExpFactorNum Then
+                        ' Negative inputs are compared by magnitude and roll over to the next
+                        ' prefix the same way.
+                        If System.Math.Abs(System.Math.Round(d_ConvUnit_SI_Conv)) < d_ExpFactorNum Then
                             sValueStr = Format(d_ConvUnit_SI_Conv, sNumFormat)
                             s_ReturnedUnit = sValueStr & " p" & s_BaseUnitVal
                         Else
@@ -123,7 +123,7 @@ Partial Public Class ORA
                     Case d_PicoTrigger To d_NanoTrigger - 1E-07 * d_FemtoTrigger
                         'Nano
                         d_ConvUnit_SI_Conv = d_BaseUnit_SI_Conv / d_PicoTrigger
-                        If System.Math.Round(d_ConvUnit_SI_Conv) < d_ExpFactorNum Then
+                        If System.Math.Abs(System.Math.Round(d_ConvUnit_SI_Conv)) < d_ExpFactorNum Then
                             sValueStr = Format(d_ConvUnit_SI_Conv, sNumFormat)
                             s_ReturnedUnit = sValueStr & " n" & s_BaseUnitVal
                         Else
@@ -135,7 +135,7 @@ Partial Public Class ORA
                     Case d_NanoTrigger To d_MicroTrigger - 1E-07 * d_FemtoTrigger
                         'micro
                         d_ConvUnit_SI_Conv = d_BaseUnit_SI_Conv / d_NanoTrigger
-                        If System.Math.Round(d_ConvUnit_SI_Conv) < d_ExpFactorNum Then
+                        If System.Math.Abs(System.Math.Round(d_ConvUnit_SI_Conv)) < d_ExpFactorNum Then
                             sValueStr = Format(d_ConvUnit_SI_Conv, sNumFormat)
                             s_ReturnedUnit = sValueStr & " u" & s_BaseUnitVal
                         Else
@@ -147,7 +147,7 @@ Partial Public Class ORA
                     Case d_MicroTrigger To d_MilliTrigger - 1E-07 * d_FemtoTrigger
                         'milli
                         d_ConvUnit_SI_Conv = d_BaseUnit_SI_Conv / d_MicroTrigger
-                        If System.Math.Round(d_ConvUnit_SI_Conv) < d_ExpFactorNum Then
+                        If System.Math.Abs(System.Math.Round(d_ConvUnit_SI_Conv)) < d_ExpFactorNum Then
                             sValueStr = Format(d_ConvUnit_SI_Conv, sNumFormat)
                             s_ReturnedUnit = sValueStr & " m" & s_BaseUnitVal
                         Else
@@ -172,7 +172,7 @@ Partial Public Class ORA
                 Case Is >= d_MTrigger
                     'Mega
                     d_ConvUnit_SI_Conv = d_BaseUnit_SI_Conv / d_MTrigger
-                    If System.Math.Round(d_ConvUnit_SI_Conv) < d_ExpFactorNum Then
+                    If System.Math.Abs(System.Math.Round(d_ConvUnit_SI_Conv)) < d_ExpFactorNum Then
                         sValueStr = Format(d_ConvUnit_SI_Conv, sNumFormat)
                         s_ReturnedUnit = sValueStr & " M" & s_BaseUnitVal
                     Else
@@ -185,7 +185,7 @@ Partial Public Class ORA
                     'Kilo
                     d_ConvUnit_SI_Conv = d_BaseUnit_SI_Conv / d_KMKHzTrigger
 
-                    If System.Math.Round(d_ConvUnit_SI_Conv) < d_ExpFactorNum Then
+                    If System.Math.Abs(System.Math.Round(d_ConvUnit_SI_Conv)) < d_ExpFactorNum Then
                         sValueStr = Format(d_ConvUnit_SI_Conv, sNumFormat)
                         s_ReturnedUnit = sValueStr & " K" & s_BaseUnitVal
                     Else
@@ -198,7 +198,7 @@ Partial Public Class ORA
                 Case Is >= d_MilliTrigger
                     'No Factor (Base Value)
                     d_ConvUnit_SI_Conv = d_BaseUnit_SI_Conv / d_MilliTrigger
-                    If System.Math.Round(d_ConvUnit_SI_Conv) < d_ExpFactorNum Then
+                    If System.Math.Abs(System.Math.Round(d_ConvUnit_SI_Conv)) < d_ExpFactorNum Then
                         sValueStr = Format(d_ConvUnit_SI_Conv, sNumFormat)
                         s_ReturnedUnit = sValueStr & " " & s_BaseUnitVal
                     Else
