@@ -49,8 +49,8 @@ Partial Public Class ORA
         Dim FreqAvg As Double
         Try
 
-            ' These seeds are kept only when no channel data is read below, and the first-run Y
-            ' scaling then uses them as they are.
+            ' These seeds are kept only when no channel data is read below, and the first-run
+            ' scaling then waits for a later call.
             MinValue = 100000000.0R
             MaxValue = -100.0R
             bFreqDataValid = False
@@ -124,8 +124,7 @@ Partial Public Class ORA
 
                     If Measurement = Measurements.FrequencyVersusTime Then
                         chart.BeginUpdate()
-                        ' Visibility is restored only on the frequency path; the phase path below
-                        ' loads values without changing Visible.
+                        ' Visibility is restored on both the frequency and phase paths.
                         If ls1.Visible = False Then
                             ls1.Visible = True
                         End If
@@ -141,6 +140,9 @@ Partial Public Class ORA
 
                     If Measurement = Measurements.PhaseVersusTime Then
                         chart.BeginUpdate()
+                        If ls1.Visible = False Then
+                            ls1.Visible = True
+                        End If
                         ls1.SetValues(IMain.dPhaseVsTimeData1X, IMain.dPhaseVsTimeData1Y)
                         chart.EndUpdate()
                         MinValue = StatsFunctions.MinValue(IMain.dPhaseVsTimeData1Y)
@@ -199,6 +201,9 @@ Partial Public Class ORA
 
                     If Measurement = Measurements.PhaseVersusTime Then
                         chart.BeginUpdate()
+                        If ls2.Visible = False Then
+                            ls2.Visible = True
+                        End If
                         ls2.SetValues(IMain.dPhaseVsTimeData2X, IMain.dPhaveVsTimeData2Y)
                         chart.EndUpdate()
                         MinValue = StatsFunctions.MinValue(IMain.dPhaveVsTimeData2Y)
@@ -256,7 +261,7 @@ Partial Public Class ORA
             ' Axes are scaled only on the first run, so later calls keep whatever range the chart
             ' already has. If an exception occurs before FirstRun is cleared, scaling is tried
             ' again next time.
-            If FirstRun = True Then
+            If FirstRun = True AndAlso MaxValue >= MinValue Then
                 chart.BeginUpdate()
 
                 maxX = 0.0R
@@ -288,7 +293,7 @@ Partial Public Class ORA
 
                 ' This works the same way as the X axis, using the MinValue and MaxValue left by
                 ' the last channel processed. If no channel was read, the seeds from the top of
-                ' the method are used.
+                ' the method leave MaxValue below MinValue and scaling waits for a later call.
                 maxY2 = MinValue + (MaxValue - MinValue) / 2.0R
                 rangeY = (MaxValue - MinValue) / CDbl(majorGridCount)
                 roundedRangeY = 0.0R
