@@ -195,12 +195,12 @@ Partial Public Class ORA
 
                 XUp2 = 0
                 XDn2 = 0
-                ' Unlike the X axis, the Y span is not divided by majorGridCount before rounding,
-                ' so one division covers at least the whole span. Example: 9.999e9 to 10.001e9 is
-                ' a 2e6 span, rounded to 5e6 per division; with majorGridCount 10 the axis runs
-                ' 9.975e9 to 10.025e9. This pair is named XUp2/XDn2.
+                ' As for the X axis, the Y span is divided by majorGridCount before rounding up,
+                ' so the data always fits. Example: 9.999e9 to 10.001e9 is a 2e6 span; with
+                ' majorGridCount 10 that is 2e5 per division, rounded to 4e5, and the axis runs
+                ' 9.998e9 to 10.002e9. This pair is named XUp2/XDn2.
                 YMidNum2 = YMin + ((YMax - YMin) / 2)
-                YDelt2 = (YMax - YMin)
+                YDelt2 = (YMax - YMin) / majorGridCount
                 YNextDig2 = 0
                 NextRoundScale(YDelt2, YNextDig2)
                 XDn2 = YMidNum2 - (YNextDig2 * (majorGridCount / 2))
