@@ -181,7 +181,7 @@ Partial Public Class ORA
             UnitConverter("S", 1, dVMaxX, strUnit)
             sX2 = strUnit
 
-            UnitConverter("S", 1, dVMaxY, strUnit)
+            UnitConverter("S", 1, dVChbY, strUnit)
             sY2 = strUnit
 
             VMkr2X.Text = sX2
