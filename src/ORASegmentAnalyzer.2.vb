@@ -32,9 +32,10 @@ Partial Public Class ORASegmentAnalyzer
             End With
         Catch ex As Exception
             MsgBox("Directory Not Found", MsgBoxStyle.Information, "Directory Error")
+            Exit Sub
         End Try
-        ' Every path except Cancel reaches this call, including a caught exception while setting
-        ' the folder.
+        ' Every path except Cancel and a caught exception while setting the folder reaches this
+        ' call.
         Call ProcessPASSegmentFiles()
 
     End Sub
