@@ -545,8 +545,7 @@ Partial Public Class ORASegmentAnalyzer
       PulsesInView = PulseList.Count - 1 : StartPulseIndex = 0
       If StartPulseIndex < 0 Then StartPulseIndex = 0
       EndPulseIndex = StartPulseIndex + PulsesInView
-      ' If any later step throws, this zero-filled array of PulseList.Count - 1 elements is what
-      ' stays in dPulseReturnedData.
+      ' If any later step throws, dPulseReturnedData is left as an empty array.
       ReDim dPulseReturnedData(EndPulseIndex - 1)
 
       ' pass user setup values for limit checking
@@ -581,6 +580,7 @@ Partial Public Class ORASegmentAnalyzer
 
       System.Threading.Thread.Sleep(500)
     Catch exceptMsg
+      dPulseReturnedData = New Double() {}
       StatusDisplay.Text = "Tabular Display Error"
       System.Threading.Thread.Sleep(2000)
     End Try
