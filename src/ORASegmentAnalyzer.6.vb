@@ -372,6 +372,7 @@ Partial Public Class ORASegmentAnalyzer
 
         Catch ex As Exception
             ' Any failure while writing ends here. Rows already written may remain in the file.
+            If FStreamOut IsNot Nothing Then FStreamOut.Close()
             StatusDisplay.Text = "Error writing table csv text file"
             Me.Update()
             Threading.Thread.Sleep(2000)
@@ -511,10 +512,10 @@ Partial Public Class ORASegmentAnalyzer
                 If SaveFileDialog1.ShowDialog() = DialogResult.OK Then
                     FNameToSave = SaveFileDialog1.FileName
                     ' A file name shorter than four characters makes Substring throw, which lands
-                    ' in the Catch below. The comparison is case-sensitive, so a name ending
-                    ' ".CSV" gets ".csv" appended.
+                    ' in the Catch below. The comparison ignores case, so a name ending
+                    ' ".CSV" is kept as chosen.
                     Dim ext As String = FNameToSave.Substring(FNameToSave.Length - 4, 4)
-                    If ext <> ".csv" Then FNameToSave = FNameToSave & ".csv"
+                    If Not ext.Equals(".csv", StringComparison.OrdinalIgnoreCase) Then FNameToSave = FNameToSave & ".csv"
 
                     FileNameToSave = FNameToSave
                     StatusDisplay.Text = FNameToSave
@@ -583,6 +584,7 @@ Partial Public Class ORASegmentAnalyzer
 
         Catch ex As Exception
             FileOK = False
+            If OutPutFile IsNot Nothing Then OutPutFile.Close()
             StatusDisplay.Text = "Error writing pulse data file"
 
             Threading.Thread.Sleep(2000)
@@ -645,7 +647,7 @@ Partial Public Class ORASegmentAnalyzer
         End If
         DSource = 4
 
-        If PulseList.Count > 1 Then FormattedSave(DSource, Chan, "Peak RF Amplitude (V)")
+        If PulseList.Count > 1 Then FormattedSave(DSource, Chan, If(CalValid, "Peak RF Amplitude (dBm)", "Peak RF Amplitude (V)"))
     End Sub
 
     Private Sub PeakAmplitudeDetectedToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PeakAmplitudeDetectedToolStripMenuItem.Click
