@@ -486,6 +486,7 @@ Partial Public Class ORASegmentAnalyzer
             ' dAxisY holds the measured values. The start times in dAxisX play no part in a
             ' histogram.
             CalculatePlotHistogram(dAxisY, BinResolution, dHistDataY, dHistDataX)
+            If dHistDataY.Length = 0 Then Exit Sub
 
             dMaxY = StatsFunctions.MaxValue(dHistDataY)
             dMinY = StatsFunctions.MinValue(dHistDataY)
@@ -725,9 +726,12 @@ Partial Public Class ORASegmentAnalyzer
             myoPlotDataC.dYData3 = dAxisY3
             myoPlotDataC.dXData3 = dAxisX3
 
-            ' The X range comes from the start times of measurement 1 only.
-            myoPlotDataC.dMaxX = StatsFunctions.MaxValue(dAxisX)
-            myoPlotDataC.dMinX = StatsFunctions.MinValue(dAxisX)
+            ' The X range comes from the start times of the first active measurement.
+            Dim dRangeX() As Double = dAxisX
+            If bActiveMeas1 = False And bActiveMeas2 = True Then dRangeX = dAxisX2
+            If bActiveMeas1 = False And bActiveMeas2 = False Then dRangeX = dAxisX3
+            myoPlotDataC.dMaxX = StatsFunctions.MaxValue(dRangeX)
+            myoPlotDataC.dMinX = StatsFunctions.MinValue(dRangeX)
 
             AssignGlobalPlotDataCompare()
         End If
@@ -922,7 +926,7 @@ Partial Public Class ORASegmentAnalyzer
                     sBaseY = "ns"
                     sBaseYM = "s"
                 Case 14     'Start amplitude
-                    If CalValid = True Then
+                    If CalValidDet = True Then
                         PulseDataSet(Pulse_Counter) = CurrentPulse.AmplitudeInitDetDbm
                     Else
                         PulseDataSet(Pulse_Counter) = CurrentPulse.AmplitudeInitDetVolts
@@ -932,7 +936,7 @@ Partial Public Class ORASegmentAnalyzer
                     sBaseY = "dBm"
                     sBaseYM = "dB"
                 Case 15     'Stop amplitude
-                    If CalValid = True Then
+                    If CalValidDet = True Then
                         PulseDataSet(Pulse_Counter) = CurrentPulse.AmplitudeEndDetDbm
                     Else
                         PulseDataSet(Pulse_Counter) = CurrentPulse.AmplitudeEndDetVolts
@@ -992,6 +996,7 @@ Partial Public Class ORASegmentAnalyzer
         ReDim NewYData(dataNumbers.Length - 1)
         NewXData = dataCenters
         NewYData = dataNumbers
+        If dataNumbers.Length = 0 Then Exit Sub
 
 
         dDelta = 0
@@ -1015,8 +1020,8 @@ Partial Public Class ORASegmentAnalyzer
         Dim iNumber As Integer
         Dim x As Exception
 
-        ' If construction fails before the ReDim below, binX and binY keep the caller's arrays of
-        ' numBins zeros, and the status label reports the error.
+        ' If construction fails, binX and binY are emptied and the status label reports the
+        ' error.
         Try
             data = New DoubleVector(hits)
             hist = New Histogram(numBins, data)
@@ -1039,6 +1044,8 @@ Partial Public Class ORASegmentAnalyzer
             Next idx
 
         Catch x
+            ReDim binX(-1)
+            ReDim binY(-1)
             StatusDisplay.Text = "Histogram calculation error"
         End Try
     End Sub
