@@ -266,6 +266,7 @@ Partial Public Class ORASegmentAnalyzer
         oSearch.Visible = True
         oSearch.Focus()
         oSearch.Show()
+        RemoveHandler oSearch.SearchCriteriaUpdated, AddressOf ProcessSearchCriteria
         AddHandler oSearch.SearchCriteriaUpdated, AddressOf ProcessSearchCriteria
     End Sub
 
