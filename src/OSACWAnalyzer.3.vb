@@ -97,7 +97,9 @@ Partial Public Class OSACWAnalyzer
 
             End Try
 
-            ' New plot windows are created on every call. Earlier ones are only hidden.
+            ' New plot windows are created on every call. Earlier ones are disposed first.
+            If myPlot1 IsNot Nothing Then myPlot1.Dispose()
+            If myplot2 IsNot Nothing Then myplot2.Dispose()
             myPlot1 = New PostProcessPlot
             myplot2 = New PostProcessPlot
 
@@ -415,10 +417,12 @@ Partial Public Class OSACWAnalyzer
             If bUseSubCWList = False Then
 
                 FirstPulseControl.Maximum = CWList.Count
+                iMaxIndex = Math.Min(iMaxIndex, CWList.Count - 1)
 
             Else
 
                 FirstPulseControl.Maximum = CWSubList.Count
+                iMaxIndex = Math.Min(iMaxIndex, CWSubList.Count - 1)
 
             End If
 
