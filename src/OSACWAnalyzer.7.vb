@@ -184,12 +184,12 @@ Partial Public Class OSACWAnalyzer
         Timer1.Enabled = False
         RemoveHandler IMain.UpdateCWAnalysisParameters, AddressOf UpdateParameterInformation
         ' One Try covers both plots, so an exception from myPlot1 also skips myplot2. Plots that
-        ' are already hidden are not disposed.
+        ' are already hidden are disposed as well.
         Try
-            If myPlot1.Visible Then
+            If myPlot1 IsNot Nothing Then
                 myPlot1.Dispose()
             End If
-            If myplot2.Visible Then
+            If myplot2 IsNot Nothing Then
                 myplot2.Dispose()
             End If
         Catch ex As Exception
