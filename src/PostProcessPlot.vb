@@ -1955,7 +1955,7 @@ Public Class PostProcessPlot
 
         Dim k As Integer
 
-        Dim lbBWriteStream As System.IO.StreamWriter
+        Dim lbBWriteStream As System.IO.StreamWriter = Nothing
         Try
 
             Dim tXAxisData() As Double
@@ -1988,11 +1988,14 @@ Public Class PostProcessPlot
                 Next
             End If
             lbBWriteStream.Close()
+            FileOK = True
         Catch ex As Exception
             FileOK = False
+        Finally
+            If lbBWriteStream IsNot Nothing Then
+                lbBWriteStream.Close()
+            End If
         End Try
-
-        FileOK = True
 
 
     End Sub
