@@ -673,13 +673,15 @@ Public Class RemotingModel
                 Case 4
                     If IRealMainModel.dFrequencyVsTimeData4Y.Length > 1 Then IRealMainModel.RunCWAnalyzerRemotely(channel)
                 Case Else
+                    iOpComplete = 1
                     Exit Sub
 
             End Select
             iOpComplete = 1
         Catch ex As Exception
             errorMsg = "No Valid FT Data on Channel " & channel
-            MsgBox(errorMsg, vbCritical, "Error")
+            sErrorMsg = errorMsg
+            ErrorHandler()
         End Try
 
     End Sub
@@ -1026,7 +1028,7 @@ Public Class RemotingModel
 
     Public Sub StopStreamAcquisition() Implements IRemoteApp.StopStreamAcquisition
         iOpComplete = -1
-        oStream.StopAcquisition()
+        If oStream IsNot Nothing Then oStream.StopAcquisition()
         iOpComplete = 1
     End Sub
 
