@@ -157,15 +157,15 @@ Public Class StrAcquireSegmented
                         Exit Sub
                     ElseIf Now > AcqTimeForTimeout Then
                         bTimeOutFired = True
-                        ' A timeout still falls through to bReadData = True and AcqCompleted. The
-                        ' timeout itself is reported later by ReadScopeData as "Signal Timeout".
+                        ' A timeout still falls through to bReadData = True but not to AcqCompleted.
+                        ' The timeout itself is reported later by ReadScopeData as "Signal Timeout".
                         Exit While
                     End If
                 End While
                 bReadData = True
             End If
             ' If an acquisition ended normally
-            RaiseEvent AcqCompleted()
+            If Not bTimeOutFired Then RaiseEvent AcqCompleted()
         Catch ex As Exception
             ' Every exception here, including instrument I/O and conversion errors, is reported as
             ' TimeoutEvt and not as ADCError.
@@ -381,8 +381,8 @@ Public Class StrAcquireSegmented
             bOVFire = True
         End If
         If bOVFire Then
-            ' ErrorFlag is not set on this path. Only ErrorMsg and the event report the
-            ' overvoltage.
+            ' ErrorFlag, ErrorMsg and the event report the overvoltage.
+            ErrorFlag = True
             ErrorMsg = "Channel Over Voltage"
             RaiseEvent ADCError()
         End If
@@ -439,8 +439,8 @@ Public Class StrAcquireSegmented
     End Sub
 
     Private Sub StoreSegmentToFile(ByVal DETChan As Integer, ByVal SegNum As Integer)
-        Dim writer As System.IO.BinaryWriter
-        Dim stream As System.IO.FileStream
+        Dim writer As System.IO.BinaryWriter = Nothing
+        Dim stream As System.IO.FileStream = Nothing
         Dim i As Integer
         Dim path As String
         ' FileMode.Create overwrites files of the same name. A new acquisition therefore replaces
@@ -511,8 +511,12 @@ Public Class StrAcquireSegmented
             ' Raise error message and Set File error flag
             MsgBox("File Storage Error", MsgBoxStyle.Critical, "File Error")
             ' bFileError is reset on each successful store, so it reflects only the last segment
-            ' written. A message box is shown for every failing segment.
+            ' written. The error is passed on and ends the segment loop.
             bFileError = True
+            Throw
+        Finally
+            If writer IsNot Nothing Then writer.Close()
+            If stream IsNot Nothing Then stream.Close()
         End Try
 
     End Sub
