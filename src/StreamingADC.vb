@@ -575,6 +575,13 @@ Public Class StreamingADC
             Me.Update()
 
             'connect events to methordcalls
+            RemoveHandler myAcquireVSA.ADCErrorCont, AddressOf AcquireErrorHandler
+            RemoveHandler myAcquireVSA.TimeoutEvtCont, AddressOf AcquisitionTimeoutEvent
+            RemoveHandler myAcquireVSA.DataTransferredCont, AddressOf DataReadoutCompleteEvent
+            RemoveHandler myAcquireVSA.AcqCompletedCont, AddressOf AcqCompletedSingleSegmentedEventHandler
+            RemoveHandler myAcquireVSA.UpdateProgressCont, AddressOf OverallBarUpdate
+            RemoveHandler myAcquireVSA.UpdateProgressBarFile, AddressOf ConvertBarUpdate
+            RemoveHandler myAcquireVSA.VSAConverted, AddressOf VSAConversionComplete
             AddHandler myAcquireVSA.ADCErrorCont, AddressOf AcquireErrorHandler
             AddHandler myAcquireVSA.TimeoutEvtCont, AddressOf AcquisitionTimeoutEvent
             AddHandler myAcquireVSA.DataTransferredCont, AddressOf DataReadoutCompleteEvent
@@ -620,6 +627,11 @@ Public Class StreamingADC
             Me.Update()
 
             'connect events to methordcalls
+            RemoveHandler myAcquireSegStr.ADCError, AddressOf AcquireErrorHandler
+            RemoveHandler myAcquireSegStr.TimeoutEvt, AddressOf AcquisitionTimeoutEvent
+            RemoveHandler myAcquireSegStr.DataTransferred, AddressOf DataReadoutCompleteEvent
+            RemoveHandler myAcquireSegStr.AcqCompleted, AddressOf AcqCompletedSingleSegmentedEventHandler
+            RemoveHandler myAcquireSegStr.UpdateProgress, AddressOf OverallBarUpdate
             AddHandler myAcquireSegStr.ADCError, AddressOf AcquireErrorHandler
             AddHandler myAcquireSegStr.TimeoutEvt, AddressOf AcquisitionTimeoutEvent
             AddHandler myAcquireSegStr.DataTransferred, AddressOf DataReadoutCompleteEvent
@@ -933,7 +945,9 @@ Public Class StreamingADC
 
     Public Sub ConvertVSAFiles()
 
+        RemoveHandler myAcquireVSA.ADCErrorCont, AddressOf AcquireErrorHandler
         AddHandler myAcquireVSA.ADCErrorCont, AddressOf AcquireErrorHandler
+        RemoveHandler myAcquireVSA.VSAConverted, AddressOf ConvertComplete
         AddHandler myAcquireVSA.VSAConverted, AddressOf ConvertComplete
         StatusInd.ActiveLedColor = Color.LimeGreen
         ManConvert.Enabled = False
