@@ -84,7 +84,7 @@ Public Class TCalculator
         TimeOutResult.Text = pulsewidthvalue
         Me.TimeOutValue = pulsewidthvalue
 
-        If SampFreqBox.Text = "" Then
+        If Not IsNumeric(SampFreqBox.Text) Then
             SampFreqBox.Text = 1000
         End If
 
@@ -123,7 +123,7 @@ Public Class TCalculator
 
         ' Uses temppw, the capture time before the 0.5 s padding. For example, a PRI of 10 us and
         ' 10 pulses gives 1e-4 s; at 200 MHz that is 20000 samples.
-        MemoryValue = Math.Round((temppw * (SampleFrequencyMHz * (10 ^ 6))))
+        MemoryValue = Math.Min(Math.Round((temppw * (SampleFrequencyMHz * (10 ^ 6)))), Integer.MaxValue)
         MemValResult.Text = MemoryValue
         ApplyButton.Enabled = True
 
