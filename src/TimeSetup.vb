@@ -110,8 +110,8 @@ Public Class TimeSetup
             Dim temp As Double = 0
 
             SetIndex = SRateBox.SelectedIndex
-            ' Throws on empty or non-numeric text. The catch swallows it, skipping the rate update
-            ' and the event, and the form still closes.
+            ' Throws on empty or non-numeric text. The catch skips the rate update and the event,
+            ' and keeps the form open.
             sPoints = CType(SetPtsBox.Text, Integer)
             ' SetRate is seconds per sample: index 0 (80 GSa/s) gives 12.5 ps and index 17 (10
             ' MSa/s) gives 100 ns. This table must match the SRateBox list order and the copy in
@@ -157,13 +157,15 @@ Public Class TimeSetup
                 Case Else
                     SetRate = 0.000000000025
             End Select
-            UnitConverter("Sa/s", 1, SetRate, strUnit)
+            UnitConverter("Sa/s", 1, 1 / SetRate, strUnit)
             SRateLabel.Text = strUnit
             RaiseEvent ApplySettingsEvt()
         Catch ex As Exception
-
+            MessageBox.Show("Enter a whole number of points.")
+            ApplySettings = False
+            Exit Sub
         End Try
-        ' Runs whether or not the try succeeded, and raises FormClosing.
+        ' Runs only if the try succeeded, and raises FormClosing.
         Me.Close()
     End Sub
 
