@@ -166,7 +166,7 @@ Public Class AcquireContinuousStream
                 While ChannelBufferMode <> 1
                     oSC.WriteString(":ADER?")
                     ChannelBufferMode = oSC.ReadString
-                    If Status = StatusValues.RequestChange Then
+                    If Status = StatusValues.RequestChange OrElse Status = StatusValues.Stopping Then
                         oSC.WriteString(":STOP")
                         dataValid = False
                         ' Leaving here skips AcqCompletedCont and keeps bReadData False, so
@@ -175,7 +175,7 @@ Public Class AcquireContinuousStream
                     End If
                     If Now > AcqTimeForTimeout Then
                         bTimeOutFired = True
-                        ' A timeout still sets bReadData and raises AcqCompletedCont.
+                        ' A timeout still sets bReadData but does not raise AcqCompletedCont.
                         ' ReadScopeData then reports "Signal Timeout" through the flag passed to
                         ' it.
                         Exit While
@@ -183,7 +183,7 @@ Public Class AcquireContinuousStream
                 End While
                 bReadData = True
             End If
-            RaiseEvent AcqCompletedCont()
+            If Not bTimeOutFired Then RaiseEvent AcqCompletedCont()
         Catch ex As Exception
             ' Any IO error here, including a VISA timeout, suppresses the read and is reported as
             ' a timeout.
@@ -945,7 +945,7 @@ Public Class AcquireContinuousStream
             ReDim RF3Files(dirFileCount)
             ReDim RF4Files(dirFileCount)
             Dim di As IO.DirectoryInfo = New IO.DirectoryInfo(MyFolder)
-            objCollection = di.GetFileSystemInfos()
+            objCollection = di.GetFiles()
             MyDir = di.GetFiles()
             MyDir = objCollection.OrderBy(Function(f) f.CreationTime).ToArray
             For i As Integer = 0 To MyDir.Length - 1             'Loops through the file controls and adds the files

@@ -149,7 +149,7 @@ Public Class StrAcquireSegmented
                     ' If stop button is pressed, then exit the while loop immediately.
                     ' The Status (enumerator) is updated asynchronously with the STOP Button control
                     ' Check for Timeout and exit out of while loop if occurred
-                    If Status = StatusValues.RequestChange Then
+                    If Status = StatusValues.RequestChange OrElse Status = StatusValues.Stopping Then
                         ' Returns before bReadData is set and before AcqCompleted is raised, so
                         ' nothing is read for this acquisition.
                         oSC.WriteString(":STOP")
