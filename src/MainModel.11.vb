@@ -552,6 +552,7 @@ Partial Public Class MainModel
             ' If the detector write fails after the RF file was completed, the RF file stays on
             ' disk.
             UpdateErrorStatus(ex.Message + " Error Storing Signal File")
+            If writer IsNot Nothing Then writer.Close()
             Exit Sub
         End Try
     End Sub 'WriteSignalFile

@@ -376,6 +376,7 @@ Partial Public Class MainModel
             ReDim RFData(0)
 
             sfs = New System.IO.FileStream(FileName, FileMode.Open, FileAccess.Read)
+            sfs.Close()
             sfs = New System.IO.FileStream(FileName, FileMode.Open, FileAccess.Read)
             BinReader = New System.IO.BinaryReader(sfs)
             ' BinaryReader reads little-endian, so the file must have been written that way.
@@ -460,6 +461,7 @@ Partial Public Class MainModel
 
 
             sfs = New System.IO.FileStream(FileName, FileMode.Open, FileAccess.Read)
+            sfs.Close()
             sfs = New System.IO.FileStream(FileName, FileMode.Open, FileAccess.Read)
             BinReader = New System.IO.BinaryReader(sfs)
             valueV = BinReader.ReadDouble()

@@ -692,12 +692,6 @@ Partial Public Class MainModel
 
             Globals.SingleAcqComplete = False
             Globals.nbrSegments = i_nbrSegments
-            Globals.oSC.WriteString("*CLS")
-            Globals.oSC.IO.Clear()
-            Globals.oSC.WriteString(":ACQuire:MODE SEGMented")
-            Globals.oSC.WriteString(":ACQuire:SEGMented:COUNt " & CStr(Me.i_nbrSegments))
-            Globals.oSC.WriteString(":ACQuire:SEGMented:INDex 1")
-            Globals.oSC.WriteString(":ACQuire:SEGMented:TTAG ON")
 
             Globals.AcqBegun = False
 
@@ -709,6 +703,12 @@ Partial Public Class MainModel
                 MsgBox("No Hardware Found", MsgBoxStyle.Critical, "Hardware Error")
                 Exit Sub
             End If
+            Globals.oSC.WriteString("*CLS")
+            Globals.oSC.IO.Clear()
+            Globals.oSC.WriteString(":ACQuire:MODE SEGMented")
+            Globals.oSC.WriteString(":ACQuire:SEGMented:COUNt " & CStr(Me.i_nbrSegments))
+            Globals.oSC.WriteString(":ACQuire:SEGMented:INDex 1")
+            Globals.oSC.WriteString(":ACQuire:SEGMented:TTAG ON")
             UpdateStatus("")
 
             b_TriggerActive = True

@@ -30,9 +30,6 @@ Partial Public Class MainModel
         SingleAcqComplete = False
         nbrSegments = 1
         bContinuousSweep = False
-        oSC.WriteString("*CLS")
-        oSC.IO.Clear()
-        oSC.WriteString(":ACQ:MODE RTIM")
         AcqBegun = False
         If bScopeActive Then
             HWRecordSourceStatus = "Data Source:HW"
@@ -40,6 +37,9 @@ Partial Public Class MainModel
             MsgBox("No Hardware Found", MsgBoxStyle.Critical, "Hardware Error")
             Exit Sub
         End If
+        oSC.WriteString("*CLS")
+        oSC.IO.Clear()
+        oSC.WriteString(":ACQ:MODE RTIM")
 
         Dim td As Double = 0
         Dim ex As System.Exception

@@ -196,11 +196,9 @@ Partial Public Class MainModel
 
 
                         If bAverageOn Then
-                            ' The trim is decided by i_CurrentAverageCount, which is the count
-                            ' stored by whichever averaging path ran last, not by
-                            ' FTAverageData.Count. The FT and PT lists are trimmed and appended
-                            ' together here, so they stay the same length.
-                            If i_CurrentAverageCount >= FTAverages Then             'Start with one average data...(Remove if Count = max count)
+                            ' The trim is decided by FTAverageData.Count. The FT and PT lists are
+                            ' trimmed and appended together here, so they stay the same length.
+                            If Globals.FTAverageData.Count >= FTAverages Then             'Start with one average data...(Remove if Count = max count)
                                 Globals.FTAverageData.RemoveAt(0)
                                 Globals.PTAverageData.RemoveAt(0)
                             End If
