@@ -137,7 +137,7 @@ Partial Public Class ComparePlot
             outputFile = File.CreateText(signalFile1)
 
             AcqAbsoluteTime = Now
-            outputFile.WriteLine(Name & " :   " & AcqAbsoluteTime.ToString("MM/dd/yyyy hh:mm:ss.fff") & ",")
+            outputFile.WriteLine(Name & " :   " & AcqAbsoluteTime.ToString("MM/dd/yyyy HH:mm:ss.fff") & ",")
             ' The second header line holds the number of data rows that follow.
             outputFile.WriteLine(myYAxisData.Length & ",")
             outputFile.WriteLine("XY Data ,")

@@ -503,10 +503,10 @@ Partial Public Class ORASegmentAnalyzer
             sFallTime = sFallTime.PadLeft(total - 3)
 
             If Chan = 1 Then
-                sw.WriteLine("RF1 Segment Table Data : " + Now.ToString("MM/dd/yyyy hh:mm:ss.fff") + ",")
+                sw.WriteLine("RF1 Segment Table Data : " + Now.ToString("MM/dd/yyyy HH:mm:ss.fff") + ",")
                 sw.WriteLine()
             Else
-                sw.WriteLine("RF2 Segment Table Data : " + Now.ToString("MM/dd/yyyy hh:mm:ss.fff") + ",")
+                sw.WriteLine("RF2 Segment Table Data : " + Now.ToString("MM/dd/yyyy HH:mm:ss.fff") + ",")
                 sw.WriteLine()
             End If
 

@@ -140,10 +140,10 @@ Partial Public Class ORASegmentAnalyzer
             If Chan = 1 Then
                 ' "hh" is the 12-hour clock and no AM/PM marker is written. The "/" in the format
                 ' is replaced by the culture's date separator.
-                FStreamOut.WriteLine("RF1 Segment Table Data : " & Now.ToString("MM/dd/yyyy hh:mm:ss.fff") & ",")
+                FStreamOut.WriteLine("RF1 Segment Table Data : " & Now.ToString("MM/dd/yyyy HH:mm:ss.fff") & ",")
                 FStreamOut.WriteLine()
             Else
-                FStreamOut.WriteLine("RF2 Segment Table Data : " & Now.ToString("MM/dd/yyyy hh:mm:ss.fff") & ",")
+                FStreamOut.WriteLine("RF2 Segment Table Data : " & Now.ToString("MM/dd/yyyy HH:mm:ss.fff") & ",")
                 FStreamOut.WriteLine()
             End If
             FStreamOut.WriteLine("Data Source: " & path)
@@ -561,7 +561,7 @@ Partial Public Class ORASegmentAnalyzer
         Try
             FileName = FileNameToSave
             OutPutFile = File.CreateText(FileName)
-            OutPutFile.WriteLine("File Created: " & Now.ToString("MM/dd/yyyy hh:mm:ss.fff") & ",")
+            OutPutFile.WriteLine("File Created: " & Now.ToString("MM/dd/yyyy HH:mm:ss.fff") & ",")
 
             ' The channel goes in its own CSV field after "for channel: ,".
             OutPutFile.WriteLine(DataTypeName & " for channel: ," & Chan & ",")

@@ -94,16 +94,16 @@ Partial Public Class OSACWAnalyzer
             ' becomes the first line.
             Select Case Chan
                 Case 1
-                    sw.WriteLine("RF1 CW Table Data : " & Now.ToString("MM/dd/yyyy hh:mm:ss.fff") & ",")
+                    sw.WriteLine("RF1 CW Table Data : " & Now.ToString("MM/dd/yyyy HH:mm:ss.fff") & ",")
                     sw.WriteLine()
                 Case 2
-                    sw.WriteLine("RF2 CW Table Data : " & Now.ToString("MM/dd/yyyy hh:mm:ss.fff") & ",")
+                    sw.WriteLine("RF2 CW Table Data : " & Now.ToString("MM/dd/yyyy HH:mm:ss.fff") & ",")
                     sw.WriteLine()
                 Case 3
-                    sw.WriteLine("RF3 CW Table Data : " & Now.ToString("MM/dd/yyyy hh:mm:ss.fff") & ",")
+                    sw.WriteLine("RF3 CW Table Data : " & Now.ToString("MM/dd/yyyy HH:mm:ss.fff") & ",")
                     sw.WriteLine()
                 Case 4
-                    sw.WriteLine("RF4 CW Table Data : " & Now.ToString("MM/dd/yyyy hh:mm:ss.fff") & ",")
+                    sw.WriteLine("RF4 CW Table Data : " & Now.ToString("MM/dd/yyyy HH:mm:ss.fff") & ",")
                     sw.WriteLine()
             End Select
 
@@ -425,16 +425,16 @@ Partial Public Class OSACWAnalyzer
 
             Select Case Chan
                 Case 1
-                    sw.WriteLine("RF1 CW Table Data : " & Now.ToString("MM/dd/yyyy hh:mm:ss.fff") & ",")
+                    sw.WriteLine("RF1 CW Table Data : " & Now.ToString("MM/dd/yyyy HH:mm:ss.fff") & ",")
                     sw.WriteLine()
                 Case 2
-                    sw.WriteLine("RF2 CW Table Data : " & Now.ToString("MM/dd/yyyy hh:mm:ss.fff") & ",")
+                    sw.WriteLine("RF2 CW Table Data : " & Now.ToString("MM/dd/yyyy HH:mm:ss.fff") & ",")
                     sw.WriteLine()
                 Case 3
-                    sw.WriteLine("RF3 CW Table Data : " & Now.ToString("MM/dd/yyyy hh:mm:ss.fff") & ",")
+                    sw.WriteLine("RF3 CW Table Data : " & Now.ToString("MM/dd/yyyy HH:mm:ss.fff") & ",")
                     sw.WriteLine()
                 Case 4
-                    sw.WriteLine("RF4 CW Table Data : " & Now.ToString("MM/dd/yyyy hh:mm:ss.fff") & ",")
+                    sw.WriteLine("RF4 CW Table Data : " & Now.ToString("MM/dd/yyyy HH:mm:ss.fff") & ",")
                     sw.WriteLine()
             End Select
 
@@ -693,7 +693,7 @@ Partial Public Class OSACWAnalyzer
             Dim sFName As String = FileNameToSave
 
             Dim sw As StreamWriter = File.CreateText(sFName)
-            sw.WriteLine("File Created: " & Now.ToString("MM/dd/yyyy hh:mm:ss.fff") & ",")
+            sw.WriteLine("File Created: " & Now.ToString("MM/dd/yyyy HH:mm:ss.fff") & ",")
             sw.WriteLine(DataTypeName & " for channel: ," & Chan & ",")
             ' The entry count is the array length, which is the same as the number of data rows.
             sw.WriteLine("Entries, " & Data.Length & ",")

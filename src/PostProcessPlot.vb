@@ -1971,7 +1971,7 @@ Public Class PostProcessPlot
 
             ' Also sets AcqAbsoluteTime to the moment of saving.
             AcqAbsoluteTime = Now()
-            strDateString_ext = AcqAbsoluteTime.ToString("MM/dd/yyyy hh:mm:ss.fff")
+            strDateString_ext = AcqAbsoluteTime.ToString("MM/dd/yyyy HH:mm:ss.fff")
             lbBWriteStream.WriteLine(Name & " :   " & strDateString_ext & ",")
 
             lbBWriteStream.WriteLine(tYAxisData.Length & ",")
