@@ -84,7 +84,7 @@ Partial Public Class ComparePlot
                 ' Names shorter than four characters make Substring throw. The outer Catch then
                 ' reports a file error.
                 Dim filename As String = signalFile.Substring(signalFile.Length - 4, 4)
-                If filename <> ".csv" Then
+                If Not filename.Equals(".csv", StringComparison.OrdinalIgnoreCase) Then
                     signalFile = signalFile & ".csv"
                 End If
 

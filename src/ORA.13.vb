@@ -662,8 +662,8 @@ Partial Public Class ORA
                 Dim sFileExt As String = _
                     sPathFilename.Substring(sPathFilename.Length - 4, 4)
 
-                ' The check is case-sensitive, so "x.BIN" becomes "x.BIN.bin".
-                If sFileExt <> ".bin" Then
+                ' The check ignores case, so "x.BIN" is kept as chosen.
+                If Not sFileExt.Equals(".bin", StringComparison.OrdinalIgnoreCase) Then
                     sPathFilename = sPathFilename & ".bin"
                 End If
 
@@ -725,7 +725,7 @@ Partial Public Class ORA
                 Dim sFileExt As String = _
                     sPathFilename.Substring(sPathFilename.Length - 4, 4)
 
-                If sFileExt <> ".sdf" Then
+                If Not sFileExt.Equals(".sdf", StringComparison.OrdinalIgnoreCase) Then
                     sPathFilename = sPathFilename & ".sdf"
                 End If
 
@@ -787,7 +787,7 @@ Partial Public Class ORA
                 Dim sFileExt As String = _
                     sPathFilename.Substring(sPathFilename.Length - 4, 4)
 
-                If sFileExt <> ".csv" Then
+                If Not sFileExt.Equals(".csv", StringComparison.OrdinalIgnoreCase) Then
                     sPathFilename = sPathFilename & ".csv"
                 End If
 
@@ -852,7 +852,7 @@ Partial Public Class ORA
                 Dim sFileExt As String = _
                     sPathFilename.Substring(sPathFilename.Length - 4, 4)
 
-                If sFileExt <> ".xml" Then
+                If Not sFileExt.Equals(".xml", StringComparison.OrdinalIgnoreCase) Then
                     sPathFilename = sPathFilename & ".xml"
                 End If
                 sFileName = sPathFilename

@@ -26,11 +26,11 @@ Partial Public Class ORA
             ' Cancel leaves the method without saving and without changing the status text.
             If SaveFileDialogResults.ShowDialog() = DialogResult.OK Then
                 tempstring = SaveFileDialogResults.FileName
-                ' Adds ".csv" only when the last four characters are not exactly ".csv", e.g.
+                ' Adds ".csv" only when the last four characters are not ".csv" in any case, e.g.
                 ' "run1" becomes "run1.csv". A name shorter than four characters throws here and
                 ' is reported by the outer Catch.
                 Dim tempExtension As String = tempstring.Substring(tempstring.Length - 4, 4)
-                If tempExtension <> ".csv" Then tempstring = tempstring + ".csv"
+                If Not tempExtension.Equals(".csv", StringComparison.OrdinalIgnoreCase) Then tempstring = tempstring + ".csv"
                 StatusDisplay.Text = tempstring
                 ' Repaints the chosen path before the model write, which runs on this thread and
                 ' holds the form until it is done.

@@ -373,7 +373,7 @@ Partial Public Class ORASegmentAnalyzer
                 ' as a write error.
                 fext = newfile.Substring((newfile.Length - 4), 4)
 
-                If fext <> ".csv" Then
+                If Not fext.Equals(".csv", StringComparison.OrdinalIgnoreCase) Then
                     newfile = newfile + ".csv"
                 End If
 
@@ -744,7 +744,7 @@ Partial Public Class ORASegmentAnalyzer
 
                 fext = firstfid.Substring((firstfid.Length - 4), 4)
 
-                If fext <> ".csv" Then
+                If Not fext.Equals(".csv", StringComparison.OrdinalIgnoreCase) Then
                     firstfid = firstfid + ".csv"
                 End If
 

@@ -485,10 +485,9 @@ Partial Public Class OSACWAnalyzer
             SaveFileDialog1.InitialDirectory = Path    'Sets up the initial path for the file URL find
             If SaveFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 ImageFullPath = SaveFileDialog1.FileName        'Set the image file path & name
-                ' The check is case-sensitive, so a name ending in ".CSV" gets a second ".csv"
-                ' appended.
+                ' The check ignores case, so a name ending in ".CSV" is kept as chosen.
                 Dim strFileExt As String = ImageFullPath.Substring(ImageFullPath.Length - 4, 4)
-                If strFileExt <> ".csv" Then
+                If Not strFileExt.Equals(".csv", StringComparison.OrdinalIgnoreCase) Then
                     ImageFullPath = ImageFullPath + ".csv"
                 End If
 

@@ -333,10 +333,10 @@ Partial Public Class OSACWAnalyzer
             If (SaveFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK) Then
                 sName = SaveFileDialog1.FileName
                 ' This needs a name of at least 4 characters, because a shorter one makes
-                ' Substring throw and the catch below reports it. The test is case-sensitive.
-                ' "run1" becomes "run1.csv", while "DATA.CSV" gets a second ".csv".
+                ' Substring throw and the catch below reports it. The test ignores case.
+                ' "run1" becomes "run1.csv", while "DATA.CSV" is kept as chosen.
                 Dim x As String = sName.Substring(sName.Length - 4, 4)
-                If x <> ".csv" Then
+                If Not x.Equals(".csv", StringComparison.OrdinalIgnoreCase) Then
                     sName = sName & ".csv"
                 End If
                 Fn = sName
@@ -652,7 +652,7 @@ Partial Public Class OSACWAnalyzer
                 If (SaveFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK) Then
                     sFileName = SaveFileDialog1.FileName
                     Dim x As String = sFileName.Substring(sFileName.Length - 4, 4)
-                    If x <> ".csv" Then
+                    If Not x.Equals(".csv", StringComparison.OrdinalIgnoreCase) Then
                         sFileName = sFileName & ".csv"
                     End If
 

@@ -1926,7 +1926,7 @@ Public Class PostProcessPlot
                 ' FileName is the full path chosen in the dialog, so it is longer than four
                 ' characters.
                 tSavedFileStr = FileName.Substring(FileName.Length - 4, 4)
-                If tSavedFileStr <> ".csv" Then
+                If Not tSavedFileStr.Equals(".csv", StringComparison.OrdinalIgnoreCase) Then
                     tNameStub = tNameStub & ".csv"
                 End If
                 tPathCheck = True
