@@ -231,8 +231,8 @@ Partial Public Class ORA
             tempPoints = nbrSegments
           End If
           If samplePointsSet * sampleInterval > 0.00000003 Then
-            ' Over the limit, the change is still requested, with points clamped to
-            ' iNumberOfDisplayPointsLimit.
+            ' Over the limit, the change is still requested, with points clamped to the
+            ' segmented display limit shared across the displayed segments.
             If ((samplePointsSet * tempPoints) <= iNumberOfDisplayPointsLimitSegmented) Then
               sampleIntervalSet = sampleInterval
               sampleFrequencySet = sampleFrequency
@@ -251,7 +251,7 @@ Partial Public Class ORA
               Me.Update()
               Thread.Sleep(1500)
               Beep()
-              samplePointsSet = Globals.iNumberOfDisplayPointsLimit
+              samplePointsSet = Globals.iNumberOfDisplayPointsLimitSegmented \ tempPoints
 
               sampleIntervalSet = sampleInterval
               sampleFrequencySet = sampleFrequency
@@ -306,7 +306,7 @@ Partial Public Class ORA
           Catch ex As Exception
             samplePointsSet = samplePoints
             oStream.StrStatusDisplay.Text = "Desired Display Points Exceeds Limit of " & iNumberOfDisplayPointsLimit & " points."
-            Me.Update()
+            oStream.Update()
             Thread.Sleep(1500)
             Exit Sub
           End Try
@@ -328,7 +328,7 @@ Partial Public Class ORA
             samplePointsSet = samplePoints
 
             oStream.StrStatusDisplay.Text = "Minimum Time Window is 30ns."
-            Me.Update()
+            oStream.Update()
             Thread.Sleep(1500)
 
           End If
@@ -414,7 +414,7 @@ Partial Public Class ORA
               'Too many points are being requested
               StatusDisplay.Text = "Desired Display Points Exceeds Limit of " & iNumberOfDisplayPointsLimit & " points."
               'Reset ADC sample points to be limited to defined instrument ADC sample points to prevent instrument or program crash
-              samplePointsSet = iNumberOfDisplayPointsLimit
+              samplePointsSet = iNumberOfDisplayPointsLimit \ iMultiSegmentCaptureFactor
 
               ' Over the limit the request still goes out, with points clamped to the limit.
               sampleIntervalSet = myTimeSet.SRateSet
@@ -651,6 +651,7 @@ Partial Public Class ORA
     chart.ViewXY.XAxis.Minimum = MyScale.XMinSet * TimeMult
     chart.ViewXY.YAxes(0).Maximum = MyScale.YMaxSet
     chart.ViewXY.YAxes(0).Minimum = MyScale.YMinSet
+    MyScale.Dispose()
 
     chart.EndUpdate()
     ReadDisplayScalePerDivision()

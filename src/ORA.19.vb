@@ -583,10 +583,12 @@ Partial Public Class ORA
         End If
 
         ' Checked already holds the new state when Click fires. Checking points while lines are
-        ' off leaves iPointLineMode unchanged.
+        ' off sets points-only mode 1.
         If PointBox.Checked = True Then
             If LineBox.Checked = True Then
                 IMain.iPointLineMode = 3
+            Else
+                IMain.iPointLineMode = 1
             End If
             ShowPoints()
         Else

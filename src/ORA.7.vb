@@ -26,7 +26,8 @@ Partial Public Class ORA
 
             ' Starting values only. Each shown channel overwrites them rather than widening them,
             ' so with several channels the highest-numbered shown one sets the Y range. If no
-            ' channel computes them they stay as set here.
+            ' channel computes them they stay as set here, and first-run scaling then waits for a
+            ' later call.
             YMax = -100
             YMin = 100000000
             bFreqDataValid = False
@@ -173,7 +174,7 @@ Partial Public Class ORA
             'Rescale X and Y axes
             'XY axis for CW Power
 
-            If FirstRun Then
+            If FirstRun AndAlso YMax >= YMin Then
                 chart.BeginUpdate()
 
                 YUp2 = 0

@@ -1098,6 +1098,7 @@ Public Class StreamingADC
 
         'display form
         oAnalyzer.ShowDialog()
+        oAnalyzer.Dispose()
     End Sub
 
     Private Sub AnalyzeSegmentBox_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AnalyzeSegmentBox.CheckedChanged
@@ -1156,6 +1157,7 @@ Public Class StreamingADC
 
             'display form
             oAnalyzer.ShowDialog()
+            oAnalyzer.Dispose()
 
         Catch ex As Exception
 
