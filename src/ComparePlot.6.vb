@@ -626,7 +626,7 @@ Partial Public Class ComparePlot
                         ' The prefix rolls over when the rounded mantissa reaches 1000. For
                         ' example, 999.7 in a branch rounds to 1000, so it is divided again and
                         ' shown with the next larger prefix.
-                        If Math.Round(d_unitfactor) < 1000.0# Then
+                        If Math.Abs(Math.Round(d_unitfactor)) < 1000.0# Then
                             StrCat2 = Format(d_unitfactor, sNumFormat)
                             s_ReturnedUnit = StrCat2 & " " & "p" & s_BaseUnitVal
                         Else
@@ -637,7 +637,7 @@ Partial Public Class ComparePlot
                     Case dpico To dnano - 1.0E-7 * dfemto
                         'n, n 10-9 nano
                         d_unitfactor = d_NumberOut / dpico
-                        If Math.Round(d_unitfactor) < 1000.0# Then
+                        If Math.Abs(Math.Round(d_unitfactor)) < 1000.0# Then
                             StrCat2 = Format(d_unitfactor, sNumFormat)
                             s_ReturnedUnit = StrCat2 & " " & "n" & s_BaseUnitVal
                         Else
@@ -648,7 +648,7 @@ Partial Public Class ComparePlot
                     Case dnano To dmicro - 1.0E-7 * dfemto
                         'u , u 10-6  micro
                         d_unitfactor = d_NumberOut / dnano
-                        If Math.Round(d_unitfactor) < 1000.0# Then
+                        If Math.Abs(Math.Round(d_unitfactor)) < 1000.0# Then
                             StrCat2 = Format(d_unitfactor, sNumFormat)
                             s_ReturnedUnit = StrCat2 & " " & "u" & s_BaseUnitVal
                         Else
@@ -660,7 +660,7 @@ Partial Public Class ComparePlot
                     Case dmicro To dbase - 1.0E-7 * dfemto
                         'base   , m 10-3
                         d_unitfactor = d_NumberOut / dmicro
-                        If Math.Round(d_unitfactor) < 1000.0# Then
+                        If Math.Abs(Math.Round(d_unitfactor)) < 1000.0# Then
                             StrCat2 = Format(d_unitfactor, sNumFormat)
                             s_ReturnedUnit = StrCat2 & " " & "m" & s_BaseUnitVal
                         Else
@@ -681,7 +681,7 @@ Partial Public Class ComparePlot
                     s_ReturnedUnit = StrCat2 & " " & "G" & s_BaseUnitVal
                 Case Is >= dmega
                     d_unitfactor = d_NumberOut / dmega
-                    If Math.Round(d_unitfactor) < 1000.0# Then
+                    If Math.Abs(Math.Round(d_unitfactor)) < 1000.0# Then
                         StrCat2 = Format(d_unitfactor, sNumFormat)
                         s_ReturnedUnit = StrCat2 & " " & "M" & s_BaseUnitVal
                     Else
@@ -691,7 +691,7 @@ Partial Public Class ComparePlot
                     End If
                 Case Is >= dkilo
                     d_unitfactor = d_NumberOut / dkilo
-                    If Math.Round(d_unitfactor) < 1000.0# Then
+                    If Math.Abs(Math.Round(d_unitfactor)) < 1000.0# Then
                         StrCat2 = Format(d_unitfactor, sNumFormat)
                         s_ReturnedUnit = StrCat2 & " " & "K" & s_BaseUnitVal
                     Else
@@ -701,7 +701,7 @@ Partial Public Class ComparePlot
                     End If
                 Case Is >= dbase
                     d_unitfactor = d_NumberOut / dbase
-                    If Math.Round(d_unitfactor) < 1000.0# Then
+                    If Math.Abs(Math.Round(d_unitfactor)) < 1000.0# Then
                         StrCat2 = Format(d_unitfactor, sNumFormat)
                         s_ReturnedUnit = StrCat2 & " " & s_BaseUnitVal
                     Else

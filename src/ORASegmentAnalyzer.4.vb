@@ -635,7 +635,7 @@ Partial Public Class ORASegmentAnalyzer
         NumberOut = MultFactor / MultFactorP
         ' The rounding test moves values that would display as 1000 up one prefix; e.g. 999.7e-9
         ' becomes 0.9997 u.
-        If (Math.Round(NumberOut) < 1000) Then
+        If (Math.Abs(Math.Round(NumberOut)) < 1000) Then
           sValue = Format(NumberOut, sNumFormat)
           s_ReturnedUnit = sValue + " p" + s_BaseUnitVal
         Else
@@ -646,7 +646,7 @@ Partial Public Class ORASegmentAnalyzer
 
       ElseIf (AbsInValue >= MultFactorN) And (AbsInValue <= MultFactorU - (0.0000001 * MultFactorP)) Then 'up to 999 nanoseconds
         NumberOut = MultFactor / MultFactorN
-        If (Math.Round(NumberOut) < 1000) Then
+        If (Math.Abs(Math.Round(NumberOut)) < 1000) Then
           sValue = Format(NumberOut, sNumFormat)
           s_ReturnedUnit = sValue + " n" + s_BaseUnitVal
         Else
@@ -657,7 +657,7 @@ Partial Public Class ORASegmentAnalyzer
 
       ElseIf ((AbsInValue >= MultFactorU) And (AbsInValue <= MultFactorM - (0.0000001 * MultFactorP))) Then 'up to 999 microseconds
         NumberOut = MultFactor / MultFactorU
-        If (Math.Round(NumberOut) < 1000) Then
+        If (Math.Abs(Math.Round(NumberOut)) < 1000) Then
           sValue = Format(NumberOut, sNumFormat)
           s_ReturnedUnit = sValue + " u" + s_BaseUnitVal
         Else
@@ -668,7 +668,7 @@ Partial Public Class ORASegmentAnalyzer
 
       ElseIf ((AbsInValue >= MultFactorM) And (AbsInValue <= MultFactor2 - (0.0000001 * MultFactorP))) Then 'up to 999 milliseconds
         NumberOut = MultFactor / MultFactorM
-        If (Math.Round(NumberOut) < 1000) Then
+        If (Math.Abs(Math.Round(NumberOut)) < 1000) Then
           sValue = Format(NumberOut, sNumFormat)
           s_ReturnedUnit = sValue + " m" + s_BaseUnitVal
         Else
@@ -686,7 +686,7 @@ Partial Public Class ORASegmentAnalyzer
         s_ReturnedUnit = sValue + " G" + s_BaseUnitVal
       ElseIf (AbsInValue) >= MultFactorM1 Then
         NumberOut = MultFactor / MultFactorM1
-        If (Math.Round(NumberOut) < 1000) Then
+        If (Math.Abs(Math.Round(NumberOut)) < 1000) Then
           sValue = Format(NumberOut, sNumFormat)
           s_ReturnedUnit = sValue + " M" + s_BaseUnitVal
         Else
@@ -696,7 +696,7 @@ Partial Public Class ORASegmentAnalyzer
         End If
       ElseIf (AbsInValue >= MultFactorK) Then
         NumberOut = MultFactor / MultFactorK
-        If (Math.Round(NumberOut) < 1000) Then
+        If (Math.Abs(Math.Round(NumberOut)) < 1000) Then
           sValue = Format(NumberOut, sNumFormat)
           s_ReturnedUnit = sValue + " K" + s_BaseUnitVal
         Else
@@ -706,7 +706,7 @@ Partial Public Class ORASegmentAnalyzer
         End If
       ElseIf (AbsInValue >= MultFactor2) Then
         NumberOut = MultFactor / MultFactor2
-        If (Math.Round(NumberOut) < 1000) Then
+        If (Math.Abs(Math.Round(NumberOut)) < 1000) Then
           sValue = Format(NumberOut, sNumFormat)
           s_ReturnedUnit = sValue + " " + s_BaseUnitVal
         Else

@@ -517,7 +517,7 @@ Partial Public Class OSACWAnalyzer
                 ' If the scaled value rounds to 1000, it moves up one prefix. For example,
                 ' 0.0000000009997 gives 999.7, which rounds to 1000, so it prints as 0.9997 n
                 ' rather than 999.7 p.
-                If Math.Round(d_Result) < 1000 Then
+                If Math.Abs(Math.Round(d_Result)) < 1000 Then
 
                     s_Result = Format(d_Result, sNumFormat)
                     s_ReturnedUnit = s_Result & " p" & s_BaseUnitVal
@@ -535,7 +535,7 @@ Partial Public Class OSACWAnalyzer
 
                 d_Result = d_XX / d_nano
 
-                If Math.Round(d_Result) < 1000 Then
+                If Math.Abs(Math.Round(d_Result)) < 1000 Then
 
                     s_Result = Format(d_Result, sNumFormat)
                     s_ReturnedUnit = s_Result & " n" & s_BaseUnitVal
@@ -553,7 +553,7 @@ Partial Public Class OSACWAnalyzer
 
                 d_Result = d_XX / d_micro
 
-                If Math.Round(d_Result) < 1000 Then
+                If Math.Abs(Math.Round(d_Result)) < 1000 Then
 
                     s_Result = Format(d_Result, sNumFormat)
                     s_ReturnedUnit = s_Result & " u" & s_BaseUnitVal
@@ -571,7 +571,7 @@ Partial Public Class OSACWAnalyzer
 
                 d_Result = d_XX / d_mili
 
-                If Math.Round(d_Result) < 1000 Then
+                If Math.Abs(Math.Round(d_Result)) < 1000 Then
 
                     s_Result = Format(d_Result, sNumFormat)
                     s_ReturnedUnit = s_Result & " m" & s_BaseUnitVal
@@ -604,7 +604,7 @@ Partial Public Class OSACWAnalyzer
 
                     d_Result = d_XX / d_Meg
 
-                    If Math.Round(d_Result) < 1000 Then
+                    If Math.Abs(Math.Round(d_Result)) < 1000 Then
 
                         s_Result = Format(d_Result, sNumFormat)
                         s_ReturnedUnit = s_Result & " M" & s_BaseUnitVal
@@ -622,7 +622,7 @@ Partial Public Class OSACWAnalyzer
 
                     d_Result = d_XX / d_Kil
 
-                    If Math.Round(d_Result) < 1000 Then
+                    If Math.Abs(Math.Round(d_Result)) < 1000 Then
 
                         s_Result = Format(d_Result, sNumFormat)
                         ' Kilo is written as an upper-case K.
@@ -642,7 +642,7 @@ Partial Public Class OSACWAnalyzer
 
                     d_Result = d_XX / d_BaseNum
 
-                    If Math.Round(d_Result) < 1000 Then
+                    If Math.Abs(Math.Round(d_Result)) < 1000 Then
 
                         s_Result = Format(d_Result, sNumFormat)
                         s_ReturnedUnit = s_Result & " " & s_BaseUnitVal

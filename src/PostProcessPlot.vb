@@ -1711,7 +1711,7 @@ Public Class PostProcessPlot
                             ' Rounding can carry a value to 1000 inside a range, so it moves to
                             ' the next prefix instead. Example: 9.996e-7 is 999.6 n, which rounds
                             ' to 1000, so it is shown as 0.9996 with u.
-                            If Math.Round(dConvertedNum) < 1000 Then
+                            If Math.Abs(Math.Round(dConvertedNum)) < 1000 Then
                                 tStr = Format((dConvertedNum), sNumFormat)
                                 s_ReturnedUnit = tStr & " p" & s_BaseUnitVal
                             Else
@@ -1724,7 +1724,7 @@ Public Class PostProcessPlot
                         ' as 1000 n.
                         Case tnanoPrefix To tmicroPrefix - (0.0000001 * tpicoPrefix)
                             dConvertedNum = dTempScaleVal / tnanoPrefix
-                            If Math.Round(dConvertedNum) < 1000 Then
+                            If Math.Abs(Math.Round(dConvertedNum)) < 1000 Then
                                 tStr = Format((dConvertedNum), sNumFormat)
                                 s_ReturnedUnit = tStr & " n" & s_BaseUnitVal
                             Else
@@ -1734,7 +1734,7 @@ Public Class PostProcessPlot
                             End If
                         Case tmicroPrefix To tmilliPrefix - (0.0000001 * tpicoPrefix)
                             dConvertedNum = dTempScaleVal / tmicroPrefix
-                            If Math.Round(dConvertedNum) < 1000 Then
+                            If Math.Abs(Math.Round(dConvertedNum)) < 1000 Then
                                 tStr = Format((dConvertedNum), sNumFormat)
                                 s_ReturnedUnit = tStr & " u" & s_BaseUnitVal
                             Else
@@ -1744,7 +1744,7 @@ Public Class PostProcessPlot
                             End If
                         Case tmilliPrefix To tPrefix - (0.0000001 * tpicoPrefix)
                             dConvertedNum = dTempScaleVal / tmilliPrefix
-                            If Math.Round(dConvertedNum) < 1000 Then
+                            If Math.Abs(Math.Round(dConvertedNum)) < 1000 Then
                                 tStr = Format((dConvertedNum), sNumFormat)
                                 s_ReturnedUnit = tStr & " m" & s_BaseUnitVal
                             Else
@@ -1766,7 +1766,7 @@ Public Class PostProcessPlot
 
                     Case Is >= tMegaPrefix
                         dConvertedNum = dTempScaleVal / tMegaPrefix
-                        If Math.Round(dConvertedNum) < 1000 Then
+                        If Math.Abs(Math.Round(dConvertedNum)) < 1000 Then
                             tStr = Format((dConvertedNum), sNumFormat)
                             s_ReturnedUnit = tStr & " M" & s_BaseUnitVal
                         Else
@@ -1777,7 +1777,7 @@ Public Class PostProcessPlot
 
                     Case Is >= tKiloPrefix
                         dConvertedNum = dTempScaleVal / tKiloPrefix
-                        If Math.Round(dConvertedNum) < 1000 Then
+                        If Math.Abs(Math.Round(dConvertedNum)) < 1000 Then
                             tStr = Format((dConvertedNum), sNumFormat)
                             s_ReturnedUnit = tStr & " K" & s_BaseUnitVal
                         Else
@@ -1787,7 +1787,7 @@ Public Class PostProcessPlot
                         End If
                     Case Is >= tPrefix
                         dConvertedNum = dTempScaleVal / tPrefix
-                        If Math.Round(dConvertedNum) < 1000 Then
+                        If Math.Abs(Math.Round(dConvertedNum)) < 1000 Then
                             tStr = Format((dConvertedNum), sNumFormat)
                             s_ReturnedUnit = tStr & " " & s_BaseUnitVal
                         Else
