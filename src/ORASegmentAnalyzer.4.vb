@@ -492,9 +492,8 @@ Partial Public Class ORASegmentAnalyzer
           If StartPulseIndex = SubPulseList.Count - 1 - PulsesInView Then EndPulseIndex = StartPulseIndex + PulsesInView Else EndPulseIndex = StartPulseIndex + PulsesInView - 1
         End If
       End If
+      If bUseSubPulseList = False Then EndPulseIndex = Math.Min(EndPulseIndex, PulseList.Count - 1) Else EndPulseIndex = Math.Min(EndPulseIndex, SubPulseList.Count - 1)
 
-      ' If EndPulseIndex runs past the list, the indexer throws part way. Rows already appended
-      ' stay, and the status shows the error.
       For LoopCtr = StartPulseIndex To EndPulseIndex
         If bUseSubPulseList = False Then tmpPulseList = PulseList(LoopCtr) Else tmpPulseList = SubPulseList(LoopCtr)
 

@@ -694,6 +694,7 @@ Partial Public Class ORASegmentAnalyzer
             sw.Close()
 
         Catch ex As Exception
+            If sw IsNot Nothing Then sw.Close()
             StatusDisplay.Text = ("Error writing table csv text file")
             Me.Update()
             Threading.Thread.Sleep(2000)

@@ -660,7 +660,7 @@ Partial Public Class ORASegmentAnalyzer
         End If
         DSource = 5
 
-        If PulseList.Count > 1 Then FormattedSave(DSource, Chan, "Peak Detected Amplitude (V)")
+        If PulseList.Count > 1 Then FormattedSave(DSource, Chan, If(CalValidDet, "Peak Detected Amplitude (dBm)", "Peak Detected Amplitude (V)"))
     End Sub
 
     Private Sub AvergeFrequencyToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AvergeFrequencyToolStripMenuItem.Click
@@ -726,7 +726,7 @@ Partial Public Class ORASegmentAnalyzer
         End If
         DSource = 10
 
-        If PulseList.Count > 1 Then FormattedSave(DSource, Chan, "Amplitude Droop(V)")
+        If PulseList.Count > 1 Then FormattedSave(DSource, Chan, If(CalValidDet, "Amplitude Droop(dB)", "Amplitude Droop(V)"))
     End Sub
 
     Private Sub FrequencyExcursionMHzuSToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FrequencyExcursionMHzuSToolStripMenuItem.Click

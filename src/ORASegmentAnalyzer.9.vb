@@ -278,6 +278,7 @@ Partial Public Class ORASegmentAnalyzer
         oSearchPulse.Visible = True
         oSearchPulse.Focus()
         oSearchPulse.Show()
+        RemoveHandler oSearchPulse.SearchSelected, AddressOf ProcessPulseSearch
         AddHandler oSearchPulse.SearchSelected, AddressOf ProcessPulseSearch
     End Sub
 

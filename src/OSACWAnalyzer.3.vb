@@ -303,6 +303,7 @@ Partial Public Class OSACWAnalyzer
 
         Catch ex As Exception
 
+            dCWReturnedData = New Double() {}
             StatusDisplay.Text = "Tabular Display Error"
             Thread.Sleep(2000)
 

@@ -22,11 +22,12 @@ Partial Public Class OSACWAnalyzer
         Dim bEng As Boolean
         Dim ColWidth As Integer
         Dim iCount As Integer
+        Dim sw As StreamWriter = Nothing
         Try
 
             ' File.CreateText creates or truncates the file here, before the empty-list check
             ' below.
-            Dim sw As StreamWriter = File.CreateText(Fname)
+            sw = File.CreateText(Fname)
             ' Both branches use the same column width, so only the choice of engineering units
             ' differs.
             If EngUnits.Checked = True Then
@@ -278,6 +279,7 @@ Partial Public Class OSACWAnalyzer
             sw.Close()
 
         Catch ex As Exception
+            If sw IsNot Nothing Then sw.Close()
             StatusDisplay.Text = "Error writing CW table csv text file"
             ' Forces a repaint so the error text is visible before Sleep blocks the form's thread.
             Me.Update()
@@ -363,9 +365,10 @@ Partial Public Class OSACWAnalyzer
         Dim bEng As Boolean
         Dim ColWidth As Integer
         Dim iCount As Integer
+        Dim sw As StreamWriter = Nothing
         Try
 
-            Dim sw As StreamWriter = File.CreateText(Fname)
+            sw = File.CreateText(Fname)
             If EngUnits.Checked = True Then
                 ColWidth = 25
                 bEng = True
@@ -624,6 +627,7 @@ Partial Public Class OSACWAnalyzer
             sw.Close()
 
         Catch ex As Exception
+            If sw IsNot Nothing Then sw.Close()
             StatusDisplay.Text = "Error writing table csv text file"
             Me.Update()
             System.Threading.Thread.Sleep(2000)
@@ -687,12 +691,13 @@ Partial Public Class OSACWAnalyzer
     ''' without setting a return value.
     ''' </summary>
     Public Function WriteCSVFormattedFileData(ByVal FileNameToSave As String, ByVal Data() As Double, ByVal DataTypeName As String, ByVal Chan As String, ByRef FileOK As Boolean)
+        Dim sw As StreamWriter = Nothing
         Try
             Dim c As Integer
             Dim l As Integer
             Dim sFName As String = FileNameToSave
 
-            Dim sw As StreamWriter = File.CreateText(sFName)
+            sw = File.CreateText(sFName)
             sw.WriteLine("File Created: " & Now.ToString("MM/dd/yyyy HH:mm:ss.fff") & ",")
             sw.WriteLine(DataTypeName & " for channel: ," & Chan & ",")
             ' The entry count is the array length, which is the same as the number of data rows.
@@ -715,6 +720,7 @@ Partial Public Class OSACWAnalyzer
 
 
         Catch ex As Exception
+            If sw IsNot Nothing Then sw.Close()
             FileOK = False
             StatusDisplay.Text = "Error writing pulse data file"
             System.Threading.Thread.Sleep(2000)

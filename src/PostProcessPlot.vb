@@ -1933,6 +1933,7 @@ Public Class PostProcessPlot
 
 
                 LocWriteCSVFormattedFileData(tNameStub, tName, tPathCheck)
+                If Not tPathCheck Then MsgBox("Error creating file", MsgBoxStyle.Critical, "File Error")
 
             Else
                 Exit Sub
