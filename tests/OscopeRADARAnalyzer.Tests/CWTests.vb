@@ -123,6 +123,10 @@ Public Class CWTests
             Near({100, 125, 76, 100}, Numbers(a.Res2Box), 0.05)
             Near({100, 125, 84, 100}, Numbers(a.Res3Box), 0.05)
             Assert.Equal({"Fixed", "Fixed", "Increasing", "Fixed"}, Column(a.Res5Box))
+            ' From entry 3 the table holds the last two entries.
+            a.FirstPulseControl.Value = 3
+            Assert.Equal({"Increasing", "Fixed"}, Column(a.Res5Box))
+            Assert.Equal("", a.StatusDisplay.Text)
             ' RF4 has no frequency vs time data.
             MainWindow.Open().RF4ToolStripMenuItem.PerformClick()
             Assert.Equal("No Valid FT Data on Channel 4", MainWindow.Open().StatusDisplay.Text)

@@ -119,26 +119,31 @@ Public Class FileTests
     <Fact>
     Public Sub SignalSavedAsSdfHoldsTheSamples()
         Dim f = MainWindow.Open()
-        Dim sdf = Path.Combine(Signals.TempFolder("sdf"), "signal.sdf")
-        BehindLicence(f, Sub()
-                             Recalled(f)
-                             Ui.Answer(sdf)
-                             Ui.Run(Sub() f.AsSDFToolStripMenuItem1.PerformClick())
-                         End Sub)
-        ' The stand-in's layout (stubs/AgtSdf/SdfFile.vb): text header, "DATA", then scan, count, Int16s.
-        Dim bytes = File.ReadAllBytes(sdf)
-        Dim txt = Text.Encoding.UTF8.GetString(bytes)
-        Dim data = txt.IndexOf(vbLf & "DATA" & vbLf) + 6
-        Dim header = txt.Substring(0, data).Split(ChrW(10))
-        Dim scale = Double.Parse(header.First(Function(l) l.StartsWith("channelScale=")).Substring(13), Globalization.CultureInfo.InvariantCulture)
-        Assert.Contains("abscissa_deltaX=1E-09", header)
-        Using r As New BinaryReader(New MemoryStream(bytes, data, bytes.Length - data))
-            Assert.Equal(0, r.ReadInt32())
-            Assert.Equal(Signals.Samples, r.ReadInt32())
-            For k = 0 To Signals.Samples - 1
-                Assert.Equal(Volts(k), r.ReadInt16() * scale, 4)
-            Next
-        End Using
+        ' With the recording's own full scale, then with one below its peaks: the samples beyond it
+        ' are saved at its limits.
+        For Each fullScale In {Double.PositiveInfinity, 0.25}
+            Dim sdf = Path.Combine(Signals.TempFolder("sdf"), "signal.sdf")
+            BehindLicence(f, Sub()
+                                 Recalled(f)
+                                 If fullScale < Double.PositiveInfinity Then Globals.fullScale1 = fullScale
+                                 Ui.Answer(sdf)
+                                 Ui.Run(Sub() f.AsSDFToolStripMenuItem1.PerformClick())
+                             End Sub)
+            ' The stand-in's layout (stubs/AgtSdf/SdfFile.vb): text header, "DATA", then scan, count, Int16s.
+            Dim bytes = File.ReadAllBytes(sdf)
+            Dim txt = Text.Encoding.UTF8.GetString(bytes)
+            Dim data = txt.IndexOf(vbLf & "DATA" & vbLf) + 6
+            Dim header = txt.Substring(0, data).Split(ChrW(10))
+            Dim scale = Double.Parse(header.First(Function(l) l.StartsWith("channelScale=")).Substring(13), Globalization.CultureInfo.InvariantCulture)
+            Assert.Contains("abscissa_deltaX=1E-09", header)
+            Using r As New BinaryReader(New MemoryStream(bytes, data, bytes.Length - data))
+                Assert.Equal(0, r.ReadInt32())
+                Assert.Equal(Signals.Samples, r.ReadInt32())
+                For k = 0 To Signals.Samples - 1
+                    Assert.Equal(Math.Max(-fullScale, Math.Min(fullScale, Volts(k))), r.ReadInt16() * scale, 4)
+                Next
+            End Using
+        Next
     End Sub
 
     <Fact>

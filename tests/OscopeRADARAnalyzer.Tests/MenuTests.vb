@@ -238,6 +238,16 @@ Public Class MenuTests
                          ClickLink(f.YPerDivA)   ' not a number: refused, the axis stays
                          Near({-2.5, 2.5}, y.Minimum, y.Maximum)
                          Assert.Equal("Enter a valid number", f.StatusDisplay.Text)
+                         ' In ms the entry offered is the present 5 ms per division in us (5000): taken as offered, the axis stays.
+                         Globals.bHoldExecute = True
+                         f.UnitsBox.SelectedIndex = 1
+                         Try
+                             ClickLink(f.XPerDivA)
+                             Near({0.0, 50.0}, x.Minimum, x.Maximum)
+                         Finally
+                             f.UnitsBox.SelectedIndex = 0
+                             Globals.bHoldExecute = False
+                         End Try
                      End Sub)
     End Sub
 
@@ -273,6 +283,10 @@ Public Class MenuTests
                                           calc.CalcButton.PerformClick()
                                           Assert.Equal({"10.0", "100", "1000"}, {calc.PRIBox.Text, calc.NumPulsesBox.Text, calc.SampFreqBox.Text})
                                           Assert.Equal({"0.5", "2000", "2000000"}, {calc.TimeOutResult.Text, calc.SRateValResult.Text, calc.MemValResult.Text})
+                                          ' Letters for the RF fall back to 1000 MHz too.
+                                          calc.SampFreqBox.Text = "abc"
+                                          calc.CalcButton.PerformClick()
+                                          Assert.Equal("1000", calc.SampFreqBox.Text)
                                       Finally
                                           calc.Close()
                                       End Try

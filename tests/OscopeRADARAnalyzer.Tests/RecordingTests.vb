@@ -189,6 +189,9 @@ Public Class RecordingTests
         Ui.Drivers(GetType(ManScaling)) =
             Sub(d)
                 Dim m = CType(d, ManScaling)
+                ' An emptied box: Apply waits for a number.
+                m.XMinBox.Text = ""
+                m.ManTimeSet.PerformClick()
                 m.XMinBox.Text = "2" : m.XMaxBox.Text = "12" : m.YMinBox.Text = "-0.25" : m.YMaxBox.Text = "0.75"
                 m.ManTimeSet.PerformClick()
             End Sub
@@ -222,6 +225,7 @@ Public Class RecordingTests
                 Click(f.LineBox)
                 Click(f.PointBox)
                 Assert.True(Globals.ls1.LineVisible AndAlso Not Globals.ls1.PointsVisible)
+                Assert.Equal(2, ORA.IMain.iPointLineMode)
             End Sub)
     End Sub
 

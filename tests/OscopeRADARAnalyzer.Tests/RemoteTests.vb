@@ -110,6 +110,9 @@ Public Class RemoteTests
                        ORA.IMain.RecallRecordingFile(rf, Path.Combine(folder, "cwDET.bin"))
                        app.RunCWAnalysis(1)
                        Assert.Equal(1, app.CheckOpComplete())
+                       ' A channel beyond the four completes too.
+                       app.RunCWAnalysis(5)
+                       Assert.Equal(1, app.CheckOpComplete())
                        ' Column 0 numbers the CW segments; in Hz, 4 is a segment's start frequency, 6 its end, 11 its maximum.
                        Dim entries = app.GetCWNumberDataAll(1, 0)
                        Assert.Equal(Enumerable.Range(1, entries.Length).Select(Function(n) CDbl(n)), entries)

@@ -306,6 +306,8 @@ Public Class StreamingTests
                           WriteChunk(Path.Combine(folder, "RF1Data" & n + 1 & ".bin"), 100 * n, If(n = 2, 60, 100))
                       Next
                       WriteChunk(Path.Combine(folder, "DT1_1Data1.bin"), 0, 100)
+                      ' A folder in it is no channel file.
+                      Directory.CreateDirectory(Path.Combine(folder, "earlier"))
                       Ui.Run(Sub() s.SegmentedCaptureBox.Checked = False)
                       Ui.Answer(folder)
                       Ui.Run(Sub() s.ManConvert.PerformClick())
@@ -313,7 +315,7 @@ Public Class StreamingTests
                       Dim header As New Dictionary(Of String, String)
                       Dim scans = ReadSdf(Path.Combine(folder, "OSA_Capture_Chan1.sdf"), header)
                       Assert.Equal({100, 100, 60}, scans.Select(Function(c) c.Length))
-                      ' Counts of full scale in 32768ths: 1 mV x (100 n + k) of 1 V.
+                      ' Counts of full scale in 32767ths: 1 mV x (100 n + k) of 1 V.
                       For n = 0 To 2
                           For k = 0 To scans(n).Length - 1
                               Assert.Equal(0.001 * (100 * n + k), scans(n)(k) * CDbl(header("channelScale")), 4)
