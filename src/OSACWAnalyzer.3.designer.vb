@@ -1,4 +1,0 @@
-Partial Class OSACWAnalyzer
-    Inherits System.Windows.Forms.Form
-
-End Class
