@@ -12,9 +12,9 @@ Partial Public Class ORA
         Dim YDn2 As Double
         Dim XUp2 As Double
         Dim XDn2 As Double
-        Dim YMidNum2 As Double
-        Dim YDelt2 As Double
-        Dim YPredig2 As Double
+        Dim MidNum2 As Double
+        Dim Delt2 As Double
+        Dim XPredig2 As Double
         Dim YNextDig2 As Double
         Dim YMax As Double
         Dim YMin As Double
@@ -177,38 +177,38 @@ Partial Public Class ORA
             If FirstRun AndAlso YMax >= YMin Then
                 chart.BeginUpdate()
 
-                YUp2 = 0
-                YDn2 = 0
-                ' The YUp2/YDn2 pair carries the X axis limits here. The step is the data span
-                ' over majorGridCount, rounded up, and the axis is centred on the data midpoint,
-                ' so the data always fits. Example with majorGridCount 10: X from 0 to 0.0095
-                ' gives a 0.00095 step, rounded to 0.001, and limits -0.00025 to 0.00975.
-                YMidNum2 = XMin + ((XMax - XMin) / 2)
-                YDelt2 = (XMax - XMin) / majorGridCount
-                YPredig2 = 0
-                NextRoundScale(YDelt2, YPredig2)
-                YDn2 = YMidNum2 - (YPredig2 * (majorGridCount / 2))
-                YUp2 = YMidNum2 + (YPredig2 * (majorGridCount / 2))
-                chart.ViewXY.XAxis.Maximum = YUp2
-                chart.ViewXY.XAxis.Minimum = YDn2
-                chart.ViewXY.XAxis.MajorDivCount = majorGridCount
-                chart.ViewXY.XAxis.MajorDiv = (YUp2 - YDn2) / majorGridCount
-
                 XUp2 = 0
                 XDn2 = 0
+                ' The step is the data span over majorGridCount, rounded up, and the axis is
+                ' centred on the data midpoint, so the data always fits. Example with
+                ' majorGridCount 10: X from 0 to 0.0095 gives a 0.00095 step, rounded to 0.001,
+                ' and limits -0.00025 to 0.00975.
+                MidNum2 = XMin + ((XMax - XMin) / 2)
+                Delt2 = (XMax - XMin) / majorGridCount
+                XPredig2 = 0
+                NextRoundScale(Delt2, XPredig2)
+                XDn2 = MidNum2 - (XPredig2 * (majorGridCount / 2))
+                XUp2 = MidNum2 + (XPredig2 * (majorGridCount / 2))
+                chart.ViewXY.XAxis.Maximum = XUp2
+                chart.ViewXY.XAxis.Minimum = XDn2
+                chart.ViewXY.XAxis.MajorDivCount = majorGridCount
+                chart.ViewXY.XAxis.MajorDiv = (XUp2 - XDn2) / majorGridCount
+
+                YUp2 = 0
+                YDn2 = 0
                 ' As for the X axis, the Y span is divided by majorGridCount before rounding up,
                 ' so the data always fits. Example: 9.999e9 to 10.001e9 is a 2e6 span; with
                 ' majorGridCount 10 that is 2e5 per division, rounded to 4e5, and the axis runs
-                ' 9.998e9 to 10.002e9. This pair is named XUp2/XDn2.
-                YMidNum2 = YMin + ((YMax - YMin) / 2)
-                YDelt2 = (YMax - YMin) / majorGridCount
+                ' 9.998e9 to 10.002e9.
+                MidNum2 = YMin + ((YMax - YMin) / 2)
+                Delt2 = (YMax - YMin) / majorGridCount
                 YNextDig2 = 0
-                NextRoundScale(YDelt2, YNextDig2)
-                XDn2 = YMidNum2 - (YNextDig2 * (majorGridCount / 2))
-                XUp2 = YMidNum2 + (YNextDig2 * (majorGridCount / 2))
-                chart.ViewXY.YAxes(0).SetRange(XDn2, XUp2)
+                NextRoundScale(Delt2, YNextDig2)
+                YDn2 = MidNum2 - (YNextDig2 * (majorGridCount / 2))
+                YUp2 = MidNum2 + (YNextDig2 * (majorGridCount / 2))
+                chart.ViewXY.YAxes(0).SetRange(YDn2, YUp2)
                 chart.ViewXY.YAxes(0).MajorDivCount = majorGridCount
-                chart.ViewXY.YAxes(0).MajorDiv = (XUp2 - XDn2) / majorGridCount
+                chart.ViewXY.YAxes(0).MajorDiv = (YUp2 - YDn2) / majorGridCount
 
                 chart.EndUpdate()
                 'save values
