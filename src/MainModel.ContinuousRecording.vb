@@ -376,8 +376,6 @@ Partial Public Class MainModel
             ReDim RFData(0)
 
             sfs = New System.IO.FileStream(FileName, FileMode.Open, FileAccess.Read)
-            sfs.Close()
-            sfs = New System.IO.FileStream(FileName, FileMode.Open, FileAccess.Read)
             BinReader = New System.IO.BinaryReader(sfs)
             ' BinaryReader reads little-endian, so the file must have been written that way.
             valueV = BinReader.ReadDouble()
@@ -460,8 +458,6 @@ Partial Public Class MainModel
             ReDim DigData(0)
 
 
-            sfs = New System.IO.FileStream(FileName, FileMode.Open, FileAccess.Read)
-            sfs.Close()
             sfs = New System.IO.FileStream(FileName, FileMode.Open, FileAccess.Read)
             BinReader = New System.IO.BinaryReader(sfs)
             valueV = BinReader.ReadDouble()

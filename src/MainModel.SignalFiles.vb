@@ -527,7 +527,6 @@ Partial Public Class MainModel
         Dim numberSamples As Integer = 0
         Dim streamRead As FileStream = Nothing
         Try
-            streamRead = New FileStream(FileName, FileMode.Open, FileAccess.Read)
             loopVar = 0
             captureTime = 0.0
             startTime = 0.0
@@ -535,7 +534,6 @@ Partial Public Class MainModel
             maxVoltage = 0.0
             numberSamples = 0
 
-            streamRead.Close()
             streamRead = New FileStream(FileName, FileMode.Open, FileAccess.Read)
             Dim binStreamReader As BinaryReader = New BinaryReader(streamRead)
             ' Record layout: two doubles, of which only the second is kept, then start time,
@@ -587,7 +585,6 @@ Partial Public Class MainModel
         Dim numberSamples As Integer = 0
         Dim streamRead As FileStream = Nothing
         Try
-            streamRead = New FileStream(FileName, FileMode.Open, FileAccess.Read)
             loopVar = 0
             captureTime = 0.0
             startTime = 0.0
@@ -595,7 +592,6 @@ Partial Public Class MainModel
             maxVoltage = 0.0
             numberSamples = 0
 
-            streamRead.Close()
             streamRead = New FileStream(FileName, FileMode.Open, FileAccess.Read)
             Dim binStreamReader As BinaryReader = New BinaryReader(streamRead)
             ' This uses the same layout as the RF recording, but fills the detector arrays DT1Data
