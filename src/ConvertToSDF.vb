@@ -133,7 +133,7 @@ Public Class ConvertToSDF
             'Set data header
             With oDataHdr
                 .dataTitle = "Capture Time"
-                .dataType = Data_type.SDF_SPECTRUM
+                .dataType = Data_type.SDF_TIME
                 .xUnit.SetUnit(Unit_type.SDF_SECOND)
                 .Domain = Domain.SDF_TIME
                 .num_of_points = BlockSize

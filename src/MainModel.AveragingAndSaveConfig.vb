@@ -797,6 +797,8 @@ Partial Public Class MainModel
             myXmlFile.Flush()
             myXmlFile.Close()
         Catch ex As Exception
+            ' The caller reports a file that could not be written.
+            Throw
         Finally
             If myXmlFile IsNot Nothing Then
                 myXmlFile.Close()

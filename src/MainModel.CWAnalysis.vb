@@ -412,20 +412,19 @@ Partial Public Class MainModel
         iNumOfPointsMargin = 0
         ' Produces segTimes.Length + 1 segments: start to first peak, then between peaks, then
         ' last peak to end. For example, peaks at 2 and 5 on times 0..9 give 0-2, 2-5 and 5-9,
-        ' with entries 1, 2 and 3. There must be at least one peak because e = -1 reads
-        ' segTimes(0).
+        ' with entries 1, 2 and 3. With no peaks the whole capture is the one segment.
         For e = -1 To segTimes.Length - 1
             index = index + 1
             If e = -1 Then
                 dStartTime = time(0)
-                dEndTime = segTimes(0)
+                dEndTime = If(segTimes.Length > 0, segTimes(0), time(time.Length - 1))
                 dTriggerTime = time(0)
             End If
             If e >= 0 And e < segTimes.Length - 1 Then
                 dStartTime = segTimes(e)
                 dEndTime = segTimes(e + 1)
             End If
-            If e = segTimes.Length - 1 Then
+            If e >= 0 And e = segTimes.Length - 1 Then
                 dStartTime = segTimes(e)
                 dEndTime = time(time.Length - 1)
             End If

@@ -349,9 +349,9 @@ Partial Public Class MainModel
     ''' </summary>
     Private Function ReadContBinFileData(ByVal FileName As String, ByRef FileOK As Boolean)
 
+        Dim sfs As System.IO.FileStream = Nothing
         Try
             ReadContBinFileData = 0.0
-            Dim sfs As System.IO.FileStream
             Dim BinReader As System.IO.BinaryReader
 
 
@@ -418,6 +418,7 @@ Partial Public Class MainModel
             Return FileOK
 
         Finally
+            If sfs IsNot Nothing Then sfs.Close()
             If FileOK Then
                 FileClose(1)
             End If
@@ -431,9 +432,9 @@ Partial Public Class MainModel
     ''' Same layout as ReadContBinFileData, but fills DT1Data and DTDataX.
     ''' </summary>
     Private Function ReadContBinFileDataDET(ByVal FileName As String, ByRef FileOK As Boolean)
+        Dim sfs As System.IO.FileStream = Nothing
         Try
             ReadContBinFileDataDET = 0.0
-            Dim sfs As System.IO.FileStream
             Dim BinReader As System.IO.BinaryReader
 
 
@@ -493,6 +494,7 @@ Partial Public Class MainModel
             Return FileOK
 
         Finally
+            If sfs IsNot Nothing Then sfs.Close()
             If FileOK Then
                 FileClose(1)
             End If

@@ -159,7 +159,8 @@ Partial Public Class MainModel : Implements IMainModel
         ind = 0
         bconfirm = False
 
-        For z = 0 To XAxis.Length - 1   'DataLength'
+        ' With no pulse windows there is nothing to scan.
+        For z = 0 To If(TimeArrayStart.Count > 0, XAxis.Length - 1, -1)   'DataLength'
             If z = XAxis.Length - 1 Then
                 'Last pulse does not hit end of boundary... should be data the last time the for loop runs'
                 'Fill rest of the data that is not a included in values with pulses in it'
@@ -171,6 +172,7 @@ Partial Public Class MainModel : Implements IMainModel
                 RFDataTmp(0) = RFDataTmp(1)
                 XAxisPulseList.Add(XAxisArr)
                 RFPulseList.Add(RFDataTmp)
+                Mean(j) = NMath.Stats.StatsFunctions.Mean(RFDataTmp)
                 ReDim XAxisArr(0)
                 ReDim RFDataTmp(0)
                 'Reset Array Pointer'
@@ -660,7 +662,8 @@ Partial Public Class MainModel : Implements IMainModel
 
         ' Both RF channels are cut with the same XAxis times, so every pair of pulse arrays covers
         ' the same samples.
-        For u = 0 To XAxis.Length - 1  'DataLength'
+        ' With no pulse windows there is nothing to scan.
+        For u = 0 To If(TimeArrayStart.Count > 0, XAxis.Length - 1, -1)  'DataLength'
 
             If u = XAxis.Length - 1 Then
                 'Last pulse does not hit end of boundary... should be data the last time the for loop runs'
@@ -674,6 +677,8 @@ Partial Public Class MainModel : Implements IMainModel
                 XAxisPulseList.Add(XAxisArr)
                 RFPulseList.Add(RFDataTmp)
                 RFPulseList2.Add(RFDataTmp2)
+                DetArrayStart(j) = NMath.Stats.StatsFunctions.Mean(RFDataTmp)
+                DetArrayEnd(j) = NMath.Stats.StatsFunctions.Mean(RFDataTmp2)
                 ReDim XAxisArr(0)
                 ReDim RFDataTmp(0)
                 ReDim RFDataTmp2(0)

@@ -372,7 +372,6 @@ Partial Public Class MainModel
         Dim xarr(1) As Double, yarr(1) As Double
         Dim detFileName As String
         Dim dblResidualMean As Double
-        Dim words() As String
         Dim path As String = Globals.newpath
         Dim startTime As Date
         Dim sCfileName As String
@@ -404,17 +403,15 @@ Partial Public Class MainModel
         SaveDT1 = False
         SaveDT2 = False
         SaveRFData = False
-        ReDim words(2)
         Dim iNumber_of_Samples_Ch1, iNumber_of_Samples_Ch2 As Integer
         Dim sampleInterval, Yincrement, RFXorigin, Xorigin As Double
         Dim Fstream As FileStream
         Dim lines As Integer
         Dim writer As BinaryWriter
-        words = RFFileName.Split("."c)
-        ' The detector file name is the text before the first dot plus "DET.bin". For example,
-        ' "run1.bin" gives "run1DET.bin", and a name with no dot gives the whole name followed by
-        ' "DET.bin".
-        detFileName = words(0) + "DET.bin"
+        ' The detector file name is the path without its extension plus "DET.bin". For example,
+        ' "run1.bin" gives "run1DET.bin", and a name with no extension gives the whole name
+        ' followed by "DET.bin".
+        detFileName = System.IO.Path.ChangeExtension(RFFileName, Nothing) + "DET.bin"
 
         ' DT1 is checked before DT2, so if both detectors map to this channel, only DT1 is saved.
         ' If DT1 maps here but holds fewer than two points, DT2 is not considered.

@@ -537,8 +537,8 @@ Partial Public Class MainModel
             End If
         Loop
         ' RunWorkerAsync needs the loop worker to have finished; the wait above gives it up to 7
-        ' s.
-        oBWContinuousLoop.RunWorkerAsync()
+        ' s, and a worker still busy after it is left running.
+        If Not oBWContinuousLoop.IsBusy Then oBWContinuousLoop.RunWorkerAsync()
 
 
     End Sub

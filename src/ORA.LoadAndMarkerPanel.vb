@@ -141,14 +141,15 @@ Partial Public Class ORA
                 Exit Sub
             End If
 
-            Dim dVMinX As Double
-            Dim dVMaxX As Double
-            Dim dVMinY As Double
-            Dim dVMaxY As Double
-            Dim dVChaY As Double
-            Dim dVChbY As Double
-            Dim dVChcY As Double
-            Dim dVChdY As Double
+            ' Markers 1 and 2, then 3 and 4 (the B readouts): X in seconds, Y in the axis units.
+            Dim dVMinX As Double = lsc1.ValueAtXAxis / TimeMult
+            Dim dVMaxX As Double = lsc2.ValueAtXAxis / TimeMult
+            Dim dVMinY As Double = lsc3.ValueAtXAxis / TimeMult
+            Dim dVMaxY As Double = lsc4.ValueAtXAxis / TimeMult
+            Dim dVChaY As Double = cl1.Value
+            Dim dVChbY As Double = cl2.Value
+            Dim dVChcY As Double = cl3.Value
+            Dim dVChdY As Double = cl4.Value
 
             Dim dvchx As Double
             Dim dvchxb As Double
@@ -197,7 +198,7 @@ Partial Public Class ORA
 
             'FOR CH B VMARKERS
             Dim dvchayb As Double
-            dvchay = NMathFunctions.Abs(dVMaxY - dVMinY)
+            Dim dvchbx As Double = NMathFunctions.Abs(dVMaxY - dVMinY)
             dvchayb = NMathFunctions.Abs(dVChdY - dVChcY)
 
             UnitConverter("S", 1, dVMinY, strUnit)
@@ -216,7 +217,7 @@ Partial Public Class ORA
 
             VMkr2Xb.Text = sX2b
 
-            UnitConverter("S", 1, dvchay, strUnit)
+            UnitConverter("S", 1, dvchbx, strUnit)
             sdXb = strUnit
 
             UnitConverter("S", 1, dvchayb, strUnit)
@@ -266,14 +267,15 @@ Partial Public Class ORA
     ''' </summary>
     Public Sub UpdateMarkerPanelFreqVsTime()
 
-        Dim dVMinX As Double
-        Dim dVMaxX As Double
-        Dim dVMinY As Double
-        Dim dVMaxY As Double
-        Dim dVChaY As Double
-        Dim dVChbY As Double
-        Dim dVChcY As Double
-        Dim dVChdY As Double
+        ' Markers 1 and 2, then 3 and 4 (the B readouts): X in seconds, Y in the axis units.
+        Dim dVMinX As Double = lsc1.ValueAtXAxis / TimeMult
+        Dim dVMaxX As Double = lsc2.ValueAtXAxis / TimeMult
+        Dim dVMinY As Double = lsc3.ValueAtXAxis / TimeMult
+        Dim dVMaxY As Double = lsc4.ValueAtXAxis / TimeMult
+        Dim dVChaY As Double = cl1.Value
+        Dim dVChbY As Double = cl2.Value
+        Dim dVChcY As Double = cl3.Value
+        Dim dVChdY As Double = cl4.Value
 
         Dim dvchx As Double
         Dim dvchxb As Double
@@ -328,7 +330,7 @@ Partial Public Class ORA
 
         'FOR CH B VMARKERS
         Dim dvchayb As Double
-        dvchay = NMathFunctions.Abs(dVMaxY - dVMinY)
+        Dim dvchbx As Double = NMathFunctions.Abs(dVMaxY - dVMinY)
         dvchayb = NMathFunctions.Abs(dVChdY - dVChcY)
 
         UnitConverter("S", 1, dVMinY, strUnit)
@@ -351,7 +353,7 @@ Partial Public Class ORA
 
         VMkr2Xb.Text = sX2b
 
-        UnitConverter("S", 1, dvchay, strUnit)
+        UnitConverter("S", 1, dvchbx, strUnit)
         sdXb = strUnit
 
         UnitConverter("S", 1, dvchayb, strUnit)

@@ -99,7 +99,6 @@ Partial Public Class ORA
         StatusInd.ActiveLedColor = Color.LimeGreen
 
         Dim RecordingPresent As Boolean = False
-        Dim FilesToRead(2) As String
         Dim HeaderFile As String = ""
         Dim DataFile As Boolean = False
 
@@ -117,11 +116,9 @@ Partial Public Class ORA
                 StatusDisplay.Text = RecordingFile & " loading.."
                 Me.Update()
 
-                ' The header name is everything before the first dot plus "DET.bin", e.g.
-                ' "C:\Rec\pulse.bin" gives "C:\Rec\pulseDET.bin". The two-element size given to
-                ' FilesToRead above is replaced by the array that Split returns.
-                FilesToRead = RecordingFile.Split(".")
-                HeaderFile = FilesToRead(0) & "DET.bin"
+                ' The header name is the path without its extension plus "DET.bin", e.g.
+                ' "C:\Rec\pulse.bin" gives "C:\Rec\pulseDET.bin", as the recording's writer names it.
+                HeaderFile = System.IO.Path.ChangeExtension(RecordingFile, Nothing) & "DET.bin"
 
                 ' Both paths are stored before the model call, so they are set even when
                 ' RecallRecordingFile throws.

@@ -745,15 +745,15 @@ Partial Public Class ORA
         dataIndex = 0
         Dim startIndex As Integer = 0
 
-        ' Overlap is the step between chunk starts, taken from SubRecPts as it stands when this
-        ' line runs, before the reassignment below. For example, 1000 points at a setting of 25
-        ' gives 1000 - 250 = 750, so each chunk shares 250 points with the one before.
-        overlap = CInt(Math.Round(SubRecPts - OverLapSetValue * 0.01 * SubRecPts))
         RecExitFlag = False
         ' Integer division splits the record into chunks of a tenth of its length. For example,
         ' 10,005 points gives 1000 per chunk. An empty record gives 0, and the ReDim calls then
         ' make empty arrays.
         SubRecPts = RecData.Length \ 10
+        ' Overlap is the step between chunk starts, taken from this record's chunk length. For
+        ' example, 1000 points at a setting of 25 gives 1000 - 250 = 750, so each chunk shares 250
+        ' points with the one before.
+        overlap = CInt(Math.Round(SubRecPts - OverLapSetValue * 0.01 * SubRecPts))
         samplePoints = SubRecPts
         TimeWindowVal = sampleInterval * SubRecPts
         UnitConverter("S", 1, TimeWindowVal, strUnit)

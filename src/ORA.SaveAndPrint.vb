@@ -223,7 +223,7 @@ Partial Public Class ORA
                 ' Integer division, then one segment is kept back, e.g. a limit of 1,000,000
                 ' points at 100,000 points per segment gives 10 - 1 = 9. A zero
                 ' IMain.iSamplePoints throws here and ends in the Catch, which sets 3.
-                maxseg = (iNumberOfDisplayPointsLimit \ pointsPerSegment) - 1
+                maxseg = (iNumberOfDisplayPointsLimitSegmented \ pointsPerSegment) - 1
                 StatusDisplay.Text = _
                     "Desired Number of Points and Segments Exceeds Limit of " _
                     & iNumberOfDisplayPointsLimitSegmented.ToString _

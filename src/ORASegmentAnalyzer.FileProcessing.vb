@@ -184,7 +184,7 @@ Partial Public Class ORASegmentAnalyzer
 
             'Process Chan 1 files
             If CH1Button.Checked = True Then
-                OverallBarMax = subFileCnt1 - 1
+                OverallBarMax = Math.Max(subFileCnt1 - 1, 1) ' the bar divides by it: one file counts as one step
                 Chan = 1
                 ChanDet = 3
                 For i = 0 To subFileCnt1 - 1 ' loop on all files satisfying criteria. Last subfile wrote with do while eof FileStream
@@ -261,12 +261,11 @@ Partial Public Class ORASegmentAnalyzer
                         pl2 = DirectCast(PulseList.Item(j + 1), Pulse)
                         ' PRI is the gap to the next pulse's start. This holds across segment
                         ' boundaries because StartTime includes the segment start. The last pulse
-                        ' copies the previous pulse's PRI. With exactly one pulse, index Count - 2
-                        ' is -1, ArrayList throws, and the outer Catch shows the message.
+                        ' copies the previous pulse's PRI; a lone pulse keeps its own.
                         pl1.PulseRepInterval = pl2.StartTime - pl1.StartTime
                         PulseList.Item(j) = pl1
                     Else
-                        pl2 = DirectCast(PulseList.Item(PulseList.Count - 2), Pulse)
+                        pl2 = DirectCast(PulseList.Item(Math.Max(PulseList.Count - 2, 0)), Pulse)
                         pl1.PulseRepInterval = pl2.PulseRepInterval
                         PulseList.Item(j) = pl1
                     End If
@@ -276,7 +275,7 @@ Partial Public Class ORASegmentAnalyzer
             PulseGlobalIndex = 0
             If CH2Button.Checked = True Then
                 bFirstGreaterThanML = False
-                OverallBarMax = subFileCnt2 - 1
+                OverallBarMax = Math.Max(subFileCnt2 - 1, 1) ' the bar divides by it: one file counts as one step
                 For i = 0 To subFileCnt2 - 1 ' loop on all files satisfying criteria. Last subfile wrote with do while eof FileStream
                     subFNo = 0
                     OverallBarSet = i
@@ -352,7 +351,7 @@ Partial Public Class ORASegmentAnalyzer
                         p1.PulseRepInterval = p2.StartTime - p1.StartTime
                         PulseList.Item(j) = p1
                     Else
-                        p2 = DirectCast(PulseList.Item(PulseList.Count - 2), Pulse)
+                        p2 = DirectCast(PulseList.Item(Math.Max(PulseList.Count - 2, 0)), Pulse)
                         p1.PulseRepInterval = p2.PulseRepInterval
                         PulseList.Item(j) = p1
                     End If

@@ -582,6 +582,8 @@ Partial Public Class ORASegmentAnalyzer
       dPulseReturnedData = New Double() {}
       StatusDisplay.Text = "Tabular Display Error"
       System.Threading.Thread.Sleep(2000)
+      ' The remote caller reports the failure.
+      Throw
     End Try
 
 

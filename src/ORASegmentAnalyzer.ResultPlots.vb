@@ -438,6 +438,9 @@ Partial Public Class ORASegmentAnalyzer
 
         'Retrieve data
         RetrievePlotData(DataSource, dAxisY, dAxisX, sName, sBaseY, sBaseYM)
+        ' The handlers count PulseList; after a search the data comes from SubPulseList, which
+        ' needs the same two pulses.
+        If dAxisY.Length < 2 Then Exit Sub
 
 
         ' In a histogram the X axis carries the measured value, so its units follow DataSource.

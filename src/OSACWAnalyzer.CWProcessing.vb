@@ -306,6 +306,8 @@ Partial Public Class OSACWAnalyzer
             dCWReturnedData = New Double() {}
             StatusDisplay.Text = "Tabular Display Error"
             Thread.Sleep(2000)
+            ' The remote caller reports the failure.
+            Throw
 
         End Try
 

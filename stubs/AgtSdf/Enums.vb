@@ -19,7 +19,6 @@ Namespace AgtSdf5xLib
     Public Enum Data_type
         SDF_TIME
         viHTrace
-        SDF_SPECTRUM
     End Enum
 
     Public Enum Unit_type

@@ -69,13 +69,18 @@ Public Class FileTests
                                         Assert.Equal({0.1, 0.2, 0.3, 0.4}, {Globals.cl1.Value, Globals.cl2.Value, Globals.cl3.Value, Globals.cl4.Value})
                                         Assert.True(f.MkrPanel.Visible)
                                     End Sub)
+                             ' A folder that is not there: the save is reported as failed.
+                             Ui.Answer(Path.Combine(state & ".missing", "moved.xml"))
+                             Ui.Run(Sub() f.StateToolStripMenuItem1.PerformClick())
+                             Assert.Equal("State file path or write error", Ui.Run(Function() f.StatusDisplay.Text))
                          End Sub)
     End Sub
 
     <Fact>
     Public Sub SignalSavedAsBinaryRecallsTheSameTraceAndFrequency()
         Dim f = MainWindow.Open()
-        Dim saved = Path.Combine(Signals.TempFolder("binary"), "again.bin")
+        ' A dot in the folder's name leaves the detector file beside the recording.
+        Dim saved = Path.Combine(Signals.TempFolder("binary.v2"), "again.bin")
         BehindLicence(f, Sub()
                              Recalled(f)
                              Ui.Run(Sub() f.DisplaySelect.SelectedIndex = 2)

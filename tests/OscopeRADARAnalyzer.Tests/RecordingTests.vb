@@ -121,6 +121,16 @@ Public Class RecordingTests
                 ' Only the averages of 16 crossings that take in a gap fall below 100 MHz.
                 Assert.InRange(y.Count(Function(v) Math.Abs(v - 100) < 0.001), y.Length - 5, y.Length)
             End Sub)
+        ' A detector that only spikes once, for 5 ns, holds no pulse: nothing to measure, and no error.
+        Dim spikes = IO.Path.Combine(Signals.TempFolder("spikes"), "spikes.bin")
+        Dim rf(Signals.Samples - 1) As Double, det(Signals.Samples - 1) As Double
+        For i = 0 To Signals.Samples - 1
+            rf(i) = Signals.Amplitude * Math.Sin(2 * Math.PI * Signals.Carrier * i * Signals.SampleInterval)
+            det(i) = If(i >= 10000 AndAlso i < 10005, Signals.Amplitude, Floor)
+        Next
+        Signals.WriteBin(spikes, rf)
+        Signals.WriteBin(spikes.Replace(".bin", "DET.bin"), det)
+        OnRecording(2, Sub(f) Assert.DoesNotContain("FT/PT", ORA.IMain.ErrorStatusMessage), spikes)
     End Sub
 
     <Fact>
@@ -249,6 +259,10 @@ Public Class RecordingTests
             Ui.Run(
                 Sub()
                     Assert.Equal({"-2.501 us", "0.5 V", "22.5 us", "25 us", "0 V"}, {f.VMkr1X.Text, f.VMkr1Y.Text, f.VMkr2X.Text, f.VMkrXDelta.Text, f.VMkrYDelta.Text})
+                    ' A click on the chart refreshes the readouts from the markers as well.
+                    GetType(Control).GetMethod("OnMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Globals.chart, {New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)})
+                    Assert.StartsWith("-2.501", f.VMkr1X.Text)
+                    Assert.StartsWith("22.5", f.VMkr2X.Text)
                     f.CentMkrBtn.PerformClick()
                     Assert.False(f.MkrPanel.Visible)
                 End Sub)

@@ -215,6 +215,11 @@ Public Class SegmentAnalyzerTests
         Ui.Run(Sub() a.PASProcess.PerformClick())
         Processed()
         Assert.Equal({"1", "2", "3"}, Rows(a.ResBox0))
+        ' A capture of a single pulse is tabulated too.
+        Ui.Answer(SegmentFolder.Write(1, False))
+        Ui.Run(Sub() a.ToolStripMenuItem5.PerformClick())
+        Processed()
+        Assert.Equal({"1.000 us"}, Rows(a.Res2Box))
     End Sub
 
     <Fact>

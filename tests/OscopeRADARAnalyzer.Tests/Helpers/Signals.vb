@@ -29,7 +29,7 @@ Friend Module Signals
             End If
         Next
         WriteBin(path, rf)
-        WriteBin(path.Split("."c)(0) & "DET.bin", det)
+        WriteBin(IO.Path.ChangeExtension(path, Nothing) & "DET.bin", det)
         Return path
     End Function
 
