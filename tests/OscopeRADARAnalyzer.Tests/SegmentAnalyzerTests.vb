@@ -512,6 +512,15 @@ Public Class SegmentAnalyzerTests
         Assert.All(csv.Skip(4), Sub(r) Near(0.000002, Num(r(1)), 0.000000000001))
         Opens(Of PostProcessPlot)(Sub() a.PRIVsTimeToolStripMenuItem.PerformClick())
         Assert.Equal({10.5, 30.5, 50.5, 70.5, 90.5}, LastPlotData().dXData.Select(Function(x) Math.Round(x, 6)))
+        ' A search that matches no pulse leaves the plots nothing to show: no window opens.
+        Ui.Run(Sub()
+                   filter.Val1A.Text = "100"
+                   filter.SearchBtn.PerformClick()
+               End Sub)
+        Dim plots = Ui.Run(Function() Application.OpenForms.OfType(Of PostProcessPlot)().Count(Function(p) p.Visible))
+        Ui.Run(Sub() a.PWVsTimeToolStripMenuItem.PerformClick())
+        Threading.Thread.Sleep(1000)
+        Assert.Equal(plots, Ui.Run(Function() Application.OpenForms.OfType(Of PostProcessPlot)().Count(Function(p) p.Visible)))
     End Sub
 
     <Fact>
