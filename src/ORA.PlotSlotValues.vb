@@ -595,12 +595,6 @@ Partial Public Class ORA
             HidePoints()
             IMain.iPointLineMode = 2
         End If
-
-        ' This check runs after the branch above, so any click that leaves both points and lines
-        ' checked ends with mode 3.
-        If LineBox.Checked = True AndAlso PointBox.Checked = True Then
-            IMain.iPointLineMode = 3
-        End If
     End Sub
 
     Private Sub ManSetBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ManSetBtn.Click

@@ -138,8 +138,8 @@ Partial Public Class ORASegmentAnalyzer
             ColumnFallTimeStr = ColumnFallTimeStr.PadLeft(TabSizeString - 3)
 
             If Chan = 1 Then
-                ' "hh" is the 12-hour clock and no AM/PM marker is written. The "/" in the format
-                ' is replaced by the culture's date separator.
+                ' "HH" is the 24-hour clock. The "/" in the format is replaced by the culture's
+                ' date separator.
                 FStreamOut.WriteLine("RF1 Segment Table Data : " & Now.ToString("MM/dd/yyyy HH:mm:ss.fff") & ",")
                 FStreamOut.WriteLine()
             Else
